@@ -72,10 +72,10 @@ Module Module2
             x = Len(Pathrec)
             z = 0
             ' The scan starts one character before the end, so a trailing backslash is skipped.
-            ' The first backslash found ends the loop.
+            ' The first backslash (or slash) found ends the loop.
             For i = 1 To x - 1
                 Y = Mid(Pathrec, x - i, 1)
-                If Y = "\" And z < 2 Then
+                If (Y = "\" Or Y = "/") And z < 2 Then
                     mPath = Mid(Pathrec, 1, x - i - 1)
                     z = z + 1
 

@@ -1,0 +1,13 @@
+#!/usr/bin/env bash
+# Installs what is needed from Debian's packages, builds the program and its tests, runs the tests.
+set -euo pipefail
+cd "$(dirname "$0")"
+need="mono-devel libmono-system-windows-forms4.0-cil libmono-sqlite4.0-cil libmono-system-web4.0-cil xvfb xauth fonts-ipafont-gothic lhasa gcc"
+if ! dpkg -s $need >/dev/null 2>&1; then
+  apt-get update -qq
+  DEBIAN_FRONTEND=noninteractive apt-get install -y -qq $need >/dev/null
+fi
+dotnet build tests/TordeVio.Tests/TordeVio.Tests.vbproj -nologo -v q
+runner=$(ls -d ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48)/xunit.console.exe
+MONO_IOMAP=all LANG=ja_JP.UTF-8 xvfb-run -a -s "-screen 0 1280x1024x24" \
+  mono "$runner" tests/TordeVio.Tests/bin/TordeVio.Tests.dll -parallel none -noappdomain

@@ -1,0 +1,29 @@
+''' <summary>The start job: the data folder found from the working folder, and MainForm's status label.</summary>
+Public Class StartTests
+
+    <Fact>
+    Public Sub MPathGivesTheHtMdbOfTheFolderItIsStartedIn()
+        Dim keep As String = Directory.GetCurrentDirectory()
+        Dim parent As String = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
+        Dim dir As String = Path.Combine(parent, "TordeVio")
+        Directory.CreateDirectory(dir)
+        Try
+            Directory.SetCurrentDirectory(dir)
+            mPath()
+            Assert.Equal(parent & "\TordeVio\HtMdb", MyPath)
+        Finally
+            Directory.SetCurrentDirectory(keep)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub MainFormLoadMakesItsLabelTheStatusText()
+        Using f As New MainForm
+            f.Show()
+            Assert.Equal("Ready!", MyExplainText.Text)
+            Assert.Same(f.Controls("Label1"), MyExplainText)
+            Assert.True(MyWindowWidth > 0)
+        End Using
+    End Sub
+
+End Class
