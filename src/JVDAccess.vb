@@ -850,7 +850,7 @@ JVDImportDataExit:
                 UmaTKin3 = DataCorrectClass.ZeroMake(Mid(HrData, 490, 9))
                 UmaT4 = DataCorrectClass.ZeroMake(Mid(HrData, 502, 4))
                 UmaTKin4 = DataCorrectClass.ZeroMake(Mid(HrData, 506, 9))
-                UmaT5 = DataCorrectClass.ZeroMake(Mid(HrData, 510, 4))
+                UmaT5 = DataCorrectClass.ZeroMake(Mid(HrData, 518, 4))
                 UmaTKin5 = DataCorrectClass.ZeroMake(Mid(HrData, 522, 9))
                 UmaT6 = DataCorrectClass.ZeroMake(Mid(HrData, 534, 4))
                 UmaTKin6 = DataCorrectClass.ZeroMake(Mid(HrData, 538, 9))
