@@ -13,8 +13,9 @@
 '     characters. The date made is bytes 4-11 of the common header (the data-making date, YYYYMMDD).
 '   JVRead: one record with its CRLF, its Shift-JIS byte length in size and as the result; 0 at the end.
 ' The program slices records by Shift-JIS bytes after encoding them again (JVDStructureM.Str2Byte).
-' A character that code page 932 on Mono cannot map back to its own byte count (NEC/IBM extension
-' characters such as 髙) is given as 〓 (2 bytes) or ? (1 byte), so every later field keeps its place.
+' A character that code page 932 on Mono cannot map back to its own bytes (NEC/IBM extension
+' characters such as 髙, which it reads as ? or ??) is given as 〓 (2 bytes) or ? (1 byte), so every
+' later field keeps its place.
 Imports System.Collections.Generic
 Imports System.IO
 Imports System.Text
@@ -129,20 +130,20 @@ Namespace Global.AxJVDTLabLib
         End Function
 
         ''' <summary>
-        ''' The record as text whose Shift-JIS byte count on this runtime equals the raw length: each
-        ''' character that does not encode back to its own number of bytes becomes 〓 (2) or ? (1).
+        ''' The record as text whose Shift-JIS bytes on this runtime are as long as the raw record: each
+        ''' character that does not encode back to its own bytes becomes 〓 (2 bytes) or ? (1 byte).
         ''' </summary>
         Private Shared Function Decode(ByVal raw As Byte()) As String
             Dim sjis As Encoding = Encoding.GetEncoding(932)
             Dim s As String = sjis.GetString(raw)
-            If sjis.GetByteCount(s) = raw.Length Then Return s
+            If SameBytes(sjis.GetBytes(s), raw, 0, raw.Length) Then Return s
             Dim sb As New StringBuilder
             Dim i As Integer = 0
             Do While i < raw.Length
                 Dim n As Integer = 1
                 If ((raw(i) >= &H81 And raw(i) <= &H9F) Or (raw(i) >= &HE0 And raw(i) <= &HFC)) And i + 1 < raw.Length Then n = 2
                 Dim c As String = sjis.GetString(raw, i, n)
-                If sjis.GetByteCount(c) = n Then
+                If SameBytes(sjis.GetBytes(c), raw, i, n) Then
                     sb.Append(c)
                 Else
                     sb.Append(If(n = 2, ChrW(&H3013), "?"c))
@@ -150,6 +151,14 @@ Namespace Global.AxJVDTLabLib
                 i += n
             Loop
             Return sb.ToString()
+        End Function
+
+        Private Shared Function SameBytes(ByVal b As Byte(), ByVal raw As Byte(), ByVal st As Integer, ByVal n As Integer) As Boolean
+            If b.Length <> n Then Return False
+            For k As Integer = 0 To n - 1
+                If b(k) <> raw(st + k) Then Return False
+            Next
+            Return True
         End Function
 
     End Class
