@@ -310,7 +310,7 @@ Public Class ProbExp3Q
             myConnection.Close()
 
         Catch ex As Exception
-            MessageBox.Show(ex.Message, "ProbExpQu - Prob1st2nd3rdM Error")
+            MessageBox.Show(ex.Message, "ProbExp3Q - Prob1stM Error")
         End Try
 
     End Sub

@@ -261,7 +261,7 @@ Partial Public Class ProbExp3QW
             dr.Close()
             cn.Close()
         Catch ex As Exception
-            MessageBox.Show(ex.Message, "ProbExpQu - Prob1st2nd3rdM Error")
+            MessageBox.Show(ex.Message, "ProbExp3QW - Prob1stM Error")
         End Try
     End Sub
     Private Sub Button1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button1.Click
