@@ -1,0 +1,304 @@
+Public Class OddsFormWd
+
+    ''' <summary>
+    ''' These set the whole window size including borders, replacing the designer's client size.
+    ''' </summary>
+    Dim MyFormSizeX As Integer = 792
+    Dim MyFormSizeY As Integer = 566
+
+    Private Sub OddsFormWd_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        Dim i, j, k As Integer
+        Try
+            System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.WaitCursor
+
+            Me.FormBorderStyle = FormBorderStyle.FixedSingle
+            Me.Location = New Point(2, 45)
+            Me.Size = New Size(MyFormSizeX, MyFormSizeY)
+
+            ' The button is placed relative to the form size, so it moves if these values change.
+            Button1.Location = New Point(MyFormSizeX - 80, MyFormSizeY - 60)
+            ' The button stays disabled until OddsDrawM has finished drawing or has failed.
+            Button1.Enabled = False
+
+            '---初期化---
+
+            Label1.Text = ""
+            ' This places the header label off to the right, near the bottom edge. OddsDrawM moves
+            ' it to (10, 10) once the odds are drawn.
+            Label1.Location = New Point(780, MyFormSizeY - 30)
+            ' i is the legend x position, j is the gap from a swatch to its text, and k is the
+            ' text width step. Longer range texts get 28 extra pixels instead of 18.
+            i = 7 : j = 12 : k = 60
+            '-------------------
+            Label2.Text = ""
+            Label2.BorderStyle = BorderStyle.FixedSingle
+            Label2.BackColor = System.Drawing.Color.Green
+            Label2.AutoSize = False
+            Label2.Size = New Size(12, 12)
+            Label2.Location = New Point(i, MyFormSizeY - 48)
+            ' Charset 128 is the GDI Shift-JIS character set, needed for the Japanese text.
+            Label2.Font = New System.Drawing.Font("MS UI Gothic", 10, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+
+            i = i + j
+            Label3.AutoSize = True
+            Label3.Size = New Size(40, 16)
+            Label3.Location = New Point(i, MyFormSizeY - 48)
+            Label3.Font = New System.Drawing.Font("MS UI Gothic", 10, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+            Label3.Text = "0.0-9.9倍,"
+
+            i = i + k + 18
+            Label4.Text = ""
+            Label4.BorderStyle = BorderStyle.FixedSingle
+            Label4.BackColor = System.Drawing.Color.YellowGreen
+            Label4.AutoSize = False
+            Label4.Size = New Size(12, 12)
+            Label4.Location = New Point(i, MyFormSizeY - 48)
+            Label4.Font = New System.Drawing.Font("MS UI Gothic", 10, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+
+            i = i + j
+            Label5.AutoSize = True
+            Label5.Size = New Size(40, 16)
+            Label5.Location = New Point(i, MyFormSizeY - 48)
+            Label5.Font = New System.Drawing.Font("MS UI Gothic", 10, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+            Label5.Text = "10.0-19.9倍,"
+
+            i = i + k + 18
+            Label6.AutoSize = False
+            Label6.BackColor = System.Drawing.Color.LightYellow
+            Label6.BorderStyle = BorderStyle.FixedSingle
+            Label6.Size = New Size(12, 12)
+            Label6.Location = New Point(i, MyFormSizeY - 48)
+            Label6.Font = New System.Drawing.Font("MS UI Gothic", 10, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+            Label6.Text = ""
+
+            i = i + j
+            Label7.AutoSize = True
+            Label7.Size = New Size(40, 16)
+            Label7.Location = New Point(i, MyFormSizeY - 48)
+            Label7.Font = New System.Drawing.Font("MS UI Gothic", 10, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+            Label7.Text = "20.0-49.9倍,"
+
+            i = i + k + 18
+            Label8.AutoSize = False
+            Label8.BackColor = System.Drawing.Color.Yellow
+            Label8.BorderStyle = BorderStyle.FixedSingle
+            Label8.Size = New Size(12, 12)
+            Label8.Location = New Point(i, MyFormSizeY - 48)
+            Label8.Font = New System.Drawing.Font("MS UI Gothic", 10, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+            Label8.Text = ""
+
+            i = i + j
+            Label9.AutoSize = True
+            Label9.Size = New Size(40, 16)
+            Label9.Location = New Point(i, MyFormSizeY - 48)
+            Label9.Font = New System.Drawing.Font("MS UI Gothic", 10, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+            Label9.Text = "50.0-99.9倍,"
+
+            i = i + k + 28
+            Label10.AutoSize = False
+            Label10.BackColor = System.Drawing.Color.Orange
+            Label10.BorderStyle = BorderStyle.FixedSingle
+            Label10.Size = New Size(12, 12)
+            Label10.Location = New Point(i, MyFormSizeY - 48)
+            Label10.Font = New System.Drawing.Font("MS UI Gothic", 10, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+            Label10.Text = ""
+
+            i = i + j
+            Label11.AutoSize = True
+            Label11.Size = New Size(40, 16)
+            Label11.Location = New Point(i, MyFormSizeY - 48)
+            Label11.Font = New System.Drawing.Font("MS UI Gothic", 10, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+            Label11.Text = "100.0-499.9倍,"
+
+            i = i + k + 28
+            Label12.AutoSize = False
+            Label12.BackColor = System.Drawing.Color.Red
+            Label12.BorderStyle = BorderStyle.FixedSingle
+            Label12.Size = New Size(12, 12)
+            Label12.Location = New Point(i, MyFormSizeY - 48)
+            Label12.Font = New System.Drawing.Font("MS UI Gothic", 10, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+            Label12.Text = ""
+
+            i = i + j
+            Label13.AutoSize = True
+            Label13.Size = New Size(40, 16)
+            Label13.Location = New Point(i, MyFormSizeY - 48)
+            Label13.Font = New System.Drawing.Font("MS UI Gothic", 10, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+            Label13.Text = "500.0- ∞倍"
+
+            i = i + k + 28
+            ' The panel fills the area between the header and the legend row at MyFormSizeY - 48.
+            Panel1.Location = New Point(7, 28)
+            Panel1.BackColor = System.Drawing.Color.WhiteSmoke
+            Panel1.Size = New Size(MyFormSizeX - 20, MyFormSizeY - 90)
+            '---開始---
+            OddsDrawM()
+            '---------------
+
+            System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
+        Catch ex As Exception
+            MsgBox(Err.Description)
+        End Try
+    End Sub
+
+    '--------------------------------オッズ表示関連--------------------------------------
+    Private Sub OddsDrawM()
+        Try
+            Try
+                Dim tYosouConnection As New OleDb.OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & MyPath & "\HTExpectation.MDB")
+                Dim tYosouCommand As OleDb.OleDbCommand
+                Dim tYosouReader As OleDb.OleDbDataReader
+                Dim tYFind As String
+                Dim usi, mcnt, mmcnt, usiKuyakuWd, mTabIndex, mTabIndex2 As Integer
+                Dim mOddsSng As Single
+                Dim mOddsFmt As String
+                Dim mLabel, mLabel2 As Label
+                Dim pitch, pitch2 As Integer
+                Dim myTicketWd As String
+
+                ' A column holds the pair and its odds range, so it is wider than the exacta's.
+                pitch = 100 : pitch2 = 13
+
+                'コマンドオブジェクトを生成
+                tYFind = "SELECT * from OddsWd"
+                tYosouCommand = tYosouConnection.CreateCommand()
+                tYosouCommand.CommandText = tYFind
+
+                'データベースを開く
+                tYosouConnection.Open()
+
+                'レコードセットを作成
+                tYosouReader = tYosouCommand.ExecuteReader
+
+                'カウンターの設定
+                usiKuyakuWd = 0 : mcnt = (-1 * pitch2) : mmcnt = 0
+                Do While tYosouReader.Read()
+                    myTicketWd = CStr(tYosouReader("TicketWd"))
+                    'オッズの計算　10で割る（下限-上限）
+                    mOddsFmt = Format(tYosouReader("OddsWdMin") / 10, "##0.0") & "-" & Format(tYosouReader("OddsWdMax") / 10, "##0.0")
+                    ' The colour follows the lower end of the range.
+                    mOddsSng = CSng(tYosouReader("OddsWdMin") / 10)
+                    'ヘッダで使う馬番号
+                    usi = CInt(Mid(myTicketWd, 1, 2))
+
+                    mcnt = mcnt + pitch2
+
+                    ' Rows run down and wrap into the next column; a gap opens whenever the
+                    ' first horse number changes.
+                    If mcnt <= (MyFormSizeY - 88 - pitch2) Then
+                        If usi <> usiKuyakuWd Then
+                            mcnt = mcnt + pitch2
+                        End If
+                    Else
+                        mcnt = pitch2 : mmcnt = mmcnt + pitch
+                    End If
+
+                    mLabel = New Label
+                    mLabel2 = New Label
+
+                    With mLabel
+                        .Font = New System.Drawing.Font("MS UI Gothic", 8, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+                        .BackColor = System.Drawing.Color.WhiteSmoke
+                        .ForeColor = System.Drawing.Color.Black
+                        .TextAlign = ContentAlignment.TopLeft
+                        .TabIndex = mTabIndex : mTabIndex = mTabIndex + 1
+                    End With
+
+                    With mLabel2
+                        .Font = New System.Drawing.Font("MS UI Gothic", 8, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+                        .BackColor = System.Drawing.Color.WhiteSmoke
+                        .ForeColor = System.Drawing.Color.Black
+                        .TextAlign = ContentAlignment.TopLeft
+                        .TabIndex = mTabIndex2 : mTabIndex2 = mTabIndex2 + 1
+                    End With
+                    With mLabel
+                        .Size = New Size(36, 12)
+                        .BorderStyle = BorderStyle.FixedSingle
+                        .Name = "MyLabelWd1" & mcnt.ToString & mmcnt.ToString
+                        .Location = New Point(10 + mmcnt, mcnt - 9)
+                        ' "0102" becomes "01-02".
+                        .Text = Mid(myTicketWd, 1, 2) & "-" & Mid(myTicketWd, 3, 2)
+                        .TextAlign = ContentAlignment.MiddleCenter
+                    End With
+                    Panel1.Controls.Add(mLabel)
+
+                    With mLabel2
+                        .Size = New Size(58, 12)
+                        .BorderStyle = BorderStyle.FixedSingle
+                        .Name = "MyLabelWd2" & mcnt.ToString & mmcnt.ToString
+                        .Location = New Point(43 + mmcnt, mcnt - 9)
+                        .Text = mOddsFmt
+                        .TextAlign = ContentAlignment.MiddleRight
+
+                        ' These bands must match the legend built in the Load handler.
+                        If mOddsSng >= 500.0 Then
+                            .BackColor = System.Drawing.Color.Red
+                        ElseIf mOddsSng >= 100.0 And mOddsSng < 500.0 Then
+                            .BackColor = System.Drawing.Color.Orange
+                        ElseIf mOddsSng >= 50.0 And mOddsSng < 100.0 Then
+                            .BackColor = System.Drawing.Color.Yellow
+                        ElseIf mOddsSng >= 20.0 And mOddsSng < 50.0 Then
+                            .BackColor = System.Drawing.Color.LightYellow
+                        ElseIf mOddsSng >= 10.0 And mOddsSng < 20.0 Then
+                            .BackColor = System.Drawing.Color.YellowGreen
+                        ElseIf mOddsSng < 10.0 Then
+                            .BackColor = System.Drawing.Color.Green
+                            .ForeColor = System.Drawing.Color.White
+                        End If
+
+                    End With
+                    Panel1.Controls.Add(mLabel2)
+
+                    usiKuyakuWd = usi
+
+                Loop
+
+                'データベースを閉じる
+                tYosouReader.Close()
+                tYosouConnection.Close()
+
+                Label1.AutoSize = True
+                Label1.Size = New Size(MyFormSizeX - 50, 10)
+                Label1.Location = New Point(10, 10)
+                Label1.Font = New System.Drawing.Font("MS UI Gothic", 12, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+                Label1.Text = "ワイドオッズ   " & NowYear & "-" & NowMonth & "-" & NowDay & " " & NowTrnaJ & " " & Mid(NowRace, 11, 2) & "R " & NowHonDai
+
+                Button1.Enabled = True
+            Catch ex As Exception
+                Button1.Enabled = True
+                MsgBox(Err.Description)
+                MsgBox("MyValueDrawM Error!")
+            End Try
+        Catch ex As Exception
+            MessageBox.Show(ex.Message, "Odds Drawing Form Error!")
+        End Try
+    End Sub
+
+    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
+        Try
+            Cursor.Current = System.Windows.Forms.Cursors.WaitCursor
+
+            Cursor.Current = System.Windows.Forms.Cursors.Default
+            Me.Close()
+
+        Catch ex As Exception
+            MsgBox(Err.Description)
+        End Try
+    End Sub
+
+    Private Sub Label17_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Label17.Click
+        Dim IE
+        Try
+            ' CreateObject with a ProgID returns a late-bound COM object, so IE is left untyped.
+            IE = CreateObject("InternetExplorer.application") '' IEを呼び出す
+            IE.Visible = True                                 '' IEを表示する
+
+            IE.Navigate("http://www.help-manual.example/manual/HTWindows/W23.html")
+        Catch ex As Exception
+            MsgBox(Err.Description)
+        End Try
+
+
+    End Sub
+
+End Class
