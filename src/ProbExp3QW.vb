@@ -149,7 +149,7 @@ Partial Public Class ProbExp3QW
                                         STR2 = X.ToString.PadLeft(2, " ") & "-" & Y.ToString.PadLeft(2, " ") & "-" & Z.ToString.PadLeft(2, " ")
                                         MyHitProb3 = HitProbM(Prob1st(MyHNO1), Prob1st(MyHNO2), Prob1st(MyHNO3))
                                         ' The hit rate is a percentage, so it is divided by 100
-                                        ' first. Example: 0.185% at odds 123.4 gives 0.23 returned
+                                        ' first. Example: 0.179% at odds 123.4 gives 0.22 returned
                                         ' per unit staked.
                                         ExpValueWin1 = (MyHitProb3 / 100) * MyOdds3Q(X, Y, Z) '期待値
                                         MyOdds3 = MyOdds3Q(X, Y, Z)
@@ -227,11 +227,11 @@ Partial Public Class ProbExp3QW
             P2 = Prob2 / 100
             P3 = Prob3 / 100
 
-            ' P2 is rescaled to the field left after P1 wins. P3 is then scaled using the already
-            ' rescaled P2. Example: 20, 10 and 5 percent give P2 = .1/.8 = .125 and P3 = .05/.675
-            ' = .0741, so the result is 100*.2*.125*.0741 = 0.185 percent.
-            P2 = P2 * (1 / (1 - P1))
+            ' P3 is rescaled to the field left after P1 and P2, and P2 to the field left after P1.
+            ' Example: 20, 10 and 5 percent give P3 = .05/.7 = .0714 and P2 = .1/.8 = .125, so the
+            ' result is 100*.2*.125*.0714 = 0.179 percent.
             P3 = P3 * (1 / (1 - P1 - P2))
+            P2 = P2 * (1 / (1 - P1))
 
             HitProbM = 100 * (P1 * P2 * P3)
 
