@@ -4,8 +4,8 @@ Partial Public Class InspectionGraphChoice
     Inherits System.Windows.Forms.Form
 
     '◆グラフパネルの大きさの定義
-    Dim MyWidth As Integer
-    Dim MyHeight As Integer
+    Dim MyWidth As Integer = 776
+    Dim MyHeight As Integer = 415
 
     '◆グラフの内容定義
     Dim ItemCount As Integer    'X軸のアイテム数
@@ -27,6 +27,11 @@ Partial Public Class InspectionGraphChoice
     Dim xLetterUnit As Integer  'x軸の文字単位
     Dim yLetterUnit As Integer  'y軸の文字単位
     Dim XStr() As String        'X軸アイテムの文字列配列
+    Dim XValue() As String      'X軸アイテムとして照合する値の配列
+    Dim ItemNo As Integer       'X軸アイテムの番号
+    Dim MainDNumG() As Long, MainDNumD() As Long            '芝・ダ別の該当数
+    Dim MainHitG() As Long, MainHitD() As Long              '芝・ダ別の的中数
+    Dim MainIncomeG() As Double, MainIncomeD() As Double    '芝・ダ別の回収
     '
     'GraphOrItemの値によって、パネルに表示されるものが異なる
     '1→通常状態でグラフを表示

@@ -43,8 +43,8 @@ Partial Public Class InspectionGraphChoice
     Friend WithEvents Label36 As System.Windows.Forms.Label
     Friend WithEvents ComboBox16 As System.Windows.Forms.ComboBox
 
-    Dim MyFormSizeX As Integer
-    Dim MyFormSizeY As Integer
+    Dim MyFormSizeX As Integer = 792
+    Dim MyFormSizeY As Integer = 566
     Dim GraphOrItem As Integer
     Dim MyInspectionKind As Integer
 
@@ -85,14 +85,14 @@ Partial Public Class InspectionGraphChoice
 
 
             ' When StatisticDateMin is 0, the archive is fetched without asking, because kinds 1
-            ' and 3 need statistics. The order is fetch, update the date, unpack into MyPath, then
-            ' delete the archive.
+            ' and 3 need statistics. The order is fetch, unpack into MyPath, update the date from
+            ' the unpacked data, then delete the archive.
             If (Cflg = True Or StatisticDateMin = 0) And (MyInspectionKind = 1 Or MyInspectionKind = 3) Then
                 DownLoadM.DownLoadHTStatisticM()
-                StaisticDate.statisticDateM()
                 lzhFullPath = MyPath & "\HTStatistic.lzh"
                 strBasePath = MyPath & "\"
                 UnLha32Class.LzhThawM(lzhFullPath, strBasePath)
+                StaisticDate.statisticDateM()
                 ' If the archive is missing, Kill throws, and the Catch below skips all the layout
                 ' and combo setup that follows.
                 Kill(lzhFullPath)

@@ -17,6 +17,17 @@ Partial Class MainForm
     Friend WithEvents ExitMenu As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents HelpMenu As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents VersionMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents InspectionMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PastInspectionMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents StatisticGraphMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PastGraphMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents DownLoadMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents WeekDataMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Day1Menu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Day2Menu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Day3Menu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Day4Menu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SourcePMenu As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents Label1 As System.Windows.Forms.Label
 
     'Windows フォーム デザイナで必要です。
@@ -30,13 +41,24 @@ Partial Class MainForm
         Me.ExitMenu = New System.Windows.Forms.ToolStripMenuItem
         Me.HelpMenu = New System.Windows.Forms.ToolStripMenuItem
         Me.VersionMenu = New System.Windows.Forms.ToolStripMenuItem
+        Me.InspectionMenu = New System.Windows.Forms.ToolStripMenuItem
+        Me.PastInspectionMenu = New System.Windows.Forms.ToolStripMenuItem
+        Me.StatisticGraphMenu = New System.Windows.Forms.ToolStripMenuItem
+        Me.PastGraphMenu = New System.Windows.Forms.ToolStripMenuItem
+        Me.DownLoadMenu = New System.Windows.Forms.ToolStripMenuItem
+        Me.WeekDataMenu = New System.Windows.Forms.ToolStripMenuItem
+        Me.Day1Menu = New System.Windows.Forms.ToolStripMenuItem
+        Me.Day2Menu = New System.Windows.Forms.ToolStripMenuItem
+        Me.Day3Menu = New System.Windows.Forms.ToolStripMenuItem
+        Me.Day4Menu = New System.Windows.Forms.ToolStripMenuItem
+        Me.SourcePMenu = New System.Windows.Forms.ToolStripMenuItem
         Me.Label1 = New System.Windows.Forms.Label
         Me.MenuStrip1.SuspendLayout()
         Me.SuspendLayout()
         '
         'MenuStrip1
         '
-        Me.MenuStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.FileMenu, Me.HelpMenu})
+        Me.MenuStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.FileMenu, Me.InspectionMenu, Me.DownLoadMenu, Me.HelpMenu})
         Me.MenuStrip1.Location = New System.Drawing.Point(0, 0)
         Me.MenuStrip1.Name = "MenuStrip1"
         Me.MenuStrip1.Size = New System.Drawing.Size(800, 24)
@@ -52,6 +74,63 @@ Partial Class MainForm
         '
         Me.ExitMenu.Name = "ExitMenu"
         Me.ExitMenu.Text = "終了(&X)"
+        '
+        'InspectionMenu
+        '
+        Me.InspectionMenu.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.PastInspectionMenu, Me.StatisticGraphMenu, Me.PastGraphMenu})
+        Me.InspectionMenu.Name = "InspectionMenu"
+        Me.InspectionMenu.Text = "検証(&I)"
+        '
+        'PastInspectionMenu
+        '
+        Me.PastInspectionMenu.Name = "PastInspectionMenu"
+        Me.PastInspectionMenu.Text = "過去の予想結果検証"
+        '
+        'StatisticGraphMenu
+        '
+        Me.StatisticGraphMenu.Name = "StatisticGraphMenu"
+        Me.StatisticGraphMenu.Text = "マルチ検証(グラフ)"
+        '
+        'PastGraphMenu
+        '
+        Me.PastGraphMenu.Name = "PastGraphMenu"
+        Me.PastGraphMenu.Text = "過去の予想結果検証(グラフ)"
+        '
+        'DownLoadMenu
+        '
+        Me.DownLoadMenu.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.WeekDataMenu, Me.Day1Menu, Me.Day2Menu, Me.Day3Menu, Me.Day4Menu, Me.SourcePMenu})
+        Me.DownLoadMenu.Name = "DownLoadMenu"
+        Me.DownLoadMenu.Text = "ダウンロード(&D)"
+        '
+        'WeekDataMenu
+        '
+        Me.WeekDataMenu.Name = "WeekDataMenu"
+        Me.WeekDataMenu.Text = "今週のデータ"
+        '
+        'Day1Menu
+        '
+        Me.Day1Menu.Name = "Day1Menu"
+        Me.Day1Menu.Text = "今週のデータ（1日目）"
+        '
+        'Day2Menu
+        '
+        Me.Day2Menu.Name = "Day2Menu"
+        Me.Day2Menu.Text = "今週のデータ（2日目）"
+        '
+        'Day3Menu
+        '
+        Me.Day3Menu.Name = "Day3Menu"
+        Me.Day3Menu.Text = "今週のデータ（3日目）"
+        '
+        'Day4Menu
+        '
+        Me.Day4Menu.Name = "Day4Menu"
+        Me.Day4Menu.Text = "今週のデータ（4日目）"
+        '
+        'SourcePMenu
+        '
+        Me.SourcePMenu.Name = "SourcePMenu"
+        Me.SourcePMenu.Text = "HTSourceP のデータ"
         '
         'HelpMenu
         '

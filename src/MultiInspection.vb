@@ -85,19 +85,19 @@ Public Class MultiInspection
             Else
                 DownLoadFlg = False
             End If
-            ' The label is rebuilt after StaisticDate.statisticDateM, so it reads StatisticDateMin
-            ' as that call leaves it. The archive is deleted only after it has been unpacked into
-            ' MyPath.
+            ' The archive is unpacked into MyPath before StaisticDate.statisticDateM reads the
+            ' date range from it, and the label is rebuilt after that call, so it reads
+            ' StatisticDateMin as that call leaves it. The archive is deleted last.
             If (DownLoadFlg = True Or StatisticDateMin = 0) And (MyInspectionKind = 1 Or MyInspectionKind = 3) Then
                 DownLoadM.DownLoadHTStatisticM()
+                Dim Lhazip As String = MyPath & "\HTStatistic.lzh"
+                Dim Lhaunzip As String = MyPath & "\"
+                UnLha32Class.LzhThawM(Lhazip, Lhaunzip)
                 StaisticDate.statisticDateM()
                 ' Characters 1-4 of StatisticDateMin are shown as the year and characters 5-6 as
                 ' the month, so 20040105 reads 2004年01月.
                 Label2.Text = "※このデータは、" & Mid(StatisticDateMin.ToString, 1, 4) & "年" & Mid(StatisticDateMin.ToString, 5, 2) _
                 & "月以降の中央競馬主催レースについて、現在と同様の方法で予想を行った場合の検証結果です。"
-                Dim Lhazip As String = MyPath & "\HTStatistic.lzh"
-                Dim Lhaunzip As String = MyPath & "\"
-                UnLha32Class.LzhThawM(Lhazip, Lhaunzip)
                 Kill(Lhazip)
             End If
             MyExplainText.Text = "Ready!"

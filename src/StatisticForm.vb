@@ -98,17 +98,18 @@ Public Class StatisticForm
             End If
 
             If StatDownLoad Or StatisticDateMin = 0 Then
-                ' Order matters: download the archive, refresh StatisticDateMin, rebuild the date
-                ' note from it, unpack into MyPath, then delete the archive.
+                ' Order matters: download the archive, unpack it into MyPath, refresh
+                ' StatisticDateMin from the unpacked data, rebuild the date note from it, then
+                ' delete the archive.
                 DownLoadM.DownLoadHTStatisticM()
-                StaisticDate.statisticDateM()
-                ' StatisticDateMin is read as digits: the first four as the year, the next two as
-                ' the month.
-                Label2.Text = "※このデータは、" & Mid(StatisticDateMin.ToString, 1, 4) & "年" & Mid(StatisticDateMin.ToString, 5, 2) & "月以降の中央競馬主催レースについて、現在と同様の方法で予想を行った場合の検証結果です。"
                 Dim ZipFilepath, ZipFilename As String
                 ZipFilepath = MyPath & "\HTStatistic.lzh"
                 ZipFilename = MyPath & "\"
                 Call UnLha32Class.LzhThawM(ZipFilepath, ZipFilename)
+                StaisticDate.statisticDateM()
+                ' StatisticDateMin is read as digits: the first four as the year, the next two as
+                ' the month.
+                Label2.Text = "※このデータは、" & Mid(StatisticDateMin.ToString, 1, 4) & "年" & Mid(StatisticDateMin.ToString, 5, 2) & "月以降の中央競馬主催レースについて、現在と同様の方法で予想を行った場合の検証結果です。"
                 ' Kill raises an error if the file is absent, and that error is reported by the
                 ' Catch below.
                 Kill(ZipFilepath)
