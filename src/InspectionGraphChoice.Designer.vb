@@ -1131,7 +1131,6 @@ Partial Class InspectionGraphChoice
         '
         'InspectionGraphChoice
         '
-        Me.AutoScaleBaseSize = New System.Drawing.Size(5, 12)
         Me.ClientSize = New System.Drawing.Size(786, 536)
         Me.Controls.Add(Me.Button3)
         Me.Controls.Add(Me.Button2)
