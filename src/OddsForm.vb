@@ -27,7 +27,7 @@ Public Class OddsForm
             ' it to (10, 10) once the odds are drawn.
             Label1.Location = New Point(780, MyFormSizeY - 30)
             ' i is the legend x position, j is the gap from a swatch to its text, and k is the
-            ' text width step. Longer range texts get 28 extra pixels instead of 18.
+            ' text width step, with extra pixels after each range text by its length.
             i = 7 : j = 12 : k = 60
             '-------------------
             Label2.Text = ""
@@ -46,7 +46,7 @@ Public Class OddsForm
             Label3.Font = New System.Drawing.Font("MS UI Gothic", 10, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
             Label3.Text = "0.0-9.9倍,"
 
-            i = i + k + 18
+            i = i + k + 10
             Label4.Text = ""
             Label4.BorderStyle = BorderStyle.FixedSingle
             Label4.BackColor = System.Drawing.Color.YellowGreen
@@ -62,7 +62,7 @@ Public Class OddsForm
             Label5.Font = New System.Drawing.Font("MS UI Gothic", 10, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
             Label5.Text = "10.0-19.9倍,"
 
-            i = i + k + 18
+            i = i + k + 24
             Label6.AutoSize = False
             Label6.BackColor = System.Drawing.Color.LightYellow
             Label6.BorderStyle = BorderStyle.FixedSingle
@@ -78,7 +78,7 @@ Public Class OddsForm
             Label7.Font = New System.Drawing.Font("MS UI Gothic", 10, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
             Label7.Text = "20.0-49.9倍,"
 
-            i = i + k + 18
+            i = i + k + 24
             Label8.AutoSize = False
             Label8.BackColor = System.Drawing.Color.Yellow
             Label8.BorderStyle = BorderStyle.FixedSingle
@@ -94,7 +94,7 @@ Public Class OddsForm
             Label9.Font = New System.Drawing.Font("MS UI Gothic", 10, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
             Label9.Text = "50.0-99.9倍,"
 
-            i = i + k + 28
+            i = i + k + 24
             Label10.AutoSize = False
             Label10.BackColor = System.Drawing.Color.Orange
             Label10.BorderStyle = BorderStyle.FixedSingle
@@ -110,7 +110,7 @@ Public Class OddsForm
             Label11.Font = New System.Drawing.Font("MS UI Gothic", 10, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
             Label11.Text = "100.0-499.9倍,"
 
-            i = i + k + 28
+            i = i + k + 38
             Label12.AutoSize = False
             Label12.BackColor = System.Drawing.Color.Red
             Label12.BorderStyle = BorderStyle.FixedSingle
@@ -156,16 +156,16 @@ Public Class OddsForm
                 Dim pitch, pitch2 As Integer
                 Dim myTicket As String
 
-                pitch = 64 : pitch2 = 16
+                pitch = 66 : pitch2 = 20
 
                 '見出し
-                AddOddsLabelM("単勝", 10, 4, 78, 0, False)
-                AddOddsLabelM("複勝", 110, 4, 95, 0, False)
+                AddOddsLabelM("単勝", 10, 4, 80, 0, False)
+                AddOddsLabelM("複勝", 110, 4, 106, 0, False)
 
                 '単勝（馬番順）
                 For Hno = 1 To NowHnum
-                    AddOddsLabelM(CStr(Hno), 10, 8 + pitch2 * Hno, 36, 0, False)
-                    AddOddsLabelM(Format(WinOddsM2(NowRace, Hno), "###0.0"), 47, 8 + pitch2 * Hno, 42, WinOddsM2(NowRace, Hno), True)
+                    AddOddsLabelM(CStr(Hno), 10, 4 + pitch2 * Hno, 38, 0, False)
+                    AddOddsLabelM(Format(WinOddsM2(NowRace, Hno), "###0.0"), 50, 4 + pitch2 * Hno, 40, WinOddsM2(NowRace, Hno), True)
                 Next
 
                 '複勝（下限-上限、色は下限）
@@ -175,8 +175,8 @@ Public Class OddsForm
                 tYosouReader = tYosouCommand.ExecuteReader
                 Do While tYosouReader.Read()
                     Hno = CInt(tYosouReader("TicketPl"))
-                    AddOddsLabelM(CStr(Hno), 110, 8 + pitch2 * Hno, 36, 0, False)
-                    AddOddsLabelM(Format(tYosouReader("OddsPlMin") / 10, "##0.0") & "-" & Format(tYosouReader("OddsPlMax") / 10, "##0.0"), 147, 8 + pitch2 * Hno, 58, tYosouReader("OddsPlMin") / 10, True)
+                    AddOddsLabelM(CStr(Hno), 110, 4 + pitch2 * Hno, 38, 0, False)
+                    AddOddsLabelM(Format(tYosouReader("OddsPlMin") / 10, "##0.0") & "-" & Format(tYosouReader("OddsPlMax") / 10, "##0.0"), 150, 4 + pitch2 * Hno, 66, tYosouReader("OddsPlMin") / 10, True)
                 Loop
                 tYosouReader.Close()
                 tYosouConnection.Close()
@@ -185,7 +185,7 @@ Public Class OddsForm
                 ' the two brackets in characters 1 and 2; the row is the second bracket's place from
                 ' the first, so "11" and "12" stand at the top of column 1.
                 If NowHnum > 8 Then
-                    AddOddsLabelM("枠連", 250, 4, 62, 0, False)
+                    AddOddsLabelM("枠連", 236, 4, 64, 0, False)
                     tYosouCommand = tYosouConnection.CreateCommand()
                     tYosouCommand.CommandText = "SELECT * from OddsBq"
                     tYosouConnection.Open()
@@ -194,8 +194,8 @@ Public Class OddsForm
                         myTicket = CStr(tYosouReader("TicketBq"))
                         Bno1 = CInt(Mid(myTicket, 1, 1))
                         Bno2 = CInt(Mid(myTicket, 2, 1))
-                        AddOddsLabelM(Bno1 & "-" & Bno2, 250 + pitch * (Bno1 - 1), 8 + pitch2 * (Bno2 - Bno1 + 1), 26, 0, False)
-                        AddOddsLabelM(Format(tYosouReader("OddsBq") / 10, "###0.0"), 277 + pitch * (Bno1 - 1), 8 + pitch2 * (Bno2 - Bno1 + 1), 34, tYosouReader("OddsBq") / 10, True)
+                        AddOddsLabelM(Bno1 & "-" & Bno2, 236 + pitch * (Bno1 - 1), 4 + pitch2 * (Bno2 - Bno1 + 1), 24, 0, False)
+                        AddOddsLabelM(Format(tYosouReader("OddsBq") / 10, "###0.0"), 260 + pitch * (Bno1 - 1), 4 + pitch2 * (Bno2 - Bno1 + 1), 40, tYosouReader("OddsBq") / 10, True)
                     Loop
                     tYosouReader.Close()
                     tYosouConnection.Close()
@@ -226,10 +226,10 @@ Public Class OddsForm
         Dim mLabel As New Label
 
         With mLabel
-            .Font = New System.Drawing.Font("MS UI Gothic", 8, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+            .Font = New System.Drawing.Font("MS UI Gothic", 9, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
             .BackColor = System.Drawing.Color.WhiteSmoke
             .ForeColor = System.Drawing.Color.Black
-            .Size = New Size(MyWidth, 12)
+            .Size = New Size(MyWidth, 16)
             .BorderStyle = BorderStyle.FixedSingle
             .Location = New Point(MyX, MyY)
             .Text = MyText

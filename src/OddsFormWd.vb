@@ -27,7 +27,7 @@ Public Class OddsFormWd
             ' it to (10, 10) once the odds are drawn.
             Label1.Location = New Point(780, MyFormSizeY - 30)
             ' i is the legend x position, j is the gap from a swatch to its text, and k is the
-            ' text width step. Longer range texts get 28 extra pixels instead of 18.
+            ' text width step, with extra pixels after each range text by its length.
             i = 7 : j = 12 : k = 60
             '-------------------
             Label2.Text = ""
@@ -46,7 +46,7 @@ Public Class OddsFormWd
             Label3.Font = New System.Drawing.Font("MS UI Gothic", 10, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
             Label3.Text = "0.0-9.9倍,"
 
-            i = i + k + 18
+            i = i + k + 10
             Label4.Text = ""
             Label4.BorderStyle = BorderStyle.FixedSingle
             Label4.BackColor = System.Drawing.Color.YellowGreen
@@ -62,7 +62,7 @@ Public Class OddsFormWd
             Label5.Font = New System.Drawing.Font("MS UI Gothic", 10, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
             Label5.Text = "10.0-19.9倍,"
 
-            i = i + k + 18
+            i = i + k + 24
             Label6.AutoSize = False
             Label6.BackColor = System.Drawing.Color.LightYellow
             Label6.BorderStyle = BorderStyle.FixedSingle
@@ -78,7 +78,7 @@ Public Class OddsFormWd
             Label7.Font = New System.Drawing.Font("MS UI Gothic", 10, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
             Label7.Text = "20.0-49.9倍,"
 
-            i = i + k + 18
+            i = i + k + 24
             Label8.AutoSize = False
             Label8.BackColor = System.Drawing.Color.Yellow
             Label8.BorderStyle = BorderStyle.FixedSingle
@@ -94,7 +94,7 @@ Public Class OddsFormWd
             Label9.Font = New System.Drawing.Font("MS UI Gothic", 10, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
             Label9.Text = "50.0-99.9倍,"
 
-            i = i + k + 28
+            i = i + k + 24
             Label10.AutoSize = False
             Label10.BackColor = System.Drawing.Color.Orange
             Label10.BorderStyle = BorderStyle.FixedSingle
@@ -110,7 +110,7 @@ Public Class OddsFormWd
             Label11.Font = New System.Drawing.Font("MS UI Gothic", 10, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
             Label11.Text = "100.0-499.9倍,"
 
-            i = i + k + 28
+            i = i + k + 38
             Label12.AutoSize = False
             Label12.BackColor = System.Drawing.Color.Red
             Label12.BorderStyle = BorderStyle.FixedSingle
@@ -156,8 +156,9 @@ Public Class OddsFormWd
                 Dim pitch, pitch2 As Integer
                 Dim myTicketWd As String
 
-                ' A column holds the pair and its odds range, so it is wider than the exacta's.
-                pitch = 100 : pitch2 = 13
+                ' A column holds the pair and its odds range, so it is wider than the exacta's, and
+                ' rows are 15 apart so that the 14-high labels show their text.
+                pitch = 116 : pitch2 = 15
 
                 'コマンドオブジェクトを生成
                 tYFind = "SELECT * from OddsWd"
@@ -212,10 +213,10 @@ Public Class OddsFormWd
                         .TabIndex = mTabIndex2 : mTabIndex2 = mTabIndex2 + 1
                     End With
                     With mLabel
-                        .Size = New Size(36, 12)
+                        .Size = New Size(34, 14)
                         .BorderStyle = BorderStyle.FixedSingle
                         .Name = "MyLabelWd1" & mcnt.ToString & mmcnt.ToString
-                        .Location = New Point(10 + mmcnt, mcnt - 9)
+                        .Location = New Point(10 + mmcnt, mcnt - 10)
                         ' "0102" becomes "01-02".
                         .Text = Mid(myTicketWd, 1, 2) & "-" & Mid(myTicketWd, 3, 2)
                         .TextAlign = ContentAlignment.MiddleCenter
@@ -223,12 +224,12 @@ Public Class OddsFormWd
                     Panel1.Controls.Add(mLabel)
 
                     With mLabel2
-                        .Size = New Size(58, 12)
+                        .Size = New Size(74, 14)
                         .BorderStyle = BorderStyle.FixedSingle
                         .Name = "MyLabelWd2" & mcnt.ToString & mmcnt.ToString
-                        .Location = New Point(43 + mmcnt, mcnt - 9)
+                        .Location = New Point(45 + mmcnt, mcnt - 10)
                         .Text = mOddsFmt
-                        .TextAlign = ContentAlignment.MiddleRight
+                        .TextAlign = ContentAlignment.MiddleCenter
 
                         ' These bands must match the legend built in the Load handler.
                         If mOddsSng >= 500.0 Then

@@ -55,7 +55,8 @@ Public Class ProbExpQw
             Label3.Text = OddsGetTime
 
             Label4.AutoSize = True
-            Label4.Location = New System.Drawing.Point((MyFormSizeX / 2) - 70, MyFormSizeY - 80)
+            ' Between the buttons, as on the trio screen, so that the explanation does not cover it.
+            Label4.Location = New System.Drawing.Point(CInt(MyFormSizeX / 2 - 85), MyFormSizeY - 24)
             Label4.Size = New System.Drawing.Size(100, 11)
             Label4.Text = "オッズ読込み中！"
 
