@@ -908,7 +908,7 @@ CREATE TABLE ResultPastData (
     [着順比2] REAL,
     [事故] INTEGER,
     [着差] TEXT,
-    [タイム] NUMERIC,
+    [タイム] INTEGER,
     [斤量] REAL,
     [馬体重] INTEGER,
     [３Ｆタイム] INTEGER,
@@ -1080,8 +1080,8 @@ CREATE TABLE MailReqTab (
     TcPelveBexFlg INTEGER
 );
 
--- CoEfTable: supplied data: no code inserts into it, it ships empty, read and updated in place (ADODB), must ship with data
---   settings/coefficients, only read (AblCal01.vb:80/149, CoefficientF.vb:534) and ADODB-updated in place (CoefficientF.vb:204-261), code expects a row with ID=1
+-- CoEfTable: the 22 weights. No code inserts into it: it is read (AblCal01.vb:80/149, CoefficientF.vb:534)
+--   and updated in place through ADODB (CoefficientF.vb:204-261), always the row ID = 1, which ships below
 CREATE TABLE CoEfTable (
     ID INTEGER,
     CoEf01 INTEGER,
@@ -1117,7 +1117,8 @@ CREATE TABLE CodeTrna (
 );
 
 -- RaceRa: supplied data: no code writes it, it ships empty
---   this-week race list (RaceMenuForm.2.vb:163, MailTransForm.vb:65, MailTransForm.5.vb:155, MailTransForm.7.vb:61, RaceMenuForm.3.vb:98, RaceMenuForm.4.vb:264), SelectFlg compared with -1
+--   this-week race list (RaceMenuForm.2.vb:163, MailTransForm.vb:65, MailTransForm.5.vb:155, MailTransForm.7.vb:61, RaceMenuForm.3.vb:98, RaceMenuForm.4.vb:264)
+--   SelectFlg is Yes/No: -1 for a chosen race (compared with -1), 0 otherwise. HTIME is HHMM text, sliced with Mid
 CREATE TABLE RaceRa (
     RACE TEXT,
     HTIME TEXT,
@@ -1141,7 +1142,7 @@ CREATE TABLE RaceRa (
 );
 
 -- JVDRaceRa: supplied data: no code writes it, it ships empty
---   race header (ConditionF.vb:1223, RaceMenuForm.3.vb:445, MailTransForm.5.vb:426)
+--   race header (ConditionF.vb:1223, RaceMenuForm.3.vb:445, MailTransForm.5.vb:426), HTIME HHMM and TSUKIHI MMDD as text
 CREATE TABLE JVDRaceRa (
     RACE TEXT,
     HTIME TEXT,
@@ -1162,6 +1163,7 @@ CREATE TABLE JVDRaceRa2 (
 
 -- JVDRaceSe: supplied data: no code writes it, it ships empty
 --   runners (RaceMenuForm.3.vb:98, MailTransForm.5.vb:88, MailTransForm.7.vb:126, AblCal03.vb:48, OddsCalM.vb:953)
+--   JWT is the carried weight in tenths of a kg (MailTransForm.7.vb:126 reads [JWT]/10)
 CREATE TABLE JVDRaceSe (
     RACE TEXT,
     BLN INTEGER,
@@ -1191,6 +1193,7 @@ CREATE TABLE JVDChok (
 
 -- ExpPastData: supplied data: no code writes it, it ships empty
 --   past performances of this week runners (MailTransForm.8.vb:321, ResultMenu.vb:294)
+--   血統番号 is the BLN of the runner, タイム is in tenths of a second (PastRaceForm.vb:302), 月日 is MMDD text
 CREATE TABLE ExpPastData (
     RACE TEXT,
     [血統番号] INTEGER,
@@ -1220,7 +1223,7 @@ CREATE TABLE ExpPastData (
     [着順比2] REAL,
     [事故] INTEGER,
     [着差] TEXT,
-    [タイム] NUMERIC,
+    [タイム] INTEGER,
     [斤量] REAL,
     [馬体重] INTEGER,
     [３Ｆタイム] INTEGER,
@@ -1237,7 +1240,8 @@ CREATE TABLE ExpPastData (
 );
 
 -- ExpBaseAbl01: supplied data: no code writes it, it ships empty
---   per-runner base ability statistics (AblCal03.vb:48, :538), AvgAbl/AvgAbl2/MinAbl/MaxAbl are in this table or in ExpAblCalLST (see report)
+--   per-runner base ability statistics (AblCal03.vb:48, :538). AvgAbl/AvgAbl2/MinAbl/MaxAbl are named
+--   unqualified in AblCal03.vb:55-65, so they are in exactly one of the joined tables: this one
 CREATE TABLE ExpBaseAbl01 (
     RACE TEXT,
     BLN INTEGER,

@@ -360,7 +360,7 @@ CREATE TABLE FunctionKyoriKubun (
 -- FunctionDataNumWin: supplied data: no code writes it, it ships empty
 --   coefficient table for ExpIndexMojule (y = A1 + B1*x + C1*x^2 style coefficients, read into Single)
 CREATE TABLE FunctionDataNumWin (
-    DataNumGroup TEXT,
+    DataNumGroup INTEGER,
     DGJ TEXT,
     A1 REAL,
     B1 REAL,
@@ -370,7 +370,7 @@ CREATE TABLE FunctionDataNumWin (
 -- FunctionDataNum: supplied data: no code writes it, it ships empty
 --   coefficient table for ExpIndexMojule (y = A1 + B1*x + C1*x^2 style coefficients, read into Single)
 CREATE TABLE FunctionDataNum (
-    DataNumGroup TEXT,
+    DataNumGroup INTEGER,
     DGJ TEXT,
     A1 REAL,
     B1 REAL,
