@@ -841,7 +841,7 @@ CREATE TABLE ResultMain (
 --   DROP + SELECT ... INTO ExpIndexMain (MailTransForm.8.vb:268/277, ResultMenu.vb:222/234/246)
 CREATE TABLE ExpIndexMain (
     RACE TEXT,
-    Year INTEGER,
+    YEAR INTEGER,
     Month INTEGER,
     Day INTEGER,
     TRNAJ TEXT,
