@@ -1,0 +1,199 @@
+Imports System.Drawing
+Imports System.Text
+Imports Mono.Data.Sqlite
+
+''' <summary>
+''' The screens of one race's result: the graphs of predicted time and last 3F, the ticket picks,
+''' the progeny records of a sire line and the stored result of a past race.
+''' </summary>
+Public Class ResultScreenTests
+
+    ''' <summary>A fresh HtMdb folder with the program's schemas, made the program's data folder.</summary>
+    Private Shared Sub NewHtMdb()
+        MyPath = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName(), "HtMdb")
+        Directory.CreateDirectory(MyPath)
+        For Each f As String In Directory.GetFiles(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "HtMdb"), "*.sql")
+            File.Copy(f, Path.Combine(MyPath, Path.GetFileName(f)))
+        Next
+        MyExplainText = New Label
+    End Sub
+
+    ''' <summary>Runs SQL on a database of the data folder, made from its schema when new.</summary>
+    Private Shared Sub Sql(ByVal db As String, ByVal ParamArray texts() As String)
+        Dim file As String = Path.Combine(MyPath, db & ".MDB")
+        Dim isNew As Boolean = Not IO.File.Exists(file)
+        Using cn As New SqliteConnection("Data Source=" & file)
+            cn.Open()
+            Using cm As SqliteCommand = cn.CreateCommand()
+                If isNew Then
+                    cm.CommandText = IO.File.ReadAllText(Path.Combine(MyPath, db & ".sql"))
+                    cm.ExecuteNonQuery()
+                End If
+                For Each t As String In texts
+                    cm.CommandText = t
+                    cm.ExecuteNonQuery()
+                Next
+            End Using
+        End Using
+    End Sub
+
+    Private Shared Function Texts(ByVal f As Control) As List(Of String)
+        Dim all As New List(Of String)
+        For Each c As Control In f.Controls
+            all.Add(c.Text)
+            all.AddRange(Texts(c))
+        Next
+        Return all
+    End Function
+
+    Private Shared Function ResultMainRow(ByVal hno As Integer, ByVal bno As Integer, ByVal name As String, ByVal abl As Double, ByVal l3f As Double) As String
+        Return "INSERT INTO ResultMain (RACE,YEAR,Month,Day,TRNAJ,HONDAI,GRADEJ,DGJ,KYORI,TRACKJ,SHUBETUJ,TOUSUU,CondGrcd,CondWeather,CondHno,Tenkai," &
+               "NoDatFlg,DataNum,BNO,HNO,HNAME,BaseAbl2Lst,AvgL3FAblLst) VALUES ('052026050111',2026,12,13,'東京','テスト特別','G3','芝',1600,'右','サラ3歳',3,1,1,1,1," &
+               "0,5," & bno & "," & hno & ",'" & name & "'," & abl & "," & l3f & ")"
+    End Function
+
+    ''' <summary>The topmost row of the bitmap that holds each colour.</summary>
+    Private Shared Function Tops(ByVal bmp As Bitmap) As Dictionary(Of Integer, Integer)
+        Dim top As New Dictionary(Of Integer, Integer)
+        For y As Integer = 0 To bmp.Height - 1
+            For x As Integer = 0 To bmp.Width - 1
+                Dim c As Integer = bmp.GetPixel(x, y).ToArgb()
+                If Not top.ContainsKey(c) Then top(c) = y
+            Next
+        Next
+        Return top
+    End Function
+
+    Private Shared Function Painted(ByVal f As Form) As Bitmap
+        Dim bmp As New Bitmap(792, 566)
+        Using g As Graphics = Graphics.FromImage(bmp)
+            Dim onPaint = GetType(Control).GetMethod("OnPaint", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+            onPaint.Invoke(f, New Object() {New PaintEventArgs(g, New Rectangle(0, 0, 792, 566))})
+        End Using
+        Return bmp
+    End Function
+
+    <Fact>
+    Public Sub Graph05AndGraph06DrawOneBarPerRunnerAtItsPredictedTime()
+        NewHtMdb()
+        ' Frame 3 is red, 4 blue, 6 green (GraphPaint.GraphDraw1M).
+        Sql("HTExpectation", "DELETE FROM ResultMain",
+            ResultMainRow(1, 3, "アカ", 1.02, 0.96),
+            ResultMainRow(2, 4, "アオ", 0.98, 1.04),
+            ResultMainRow(3, 6, "ミドリ", 1.0, 1.0))
+        Using g5 As New Graph05, g6 As New Graph06
+            g5.Show()
+            g6.Show()
+            Assert.Contains("テスト特別", g5.Label1.Text)
+            Dim t5 = Tops(Painted(g5))
+            Dim t6 = Tops(Painted(g6))
+            Dim red As Integer = Color.Red.ToArgb(), green As Integer = Color.Green.ToArgb(), blue As Integer = Color.Blue.ToArgb()
+            ' The higher the value, the higher the bar's top: time 1.02 > 1.00 > 0.98, last 3F the other way.
+            Assert.True(t5(red) < t5(green) And t5(green) < t5(blue))
+            Assert.True(t6(blue) < t6(green) And t6(green) < t6(red))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub TicketChoiceFShowsThePicksOfTicketChoice3AndPelveBex()
+        NewHtMdb()
+        Sql("HTExpectation", "DELETE FROM TicketChoice3", "DELETE FROM TicketChoicePelveBex",
+            "INSERT INTO TicketChoice3 (RACE,Dager1,Dager2,Dager3,SpecialTip1,SpecialTip2,WinTip1,WinTip2,WinTip3,WinTip4,WinTip1L1,WinTip2L1,WinTip3L1,WinTip4L1," &
+            "WinSafe1,WinSafe2,WinSafe3,WinTip1L2,WinHit1,WinHit2,WinHit3,WinHot1P2,WinHot2P2,QuTck1,QuTck2,QuTck3,QuTck4,QuTck5,QuTck6," &
+            "QuHotTc1,QuHotTc2,QuHotTc3,QuHotTc4,QuHotTc5,QuHotTc6,QuHitTc1,QuHitTc2,QuHitTc3,QuHitTc4,QuHitTc5,QuHitTc6,HONDAI) VALUES " &
+            "('052026050111','12','-','-','-','- ','03','07','-','- ','-','-','-','-','- ','-','-','- ','03','-','-','-','- '," &
+            "'03-07','NON','NON','NON','NON','NON ','NON','NON','NON','NON','NON','NON ','NON','NON','NON','NON','NON','NON','テスト特別')",
+            "INSERT INTO TicketChoicePelveBex (RACE,TcRcmdACount,TcRcmdBCount,TcRcmdCCount,TcRcmdDCount,TcDgrsCount,TcRcmdA1,TcRcmdA2,TcRcmdA3,TcRcmdA4," &
+            "TcRcmdB1,TcRcmdB2,TcRcmdB3,TcRcmdB4,TcRcmdB5,TcRcmdB6,TcRcmdC1,TcRcmdC2,TcRcmdC3,TcRcmdC4,TcRcmdC5,TcRcmdC6,TcRcmdD1,TcRcmdD2,TcRcmdD3,TcRcmdD4,TcRcmdD5,TcRcmdD6," &
+            "TcDgrs1,TcDgrs2,TcDgrs3,TcHit1,TcHit2,TcHit3,TcHit4,TcHit5,TcHit6,MyYear,MyMonth,MyDay,TrnaJ,RaceNo,HONDAI) VALUES " &
+            "('052026050111',1,0,0,0,0,'05','-','-','-','-','-','-','-','-','-','-','-','-','-','-','-','-','-','-','-','-','-','-','-','-','-','-','-','-','-','-',2026,12,13,'東京',11,'テスト特別')")
+        Using f As New TicketChoiceF
+            f.Show()
+            Dim all As List(Of String) = Texts(f)
+            Assert.Contains("3番 7番 ", all)
+            Assert.Contains("03-07  ", all)
+            Assert.Contains("12番 ", all)
+            Assert.Contains("5番 ", all)
+            Assert.Contains("該当なし", all)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub BloodForm2ListsTheRunnersOfEachSireLineWithTheirRecords()
+        NewHtMdb()
+        Sql("HTExpectation", "DELETE FROM NowBloodTable", "DELETE FROM ResultPastData",
+            "INSERT INTO NowBloodTable (RACE,HNO,KettoNum,HName,Ketto3No0,Ketto3Name0,Ketto3No2,Ketto3Name2,Ketto3No4,Ketto3Name4) VALUES " &
+            "('052026050111',1,101,'イチ',11,'チチA',21,'ソフA',31,'ボA'),('052026050111',2,102,'ニ',12,'チチB',21,'ソフA',32,'ボB')," &
+            "('052026050111',3,103,'サン',11,'チチA',21,'ソフA',33,'ボC')",
+            "INSERT INTO ResultPastData (血統番号,芝ダート,距離,着順) VALUES (101,1,1600,1),(103,1,1650,5),(102,2,1200,2)")
+        BloodKind = 1
+        Using f As New BloodForm2
+            f.Show()
+            Dim all As List(Of String) = Texts(f)
+            Assert.Contains("チチA", all)
+            Assert.Contains("1 イチ  3 サン  ", all)
+            Assert.Contains("2 ニ  ", all)
+            ' Sire A: turf 1600-1799 one win and one out of the first three; sire B: dirt up to 1399 one second.
+            Assert.Equal("1-0-0-1", f.Controls("MyLabel013").Text)
+            Assert.Equal("0-1-0-0", f.Controls("MyLabel121").Text)
+        End Using
+    End Sub
+
+    ''' <summary>A record of the racing data: kind, data-making code, date made, race, fields at byte places.</summary>
+    Private Shared Function Record(ByVal kind As String, ByVal made As String, ByVal length As Integer, ByVal ParamArray fields() As Object) As Byte()
+        Dim sjis As Encoding = Encoding.GetEncoding(932)
+        Dim b(length - 1) As Byte
+        For i As Integer = 0 To length - 1
+            b(i) = AscW("0"c)
+        Next
+        ' Race 2026-12-13, Tokyo (05), meeting 05, day 01, race 11; made on the 14th.
+        Dim head As Object() = {1, kind & made & "20261214" & "2026121305050111"}
+        For Each pair As Object() In {head, fields}
+            For k As Integer = 0 To pair.Length - 1 Step 2
+                Dim v As Byte() = sjis.GetBytes(CStr(pair(k + 1)))
+                Array.Copy(v, 0, b, CInt(pair(k)) - 1, v.Length)
+            Next
+        Next
+        Return b
+    End Function
+
+    <Fact>
+    Public Sub ResultPastFormImportsAndShowsTheStoredResultOfTheRace()
+        NewHtMdb()
+        Sql("HTInspection", "DELETE FROM JVDSeiRa", "DELETE FROM JVDSeiSe", "DELETE FROM JVDSeiHr")
+        Dim dir As String = Path.Combine(Path.GetDirectoryName(MyPath), "jv")
+        Directory.CreateDirectory(Path.Combine(dir, "RACE"))
+        Dim hondai As String = "テスト特別" & Space(50)
+        Dim lines As New List(Of Byte())
+        lines.Add(Record("RA", "7", 1272, 28, "1", 33, hondai, 612, "005", 617, "11", 698, "1600", 706, "11", 882, "02", 888, "111"))
+        lines.Add(Record("SE", "7", 555, 28, "3", 29, "05", 41, "ゴバン" & Space(30), 333, "02", 335, "02", 339, "1", 340, "346", 391, "350", 364, "02", 360, "0055"))
+        lines.Add(Record("SE", "7", 555, 28, "2", 29, "03", 41, "サンバン" & Space(28), 333, "01", 335, "01", 339, "1", 340, "345", 391, "345", 364, "01", 360, "0021"))
+        lines.Add(Record("HR", "2", 719, 103, "03", 105, "000000350", 142, "03", 144, "000000120", 155, "05", 157, "000000150"))
+        Using s As New FileStream(Path.Combine(dir, "RACE", "race.txt"), FileMode.Create)
+            For Each l As Byte() In lines
+                s.Write(l, 0, l.Length)
+                s.Write({13, 10}, 0, 2)
+            Next
+        End Using
+        Environment.SetEnvironmentVariable("JVLINK_DIR", dir)
+        NowRace = "052026050111" : NowYear = 2026 : NowMonth = 12 : NowDay = 13
+        ResultKind = 2
+        Using f As New ResultPastForm
+            f.Show()
+            Assert.Contains("テスト特別", f.Label1.Text)
+            Dim all As List(Of String) = Texts(f)
+            Assert.Contains("サンバン", all.ConvertAll(Function(t) Trim(t)))
+            Assert.Contains("1分34秒5", all)
+            Assert.Contains("3番 \350", f.Label4.Text)
+            Assert.Contains("5番 \150", f.Label4.Text)
+        End Using
+        ' The same race chosen from PastRaceForm is found among the stored results.
+        ShussoubaYMD = "20261213" : ShussoubaTrnaJ = "東京" : ShussoubaRaceNo = 11
+        ResultKind = 3
+        Using f As New ResultPastForm
+            f.Show()
+            Assert.Contains("1分34秒6", Texts(f))
+        End Using
+    End Sub
+
+End Class
