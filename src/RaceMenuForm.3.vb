@@ -522,4 +522,20 @@ L0:
 
     End Sub
 
+    Private Sub Button9_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button9.Click
+        ' The run stops at its next check of the flag; that check re-enables the controls.
+        CalCacelFlg = True
+    End Sub
+
+    Private Sub Label17_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Label17.Click
+        Try
+            Dim ie As Object
+            ie = CreateObject("InternetExplorer.application")
+            ie.Visible = True
+            ie.Navigate("http://www.manual-site.example/manual/HTWindows/W03.html")
+        Catch ex As Exception
+            MsgBox(Err.Description)
+        End Try
+    End Sub
+
 End Class

@@ -1135,7 +1135,7 @@ Public Class ResultForm
 
             WaitTime = 8000
             '=================================================================XARIMPORT
-            Call JVDAccess.JVDImport(AxJVLink2, WaitTime, TmpImportDataSpec, FromTime, Option1, SetDataFlg, DingFileFlg, CodeFlg)
+            Call JVDAccess.JVDImport(AxJVLink2, WaitTime, TmpImportDataSpec, FromTime, Option1, NoDataFlg, DingFileFlg, CodeFlg)
             MyExplainText.Text = "Ready!"
             Me.Cursor = Cursors.Default
 
