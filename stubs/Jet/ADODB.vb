@@ -7,6 +7,7 @@ Imports System.Runtime.InteropServices
 Imports System.Text.RegularExpressions
 Imports Mono.Data.Sqlite
 Imports JetEngine = System.Data.OleDb.JetEngine
+Imports JetFile = System.Data.OleDb.JetFile
 Imports OleDbException = System.Data.OleDb.OleDbException
 
 Namespace Global.ADODB
@@ -25,14 +26,15 @@ Namespace Global.ADODB
 
     Public Class Connection
         Public Property ConnectionString As String
-        Friend Db As SqliteConnection
+        Friend Jet As JetFile
 
         Public Sub Open()
-            Db = JetEngine.Open(ConnectionString)
+            Jet = JetEngine.Open(ConnectionString)
         End Sub
 
         Public Sub Close()
-            Db = Nothing
+            If Jet IsNot Nothing Then JetEngine.Close(Jet)
+            Jet = Nothing
         End Sub
     End Class
 
@@ -82,7 +84,7 @@ Namespace Global.ADODB
         Public Property CursorType As CursorTypeEnum
         Public Property LockType As LockTypeEnum
 
-        Private Db As SqliteConnection
+        Private Db As JetFile
         Private Table As String
         Friend ReadOnly Names As New Dictionary(Of String, Integer)(StringComparer.OrdinalIgnoreCase)
         Private Columns As New List(Of String)
@@ -95,7 +97,7 @@ Namespace Global.ADODB
         Public Sub Open(ByVal source As Object, ByVal activeConnection As Object,
                         Optional ByVal cursorType As CursorTypeEnum = CursorTypeEnum.adOpenDynamic,
                         Optional ByVal lockType As LockTypeEnum = LockTypeEnum.adLockOptimistic)
-            Db = DirectCast(activeConnection, Connection).Db
+            Db = DirectCast(activeConnection, Connection).Jet
             If Db Is Nothing Then Throw New COMException("Operation is not allowed when the object is closed.", &H800A0E78)
             Names.Clear() : Columns.Clear() : Rows.Clear() : RowIds.Clear() : Edited.Clear()
             Position = 0 : Deleted = False : Table = Nothing

@@ -13,11 +13,12 @@ Namespace Global.System.Data.OleDb
 
     Friend NotInheritable Class JetEngine
 
-        ' One SQLite connection per database file, shared by every OleDb and ADODB connection to it,
-        ' so opening is cheap and a reader and a writer on the same file never lock each other out.
-        Private Shared ReadOnly Files As New Dictionary(Of String, SqliteConnection)
+        ' One SQLite connection per database file, shared by the OleDb and ADODB connections open on it,
+        ' so a reader and a writer on the same file never lock each other out. It stays open while none
+        ' is, so that opening is cheap; if the file was replaced or removed meanwhile (a download
+        ' writes a new one), the next Open opens the new file.
+        Private Shared ReadOnly Files As New Dictionary(Of String, JetFile)
         Private Shared ReadOnly Paths As New Dictionary(Of String, String)
-        Private Shared ReadOnly Sqls As New Dictionary(Of SqliteConnection, Dictionary(Of String, String))
 
         Shared Sub New()
             SqliteFunction.RegisterFunction(GetType(JetCInt))
@@ -26,28 +27,51 @@ Namespace Global.System.Data.OleDb
             SqliteFunction.RegisterFunction(GetType(JetVar))
         End Sub
 
-        Friend Shared Function Open(ByVal connectionString As String) As SqliteConnection
+        Friend Shared Function Open(ByVal connectionString As String) As JetFile
             SyncLock Files
                 Dim path As String = Nothing
                 If Not Paths.TryGetValue(connectionString, path) Then
                     path = Resolve(DataSource(connectionString))
-                    If Not File.Exists(path) Then Create(path)
-                    Paths(connectionString) = path
+                    If File.Exists(path) Then Paths(connectionString) = path
                 End If
-                Dim db As SqliteConnection = Nothing
-                If Files.TryGetValue(path, db) Then Return db
-                Try
-                    db = New SqliteConnection("Data Source=" & path & ";Journal Mode=WAL")
-                    db.Open()
-                    Using cmd As New SqliteCommand("PRAGMA synchronous=NORMAL; PRAGMA busy_timeout=10000;", db)
-                        cmd.ExecuteNonQuery()
-                    End Using
-                Catch ex As SqliteException
-                    Throw New OleDbException(ex.Message, ex)
-                End Try
-                Files(path) = db
-                Return db
+                Dim f As JetFile = Nothing
+                If Not Files.TryGetValue(path, f) Then
+                    f = New JetFile
+                    Files(path) = f
+                End If
+                If f.Db IsNot Nothing AndAlso f.Users = 0 AndAlso f.Stamp <> Stamp(path) Then
+                    f.Db.Dispose()
+                    f.Db = Nothing
+                End If
+                If f.Db Is Nothing Then
+                    If Not File.Exists(path) Then Create(path)
+                    Try
+                        Dim db As New SqliteConnection("Data Source=" & path)
+                        db.Open()
+                        Using cmd As New SqliteCommand("PRAGMA busy_timeout=10000;", db)
+                            cmd.ExecuteNonQuery()
+                        End Using
+                        f.Db = db
+                    Catch ex As SqliteException
+                        Throw New OleDbException(ex.Message, ex)
+                    End Try
+                End If
+                f.Path = path
+                f.Users += 1
+                Return f
             End SyncLock
+        End Function
+
+        Friend Shared Sub Close(ByVal f As JetFile)
+            SyncLock Files
+                f.Users -= 1
+                If f.Users = 0 Then f.Stamp = Stamp(f.Path)
+            End SyncLock
+        End Sub
+
+        Private Shared Function Stamp(ByVal path As String) As String
+            If Not File.Exists(path) Then Return ""
+            Return File.GetLastWriteTimeUtc(path).Ticks & "/" & New FileInfo(path).Length
         End Function
 
         Private Shared Function DataSource(ByVal connectionString As String) As String
@@ -80,7 +104,7 @@ Namespace Global.System.Data.OleDb
             Dim schema As String = FindFile(IO.Path.ChangeExtension(path, ".sql"))
             If schema Is Nothing Then Throw New OleDbException("Could not find file '" & path & "'.")
             Try
-                Using db As New SqliteConnection("Data Source=" & path & ";Journal Mode=WAL")
+                Using db As New SqliteConnection("Data Source=" & path)
                     db.Open()
                     Using tr As SqliteTransaction = db.BeginTransaction(), cmd As New SqliteCommand(File.ReadAllText(schema), db, tr)
                         cmd.ExecuteNonQuery()
@@ -94,8 +118,9 @@ Namespace Global.System.Data.OleDb
         End Sub
 
         ' Runs one statement on the shared connection; SQLite's errors come out as OleDbException.
-        Friend Shared Function Command(ByVal db As SqliteConnection, ByVal sql As String, ByVal values As IList(Of Object)) As SqliteCommand
-            Dim cmd As New SqliteCommand(Translate(db, sql), db)
+        Friend Shared Function Command(ByVal f As JetFile, ByVal sql As String, ByVal values As IList(Of Object)) As SqliteCommand
+            If f.Db Is Nothing Then Throw New InvalidOperationException("The connection is closed.")
+            Dim cmd As New SqliteCommand(Translate(f, sql), f.Db)
             If values IsNot Nothing Then
                 For Each v As Object In values
                     If v Is Nothing Then v = DBNull.Value
@@ -106,13 +131,17 @@ Namespace Global.System.Data.OleDb
             Return cmd
         End Function
 
+        ' A column's value; Null is DBNull.Value. Mono.Data.Sqlite gives a REAL column as Single: it is
+        ' read as the Double that SQLite keeps.
         Friend Shared Function Value(ByVal reader As SqliteDataReader, ByVal i As Integer) As Object
             If reader.IsDBNull(i) Then Return DBNull.Value
-            Return reader.GetValue(i)
+            Dim v As Object = reader.GetValue(i)
+            If TypeOf v Is Single Then Return reader.GetDouble(i)
+            Return v
         End Function
 
-        Friend Shared Function IsTable(ByVal db As SqliteConnection, ByVal name As String) As Boolean
-            Using cmd As New SqliteCommand("SELECT count(*) FROM sqlite_master WHERE type = 'table' AND name = ? COLLATE NOCASE", db)
+        Friend Shared Function IsTable(ByVal f As JetFile, ByVal name As String) As Boolean
+            Using cmd As New SqliteCommand("SELECT count(*) FROM sqlite_master WHERE type = 'table' AND name = ? COLLATE NOCASE", f.Db)
                 cmd.Parameters.Add(New SqliteParameter() With {.Value = name.Trim("["c, "]"c)})
                 Return CLng(cmd.ExecuteScalar()) > 0
             End Using
@@ -120,16 +149,9 @@ Namespace Global.System.Data.OleDb
 
         ' Jet SQL -> SQLite SQL. Quoted strings and [bracketed] names are set aside first, so that
         ' only the SQL itself is rewritten.
-        Friend Shared Function Translate(ByVal db As SqliteConnection, ByVal sql As String) As String
-            Dim known As Dictionary(Of String, String) = Nothing
+        Friend Shared Function Translate(ByVal f As JetFile, ByVal sql As String) As String
             Dim done As String = Nothing
-            SyncLock Sqls
-                If Not Sqls.TryGetValue(db, known) Then
-                    known = New Dictionary(Of String, String)
-                    Sqls(db) = known
-                End If
-                If known.TryGetValue(sql, done) Then Return done
-            End SyncLock
+            If f.Sqls.TryGetValue(sql, done) Then Return done
             Dim kept As New List(Of String)
             Dim s As String = Regex.Replace(sql, "'(?:[^']|'')*'|\[[^\]]*\]",
                                             Function(m As Match)
@@ -162,13 +184,11 @@ Namespace Global.System.Data.OleDb
             Dim one As Match = Regex.Match(s, "\bFROM\s*\(?\s*([^\s(),;]+)\s*\)?\s*(?:WHERE\b|ORDER\b|;|$)", RegexOptions.IgnoreCase)
             If one.Success AndAlso Regex.IsMatch(s, "\bORDER\s+BY\b", RegexOptions.IgnoreCase) _
                 AndAlso Not Regex.IsMatch(s, "\b(JOIN|GROUP|DISTINCT|UNION)\b", RegexOptions.IgnoreCase) _
-                AndAlso IsTable(db, Restore(one.Groups(1).Value, kept)) Then
+                AndAlso IsTable(f, Restore(one.Groups(1).Value, kept)) Then
                 s = s.TrimEnd().TrimEnd(";"c) & ", rowid"
             End If
             done = Restore(s, kept)
-            SyncLock Sqls
-                known(sql) = done
-            End SyncLock
+            f.Sqls(sql) = done
             Return done
         End Function
 
@@ -176,6 +196,15 @@ Namespace Global.System.Data.OleDb
             Return Regex.Replace(s, ChrW(1) & "(\d+)" & ChrW(2), Function(m As Match) kept(CInt(m.Groups(1).Value)))
         End Function
 
+    End Class
+
+    ' One database file: its SQLite connection while someone has it open, and the SQL translated for it.
+    Friend NotInheritable Class JetFile
+        Friend Db As SqliteConnection
+        Friend Path As String
+        Friend Users As Integer
+        Friend Stamp As String
+        Friend ReadOnly Sqls As New Dictionary(Of String, String)
     End Class
 
     ' The VBA functions that Jet SQL may call.

@@ -22,7 +22,7 @@ Namespace Global.System.Data.OleDb
         Implements IDisposable
 
         Public Property ConnectionString As String
-        Friend Db As SqliteConnection
+        Friend Jet As JetFile
         Private ReadOnly Readers As New List(Of OleDbDataReader)
 
         Public Sub New()
@@ -34,13 +34,13 @@ Namespace Global.System.Data.OleDb
 
         Public ReadOnly Property State As ConnectionState
             Get
-                Return If(Db Is Nothing, ConnectionState.Closed, ConnectionState.Open)
+                Return If(Jet Is Nothing, ConnectionState.Closed, ConnectionState.Open)
             End Get
         End Property
 
         Public Sub Open()
-            If Db IsNot Nothing Then Throw New InvalidOperationException("The connection is already open.")
-            Db = JetEngine.Open(ConnectionString)
+            If Jet IsNot Nothing Then Throw New InvalidOperationException("The connection is already open.")
+            Jet = JetEngine.Open(ConnectionString)
         End Sub
 
         ' As with OleDb, closing the connection closes the readers still open on it.
@@ -49,7 +49,8 @@ Namespace Global.System.Data.OleDb
                 r.Close()
             Next
             Readers.Clear()
-            Db = Nothing
+            If Jet IsNot Nothing Then JetEngine.Close(Jet)
+            Jet = Nothing
         End Sub
 
         Public Sub Dispose() Implements IDisposable.Dispose
@@ -115,15 +116,15 @@ Namespace Global.System.Data.OleDb
             Me.Connection = connection
         End Sub
 
-        Private Function OpenDb(ByVal what As String) As SqliteConnection
-            If Connection Is Nothing OrElse Connection.Db Is Nothing Then
+        Private Function OpenDb(ByVal what As String) As JetFile
+            If Connection Is Nothing OrElse Connection.Jet Is Nothing Then
                 Throw New InvalidOperationException(what & " requires an open and available Connection. The connection's current state is closed.")
             End If
-            Return Connection.Db
+            Return Connection.Jet
         End Function
 
         Public Function ExecuteNonQuery() As Integer
-            Dim db As SqliteConnection = OpenDb("ExecuteNonQuery")
+            Dim db As JetFile = OpenDb("ExecuteNonQuery")
             SyncLock db
                 Try
                     Using cmd As SqliteCommand = JetEngine.Command(db, CommandText, Parameters.Values())
@@ -136,12 +137,12 @@ Namespace Global.System.Data.OleDb
         End Function
 
         Public Function ExecuteReader() As OleDbDataReader
-            Dim db As SqliteConnection = OpenDb("ExecuteReader")
+            Dim db As JetFile = OpenDb("ExecuteReader")
             SyncLock db
                 Dim cmd As SqliteCommand = Nothing
                 Try
                     cmd = JetEngine.Command(db, CommandText, Parameters.Values())
-                    Dim r As New OleDbDataReader(Connection, cmd, cmd.ExecuteReader())
+                    Dim r As New OleDbDataReader(Connection, db, cmd, cmd.ExecuteReader())
                     Connection.Opened(r)
                     Return r
                 Catch ex As SqliteException
@@ -160,12 +161,14 @@ Namespace Global.System.Data.OleDb
         Implements IDisposable
 
         Private ReadOnly Conn As OleDbConnection
+        Private ReadOnly Jet As JetFile
         Private ReadOnly Cmd As SqliteCommand
         Private Reader As SqliteDataReader
         Private ReadOnly Names As New Dictionary(Of String, Integer)(StringComparer.OrdinalIgnoreCase)
 
-        Friend Sub New(ByVal conn As OleDbConnection, ByVal cmd As SqliteCommand, ByVal reader As SqliteDataReader)
+        Friend Sub New(ByVal conn As OleDbConnection, ByVal jet As JetFile, ByVal cmd As SqliteCommand, ByVal reader As SqliteDataReader)
             Me.Conn = conn
+            Me.Jet = jet
             Me.Cmd = cmd
             Me.Reader = reader
             For i As Integer = 0 To reader.FieldCount - 1
@@ -175,7 +178,7 @@ Namespace Global.System.Data.OleDb
 
         Public Function Read() As Boolean
             If Reader Is Nothing Then Throw New InvalidOperationException("Invalid attempt to call Read when reader is closed.")
-            SyncLock Cmd.Connection
+            SyncLock Jet
                 Try
                     Return Reader.Read()
                 Catch ex As SqliteException
@@ -200,7 +203,7 @@ Namespace Global.System.Data.OleDb
 
         Public Sub Close()
             If Reader Is Nothing Then Return
-            SyncLock Cmd.Connection
+            SyncLock Jet
                 Reader.Close()
                 Cmd.Dispose()
             End SyncLock

@@ -15,7 +15,7 @@ Public Class DatabaseTests
     ' The rows of a query on the database the program made, as "a|b|c" lines.
     Private Function Rows(ByVal sql As String) As String
         Dim lines As New List(Of String)
-        Using cn As New SqliteConnection("Data Source=" & Path.Combine(MyPath, "HTExpectation.MDB") & ";Journal Mode=WAL")
+        Using cn As New SqliteConnection("Data Source=" & Path.Combine(MyPath, "HTExpectation.MDB"))
             cn.Open()
             Using cmd As New SqliteCommand(sql, cn), r As SqliteDataReader = cmd.ExecuteReader()
                 While r.Read()
