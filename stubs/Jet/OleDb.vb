@@ -21,12 +21,9 @@ Namespace Global.System.Data.OleDb
     Public NotInheritable Class OleDbConnection
         Implements IDisposable
 
-        Public Property ConnectionString As String
+        Private ReadOnly ConnectionString As String
         Friend Jet As JetFile
         Private ReadOnly Readers As New List(Of OleDbDataReader)
-
-        Public Sub New()
-        End Sub
 
         Public Sub New(ByVal connectionString As String)
             Me.ConnectionString = connectionString
@@ -71,8 +68,6 @@ Namespace Global.System.Data.OleDb
     End Class
 
     Public NotInheritable Class OleDbParameter
-        Public Property ParameterName As String
-        Public Property OleDbType As OleDbType
         Public Property Value As Object
     End Class
 
@@ -81,13 +76,13 @@ Namespace Global.System.Data.OleDb
         Friend ReadOnly Items As New List(Of OleDbParameter)
 
         Public Function AddWithValue(ByVal parameterName As String, ByVal value As Object) As OleDbParameter
-            Dim p As New OleDbParameter With {.ParameterName = parameterName, .Value = value}
+            Dim p As New OleDbParameter With {.Value = value}
             Items.Add(p)
             Return p
         End Function
 
         Public Function Add(ByVal parameterName As String, ByVal oleDbType As OleDbType) As OleDbParameter
-            Dim p As New OleDbParameter With {.ParameterName = parameterName, .OleDbType = oleDbType}
+            Dim p As New OleDbParameter
             Items.Add(p)
             Return p
         End Function
@@ -101,15 +96,8 @@ Namespace Global.System.Data.OleDb
         Implements IDisposable
 
         Public Property CommandText As String
-        Public Property Connection As OleDbConnection
+        Private ReadOnly Connection As OleDbConnection
         Public ReadOnly Property Parameters As New OleDbParameterCollection
-
-        Public Sub New()
-        End Sub
-
-        Public Sub New(ByVal cmdText As String)
-            CommandText = cmdText
-        End Sub
 
         Public Sub New(ByVal cmdText As String, ByVal connection As OleDbConnection)
             CommandText = cmdText
