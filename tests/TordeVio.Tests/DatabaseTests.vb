@@ -113,14 +113,14 @@ Public Class DatabaseTests
         Assert.Equal("R1|1|a R1|2|b", Rows("SELECT * FROM ResultMain"))
     End Sub
 
-    ' CoefficientF writes one weight into CoEfTable's row ID = 1 in place. The write touches no
-    ' control, so the form is not built (its designer needs resources the build lacks so far).
+    ' CoefficientF writes one weight into CoEfTable's row ID = 1 in place.
     <Fact>
     Public Sub CoefficientWriteChangesOnlyThatWeightOfRowOne()
         NewHtMdb("CREATE TABLE CoEfTable (ID INTEGER, CoEf01 INTEGER, CoEf03 INTEGER);" &
                  "INSERT INTO CoEfTable VALUES (2, 5, 5), (1, 5, 5);")
-        Dim f As Object = Runtime.Serialization.FormatterServices.GetUninitializedObject(GetType(CoefficientF))
-        GetType(CoefficientF).GetMethod("CoefficientWriteM", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(f, {"RadioButton3", 8})
+        Using f As New CoefficientF
+            GetType(CoefficientF).GetMethod("CoefficientWriteM", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(f, {"RadioButton3", 8})
+        End Using
         Assert.Equal("2|5|5 1|5|8", Rows("SELECT * FROM CoEfTable"))
     End Sub
 
