@@ -8,6 +8,7 @@ if ! dpkg -s $need >/dev/null 2>&1; then
   DEBIAN_FRONTEND=noninteractive apt-get install -y -qq $need >/dev/null
 fi
 dotnet build tests/TordeVio.Tests/TordeVio.Tests.vbproj -nologo -v q
-runner=$(ls -d ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48)/xunit.console.exe
+# The runner goes beside the tests, so that their base folder is the one that holds the program's HtMdb.
+cp ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/* tests/TordeVio.Tests/bin/
 MONO_IOMAP=all LANG=ja_JP.UTF-8 xvfb-run -a -s "-screen 0 1280x1024x24" \
-  mono "$runner" tests/TordeVio.Tests/bin/TordeVio.Tests.dll -parallel none -noappdomain
+  mono tests/TordeVio.Tests/bin/xunit.console.exe tests/TordeVio.Tests/bin/TordeVio.Tests.dll -parallel none -noappdomain
