@@ -45,6 +45,7 @@ Public Class BloodForm2
             Me.StartPosition = FormStartPosition.CenterScreen
             Me.Size = New Size(MyFormSizeX, MyFormSizeY)
             Button1.Location = New Point(MyFormSizeX - 100, MyFormSizeY - 65)
+            Button1.Size = New Size(80, 24)
 
             Select Case BloodKind
                 Case 2
@@ -56,7 +57,7 @@ Public Class BloodForm2
             End Select
 
             Label1.AutoSize = False
-            Label1.Size = New System.Drawing.Size(MyFormSizeX - 100, 16)
+            Label1.Size = New System.Drawing.Size(MyFormSizeX - 100, 20)
             Label1.Location = New Point(10, 5)
             Label1.Font = New Font("MS UI Gothic", 12, FontStyle.Regular, GraphicsUnit.Point, 128)
             Label1.Text = "産駒成績・" & MyKindName & "   " & NowYear & "-" & NowMonth & "-" & NowDay & " " & NowTrnaJ & " " & Mid(NowRace, 11, 2) & "R " & NowHonDai

@@ -5,7 +5,7 @@
 ' the environment variable JVLINK_DIR. The records of a data spec are the lines of the files under
 ' <JVLINK_DIR>/<spec>/ (for example <JVLINK_DIR>/0B30/race.txt), one record a line, in Shift-JIS,
 ' files taken in name order. The record kinds of each spec: 0B11 WH; 0B12 RA SE HR; 0B14 WE AV;
-' 0B30 O1 to O6 (the first two bytes of a record). Positions below are 1-based byte positions.
+' 0B30 O1 to O6; RACE (stored data, JVOpen) RA SE HR (the first two bytes of a record). Positions below are 1-based byte positions.
 '   JVRTOpen(spec, key): the records whose year and month/day (bytes 12-19) equal the key's first
 '     8 characters; a 12-character key (YYYYMMDDJJRR) must also match the venue (bytes 20-21) and
 '     the race number (bytes 26-27). 0 when there are some, -1 when there are none.
@@ -30,7 +30,8 @@ Namespace Global.AxJVDTLabLib
             {"0B11", New String() {"WH"}},
             {"0B12", New String() {"RA", "SE", "HR"}},
             {"0B14", New String() {"WE", "AV"}},
-            {"0B30", New String() {"O1", "O2", "O3", "O4", "O5", "O6"}}}
+            {"0B30", New String() {"O1", "O2", "O3", "O4", "O5", "O6"}},
+            {"RACE", New String() {"RA", "SE", "HR"}}}
 
         Private Records As New List(Of String)
         Private RecordFiles As New List(Of String)

@@ -12,7 +12,7 @@ Public Class ResultScreenTests
     Private Shared Sub NewHtMdb()
         MyPath = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName(), "HtMdb")
         Directory.CreateDirectory(MyPath)
-        For Each f As String In Directory.GetFiles(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "HtMdb"), "*.sql")
+        For Each f As String In Directory.GetFiles(Path.Combine(Path.GetDirectoryName(GetType(ResultScreenTests).Assembly.Location), "HtMdb"), "*.sql")
             File.Copy(f, Path.Combine(MyPath, Path.GetFileName(f)))
         Next
         MyExplainText = New Label
