@@ -21,12 +21,9 @@ Namespace Global.System.Data.OleDb
     Public NotInheritable Class OleDbConnection
         Implements IDisposable
 
-        Public Property ConnectionString As String
-        Friend Db As SqliteConnection
+        Private ReadOnly ConnectionString As String
+        Friend Jet As JetFile
         Private ReadOnly Readers As New List(Of OleDbDataReader)
-
-        Public Sub New()
-        End Sub
 
         Public Sub New(ByVal connectionString As String)
             Me.ConnectionString = connectionString
@@ -34,13 +31,13 @@ Namespace Global.System.Data.OleDb
 
         Public ReadOnly Property State As ConnectionState
             Get
-                Return If(Db Is Nothing, ConnectionState.Closed, ConnectionState.Open)
+                Return If(Jet Is Nothing, ConnectionState.Closed, ConnectionState.Open)
             End Get
         End Property
 
         Public Sub Open()
-            If Db IsNot Nothing Then Throw New InvalidOperationException("The connection is already open.")
-            Db = JetEngine.Open(ConnectionString)
+            If Jet IsNot Nothing Then Throw New InvalidOperationException("The connection is already open.")
+            Jet = JetEngine.Open(ConnectionString)
         End Sub
 
         ' As with OleDb, closing the connection closes the readers still open on it.
@@ -49,7 +46,8 @@ Namespace Global.System.Data.OleDb
                 r.Close()
             Next
             Readers.Clear()
-            Db = Nothing
+            If Jet IsNot Nothing Then JetEngine.Close(Jet)
+            Jet = Nothing
         End Sub
 
         Public Sub Dispose() Implements IDisposable.Dispose
@@ -70,8 +68,6 @@ Namespace Global.System.Data.OleDb
     End Class
 
     Public NotInheritable Class OleDbParameter
-        Public Property ParameterName As String
-        Public Property OleDbType As OleDbType
         Public Property Value As Object
     End Class
 
@@ -80,13 +76,13 @@ Namespace Global.System.Data.OleDb
         Friend ReadOnly Items As New List(Of OleDbParameter)
 
         Public Function AddWithValue(ByVal parameterName As String, ByVal value As Object) As OleDbParameter
-            Dim p As New OleDbParameter With {.ParameterName = parameterName, .Value = value}
+            Dim p As New OleDbParameter With {.Value = value}
             Items.Add(p)
             Return p
         End Function
 
         Public Function Add(ByVal parameterName As String, ByVal oleDbType As OleDbType) As OleDbParameter
-            Dim p As New OleDbParameter With {.ParameterName = parameterName, .OleDbType = oleDbType}
+            Dim p As New OleDbParameter
             Items.Add(p)
             Return p
         End Function
@@ -100,30 +96,23 @@ Namespace Global.System.Data.OleDb
         Implements IDisposable
 
         Public Property CommandText As String
-        Public Property Connection As OleDbConnection
+        Private ReadOnly Connection As OleDbConnection
         Public ReadOnly Property Parameters As New OleDbParameterCollection
-
-        Public Sub New()
-        End Sub
-
-        Public Sub New(ByVal cmdText As String)
-            CommandText = cmdText
-        End Sub
 
         Public Sub New(ByVal cmdText As String, ByVal connection As OleDbConnection)
             CommandText = cmdText
             Me.Connection = connection
         End Sub
 
-        Private Function OpenDb(ByVal what As String) As SqliteConnection
-            If Connection Is Nothing OrElse Connection.Db Is Nothing Then
+        Private Function OpenDb(ByVal what As String) As JetFile
+            If Connection Is Nothing OrElse Connection.Jet Is Nothing Then
                 Throw New InvalidOperationException(what & " requires an open and available Connection. The connection's current state is closed.")
             End If
-            Return Connection.Db
+            Return Connection.Jet
         End Function
 
         Public Function ExecuteNonQuery() As Integer
-            Dim db As SqliteConnection = OpenDb("ExecuteNonQuery")
+            Dim db As JetFile = OpenDb("ExecuteNonQuery")
             SyncLock db
                 Try
                     Using cmd As SqliteCommand = JetEngine.Command(db, CommandText, Parameters.Values())
@@ -136,12 +125,12 @@ Namespace Global.System.Data.OleDb
         End Function
 
         Public Function ExecuteReader() As OleDbDataReader
-            Dim db As SqliteConnection = OpenDb("ExecuteReader")
+            Dim db As JetFile = OpenDb("ExecuteReader")
             SyncLock db
                 Dim cmd As SqliteCommand = Nothing
                 Try
                     cmd = JetEngine.Command(db, CommandText, Parameters.Values())
-                    Dim r As New OleDbDataReader(Connection, cmd, cmd.ExecuteReader())
+                    Dim r As New OleDbDataReader(Connection, db, cmd, cmd.ExecuteReader())
                     Connection.Opened(r)
                     Return r
                 Catch ex As SqliteException
@@ -160,12 +149,14 @@ Namespace Global.System.Data.OleDb
         Implements IDisposable
 
         Private ReadOnly Conn As OleDbConnection
+        Private ReadOnly Jet As JetFile
         Private ReadOnly Cmd As SqliteCommand
         Private Reader As SqliteDataReader
         Private ReadOnly Names As New Dictionary(Of String, Integer)(StringComparer.OrdinalIgnoreCase)
 
-        Friend Sub New(ByVal conn As OleDbConnection, ByVal cmd As SqliteCommand, ByVal reader As SqliteDataReader)
+        Friend Sub New(ByVal conn As OleDbConnection, ByVal jet As JetFile, ByVal cmd As SqliteCommand, ByVal reader As SqliteDataReader)
             Me.Conn = conn
+            Me.Jet = jet
             Me.Cmd = cmd
             Me.Reader = reader
             For i As Integer = 0 To reader.FieldCount - 1
@@ -175,7 +166,7 @@ Namespace Global.System.Data.OleDb
 
         Public Function Read() As Boolean
             If Reader Is Nothing Then Throw New InvalidOperationException("Invalid attempt to call Read when reader is closed.")
-            SyncLock Cmd.Connection
+            SyncLock Jet
                 Try
                     Return Reader.Read()
                 Catch ex As SqliteException
@@ -200,7 +191,7 @@ Namespace Global.System.Data.OleDb
 
         Public Sub Close()
             If Reader Is Nothing Then Return
-            SyncLock Cmd.Connection
+            SyncLock Jet
                 Reader.Close()
                 Cmd.Dispose()
             End SyncLock
