@@ -17,6 +17,10 @@ Partial Class MainForm
     Friend WithEvents ExitMenu As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents HelpMenu As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents VersionMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ForecastMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents RaceMenuMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ResultMenuMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PastResultDeleteMenu As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents InspectionMenu As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents PastInspectionMenu As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents StatisticGraphMenu As System.Windows.Forms.ToolStripMenuItem
@@ -29,6 +33,8 @@ Partial Class MainForm
     Friend WithEvents Day4Menu As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents SourcePMenu As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents ListBox1 As System.Windows.Forms.ListBox
 
     'Windows フォーム デザイナで必要です。
     Private components As System.ComponentModel.IContainer
@@ -41,6 +47,10 @@ Partial Class MainForm
         Me.ExitMenu = New System.Windows.Forms.ToolStripMenuItem
         Me.HelpMenu = New System.Windows.Forms.ToolStripMenuItem
         Me.VersionMenu = New System.Windows.Forms.ToolStripMenuItem
+        Me.ForecastMenu = New System.Windows.Forms.ToolStripMenuItem
+        Me.RaceMenuMenu = New System.Windows.Forms.ToolStripMenuItem
+        Me.ResultMenuMenu = New System.Windows.Forms.ToolStripMenuItem
+        Me.PastResultDeleteMenu = New System.Windows.Forms.ToolStripMenuItem
         Me.InspectionMenu = New System.Windows.Forms.ToolStripMenuItem
         Me.PastInspectionMenu = New System.Windows.Forms.ToolStripMenuItem
         Me.StatisticGraphMenu = New System.Windows.Forms.ToolStripMenuItem
@@ -53,12 +63,14 @@ Partial Class MainForm
         Me.Day4Menu = New System.Windows.Forms.ToolStripMenuItem
         Me.SourcePMenu = New System.Windows.Forms.ToolStripMenuItem
         Me.Label1 = New System.Windows.Forms.Label
+        Me.Label2 = New System.Windows.Forms.Label
+        Me.ListBox1 = New System.Windows.Forms.ListBox
         Me.MenuStrip1.SuspendLayout()
         Me.SuspendLayout()
         '
         'MenuStrip1
         '
-        Me.MenuStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.FileMenu, Me.InspectionMenu, Me.DownLoadMenu, Me.HelpMenu})
+        Me.MenuStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.FileMenu, Me.ForecastMenu, Me.InspectionMenu, Me.DownLoadMenu, Me.HelpMenu})
         Me.MenuStrip1.Location = New System.Drawing.Point(0, 0)
         Me.MenuStrip1.Name = "MenuStrip1"
         Me.MenuStrip1.Size = New System.Drawing.Size(800, 24)
@@ -74,6 +86,27 @@ Partial Class MainForm
         '
         Me.ExitMenu.Name = "ExitMenu"
         Me.ExitMenu.Text = "終了(&X)"
+        '
+        'ForecastMenu
+        '
+        Me.ForecastMenu.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.RaceMenuMenu, Me.ResultMenuMenu, Me.PastResultDeleteMenu})
+        Me.ForecastMenu.Name = "ForecastMenu"
+        Me.ForecastMenu.Text = "予想(&Y)"
+        '
+        'RaceMenuMenu
+        '
+        Me.RaceMenuMenu.Name = "RaceMenuMenu"
+        Me.RaceMenuMenu.Text = "レース選択・予想計算"
+        '
+        'ResultMenuMenu
+        '
+        Me.ResultMenuMenu.Name = "ResultMenuMenu"
+        Me.ResultMenuMenu.Text = "予想結果"
+        '
+        'PastResultDeleteMenu
+        '
+        Me.PastResultDeleteMenu.Name = "PastResultDeleteMenu"
+        Me.PastResultDeleteMenu.Text = "過去の予想結果・削除"
         '
         'InspectionMenu
         '
@@ -152,10 +185,33 @@ Partial Class MainForm
         Me.Label1.TabIndex = 1
         Me.Label1.Text = "Ready!"
         '
+        'Label2
+        '
+        Me.Label2.Font = New System.Drawing.Font("ＭＳ ゴシック", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+        Me.Label2.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.Label2.Location = New System.Drawing.Point(656, 32)
+        Me.Label2.Name = "Label2"
+        Me.Label2.Size = New System.Drawing.Size(136, 16)
+        Me.Label2.TabIndex = 2
+        Me.Label2.Text = "過去の予想結果"
+        '
+        'ListBox1
+        '
+        Me.ListBox1.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _
+                    Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.ListBox1.Font = New System.Drawing.Font("ＭＳ ゴシック", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+        Me.ListBox1.ItemHeight = 12
+        Me.ListBox1.Location = New System.Drawing.Point(656, 52)
+        Me.ListBox1.Name = "ListBox1"
+        Me.ListBox1.Size = New System.Drawing.Size(136, 520)
+        Me.ListBox1.TabIndex = 3
+        '
         'MainForm
         '
         Me.AutoScaleBaseSize = New System.Drawing.Size(5, 12)
         Me.ClientSize = New System.Drawing.Size(800, 600)
+        Me.Controls.Add(Me.ListBox1)
+        Me.Controls.Add(Me.Label2)
         Me.Controls.Add(Me.Label1)
         Me.Controls.Add(Me.MenuStrip1)
         Me.MainMenuStrip = Me.MenuStrip1

@@ -403,6 +403,7 @@ Partial Public Class RaceMenuForm
         '
         Me.AutoScaleBaseSize = New System.Drawing.Size(5, 12)
         Me.ClientSize = New System.Drawing.Size(442, 484)
+        Me.ControlBox = False
         Me.Controls.Add(Me.Label17)
         Me.Controls.Add(Me.Button9)
         Me.Controls.Add(Me.Button8)

@@ -18,6 +18,12 @@ Public Class StartTests
 
     <Fact>
     Public Sub MainFormLoadMakesItsLabelTheStatusText()
+        ' Load fills the kept-predictions list and opens ResultMenu, which read these two tables.
+        MyPath = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName(), "HtMdb")
+        Directory.CreateDirectory(MyPath)
+        File.WriteAllText(Path.Combine(MyPath, "HTExpectation.sql"),
+                          "CREATE TABLE ResultTable (RaNo TEXT, YEAR INTEGER, Month INTEGER, Day INTEGER, TRNAJ TEXT, RaceNo INTEGER);" &
+                          "CREATE TABLE LastTableKeep (RACE TEXT, YEAR INTEGER, Month INTEGER, Day INTEGER, TRNAJ TEXT, RaceNo INTEGER, DGJ TEXT, KYORI INTEGER, TOUSUU INTEGER, NoDatFlg INTEGER);")
         Using f As New MainForm
             f.Show()
             Assert.Equal("Ready!", MyExplainText.Text)
