@@ -10,5 +10,5 @@ fi
 dotnet build tests/TordeVio.Tests/TordeVio.Tests.vbproj -nologo -v q
 # The runner goes beside the tests, so that their base folder is the one that holds the program's HtMdb.
 cp ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/* tests/TordeVio.Tests/bin/
-MONO_IOMAP=all LANG=ja_JP.UTF-8 xvfb-run -a -s "-screen 0 1280x1024x24" \
+MONO_IOMAP=all LANG=ja_JP.UTF-8 timeout 1800 xvfb-run -a -s "-screen 0 1280x1024x24" \
   mono tests/TordeVio.Tests/bin/xunit.console.exe tests/TordeVio.Tests/bin/TordeVio.Tests.dll -parallel none -noappdomain
