@@ -1,0 +1,151 @@
+Imports System.Collections.Generic
+Imports System.Text
+Imports Mono.Data.Sqlite
+
+''' <summary>
+''' Racing data: records written to a JVLINK_DIR folder, served by the racing-data control and read by
+''' JVDImport into HTExpectation.MDB, as the weight, scratch and odds imports call it. Each test writes
+''' the tables it needs as HTExpectation.sql; the program makes the database from it.
+''' </summary>
+Public Class RacingDataTests
+    Implements IDisposable
+
+    Private Shared ReadOnly Sjis As Encoding = Encoding.GetEncoding(932)
+    Private ReadOnly Dir As String = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
+
+    Public Sub New()
+        MyPath = Path.Combine(Dir, "HtMdb")
+        Directory.CreateDirectory(MyPath)
+        Environment.SetEnvironmentVariable("JVLINK_DIR", Path.Combine(Dir, "jv"))
+        MyExplainText = New Label
+        NowYear = 2026 : NowMonth = 12 : NowDay = 15 : NowTrna = 5 : NowRaceNo = 11
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        SqliteConnection.ClearAllPools()
+        Try
+            Directory.Delete(Dir, True)
+        Catch
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub WeightRecordsFillHorseWeightForTheCurrentRaceOnly()
+        ' Slot 1's name holds a character Mono's code page 932 reads as one byte; slot 2 must still
+        ' be read at its own bytes.
+        Dim slots As New List(Of Byte)
+        slots.AddRange(Fld(45, "01", Fld(36, New Byte() {&HED, &H40}, "ホース"), "480+004"))
+        slots.AddRange(Fld(45, "02", Fld(36, "ウマ"), "502-002"))
+        For i As Integer = 3 To 18
+            slots.AddRange(Fld(45, "00"))
+        Next
+        Schema("CREATE TABLE JVDHorseWeight (RACE TEXT, HNo INTEGER, HName TEXT, HWeight INTEGER, PM TEXT, WeightDif TEXT);")
+        WriteRecords("0B11",
+            Fld(845, Head("WH", "1", "20261215", "05", "11"), "12151030", slots.ToArray()),
+            Fld(845, Head("WH", "1", "20261215", "05", "12"), "12151030", slots.ToArray()))
+
+        Dim noData As Boolean
+        JVDAccess.JVDImport(New AxJVDTLabLib.AxJVLink, 2000, "0B11", "20261215", 0, noData, 1, 19)
+
+        Assert.False(noData)
+        Assert.Equal({"052026050811|1|480|+|004", "052026050811|2|502|-|002"},
+                     Sql("SELECT RACE, HNo, HWeight, PM, WeightDif FROM JVDHorseWeight ORDER BY HNo"))
+    End Sub
+
+    <Fact>
+    Public Sub ScratchRecordsFillTorikeshi()
+        Schema("CREATE TABLE JVDTorikeshi (RACE TEXT, HNO INTEGER, Flg INTEGER);")
+        WriteRecords("0B14",
+            Fld(40, Head("WE", "1", "20261215", "05", "12").Substring(0, 25), "121509001121"),
+            Fld(76, Head("AV", "1", "20261215", "05", "11"), "12150930", "07", Fld(36, "ウマ"), "001"),
+            Fld(76, Head("AV", "2", "20261215", "05", "11"), "12150931", "12", Fld(36, "ホース"), "002"))
+
+        Dim noData As Boolean
+        JVDAccess.JVDImport(New AxJVDTLabLib.AxJVLink, 1000, "0B14", "20261215", 0, noData, 1, 10)
+
+        Assert.Equal({"052026050811|7|1", "052026050811|12|2"},
+                     Sql("SELECT RACE, HNO, Flg FROM JVDTorikeshi"))
+    End Sub
+
+    <Fact>
+    Public Sub WinOddsRecordsFillTheWinOddsTables()
+        Dim t As String = " (RACE TEXT, HnoOdds INTEGER, TicketWin TEXT, OddsWin INTEGER);"
+        Schema("CREATE TABLE OddsWinB" & t & "CREATE TABLE OddsWinBB" & t & "CREATE TABLE OddsWin" & t &
+               "CREATE TABLE SelectRace (Race TEXT, BLN INTEGER, HNO INTEGER);" &
+               "INSERT INTO SelectRace VALUES ('052026050811', 11, 1), ('052026050811', 12, 2), ('052026050811', 13, 3);")
+        ' Runner 3 has no odds ("----"); the win slots are 8 bytes from byte 44.
+        WriteRecords("0B30",
+            Fld(960, Head("O1", "1", "20261215", "05", "11"), "12151030", "03037777",
+                "01003502", "02012003", "03----00"))
+
+        Dim noData As Boolean
+        JVDAccess.JVDImport(New AxJVDTLabLib.AxJVLink, 20000, "0B30", "202612150511", 0, noData, 1, 18)
+
+        Assert.Equal({"052026050811|1|01|35", "052026050811|2|02|120"},
+                     Sql("SELECT RACE, HnoOdds, TicketWin, OddsWin FROM OddsWinB"))
+        Assert.Equal({"052026050811|1|1|35", "052026050811|2|2|120", "052026050811|3|3|0"},
+                     Sql("SELECT RACE, HnoOdds, TicketWin, OddsWin FROM OddsWin ORDER BY HnoOdds"))
+    End Sub
+
+    <Fact>
+    Public Sub OpenWithNoMatchingRecordSetsNoDataFlg()
+        WriteRecords("0B30",
+            Fld(960, Head("O1", "1", "20261215", "05", "11"), "12151030", "03037777", "01003502"))
+
+        Dim noData As Boolean = False
+        JVDAccess.JVDImport(New AxJVDTLabLib.AxJVLink, 20000, "0B30", "202612150512", 0, noData, 1, 18)
+
+        Assert.True(noData)
+    End Sub
+
+    ''' <summary>The common header: kind, data kubun, date made, year and MMDD, venue, kaiji, nichiji, race.</summary>
+    Private Shared Function Head(ByVal kind As String, ByVal kubun As String, ByVal ymd As String, ByVal venue As String, ByVal race As String) As String
+        Return kind & kubun & "20261214" & ymd & venue & "0508" & race
+    End Function
+
+    ''' <summary>The Shift-JIS bytes of the parts (text or bytes), padded with spaces to width bytes.</summary>
+    Private Shared Function Fld(ByVal width As Integer, ByVal ParamArray parts As Object()) As Byte()
+        Dim b As New List(Of Byte)
+        For Each p As Object In parts
+            If TypeOf p Is Byte() Then b.AddRange(DirectCast(p, Byte())) Else b.AddRange(Sjis.GetBytes(CStr(p)))
+        Next
+        Do While b.Count < width
+            b.Add(32)
+        Loop
+        Return b.ToArray()
+    End Function
+
+    Private Shared Sub Schema(ByVal sql As String)
+        File.WriteAllText(Path.Combine(MyPath, "HTExpectation.sql"), sql)
+    End Sub
+
+    Private Shared Sub WriteRecords(ByVal spec As String, ByVal ParamArray records As Byte()())
+        Dim d As String = Path.Combine(Environment.GetEnvironmentVariable("JVLINK_DIR"), spec)
+        Directory.CreateDirectory(d)
+        Using s As FileStream = File.Create(Path.Combine(d, "records.txt"))
+            For Each r As Byte() In records
+                s.Write(r, 0, r.Length)
+                s.Write({13, 10}, 0, 2)
+            Next
+        End Using
+    End Sub
+
+    ''' <summary>The rows of a query on the database the program made, each as its fields joined by "|".</summary>
+    Private Shared Function Sql(ByVal text As String) As String()
+        Dim list As New List(Of String)
+        Using cn As New SqliteConnection("Data Source=" & Path.Combine(MyPath, "HTExpectation.MDB") & ";Journal Mode=WAL")
+            cn.Open()
+            Using cmd As New SqliteCommand(text, cn), r As SqliteDataReader = cmd.ExecuteReader()
+                While r.Read()
+                    Dim f(r.FieldCount - 1) As String
+                    For i As Integer = 0 To r.FieldCount - 1
+                        f(i) = CStr(r(i))
+                    Next
+                    list.Add(String.Join("|", f))
+                End While
+            End Using
+        End Using
+        Return list.ToArray()
+    End Function
+
+End Class
