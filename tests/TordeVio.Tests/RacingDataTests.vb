@@ -4,8 +4,8 @@ Imports Mono.Data.Sqlite
 
 ''' <summary>
 ''' Racing data: records written to a JVLINK_DIR folder, served by the racing-data control and read by
-''' JVDImport into HTExpectation.MDB, as the weight, scratch and odds imports call it. Each test writes
-''' the tables it needs as HTExpectation.sql; the program makes the database from it.
+''' JVDImport into HTExpectation.MDB, as the weight, scratch and odds imports call it, on a fresh HtMdb
+''' with the program's schemas.
 ''' </summary>
 Public Class RacingDataTests
     Implements IDisposable
@@ -16,6 +16,9 @@ Public Class RacingDataTests
     Public Sub New()
         MyPath = Path.Combine(Dir, "HtMdb")
         Directory.CreateDirectory(MyPath)
+        For Each f As String In Directory.GetFiles(Path.Combine(Path.GetDirectoryName(GetType(RacingDataTests).Assembly.Location), "HtMdb"), "*.sql")
+            File.Copy(f, Path.Combine(MyPath, Path.GetFileName(f)))
+        Next
         Environment.SetEnvironmentVariable("JVLINK_DIR", Path.Combine(Dir, "jv"))
         MyExplainText = New Label
         NowYear = 2026 : NowMonth = 12 : NowDay = 15 : NowTrna = 5 : NowRaceNo = 11
@@ -39,7 +42,6 @@ Public Class RacingDataTests
         For i As Integer = 3 To 18
             slots.AddRange(Fld(45, "00"))
         Next
-        Schema("CREATE TABLE JVDHorseWeight (RACE TEXT, HNo INTEGER, HName TEXT, HWeight INTEGER, PM TEXT, WeightDif TEXT);")
         WriteRecords("0B11",
             Fld(845, Head("WH", "1", "20261215", "05", "11"), "12151030", slots.ToArray()),
             Fld(845, Head("WH", "1", "20261215", "05", "12"), "12151030", slots.ToArray()))
@@ -54,7 +56,6 @@ Public Class RacingDataTests
 
     <Fact>
     Public Sub ScratchRecordsFillTorikeshi()
-        Schema("CREATE TABLE JVDTorikeshi (RACE TEXT, HNO INTEGER, Flg INTEGER);")
         WriteRecords("0B14",
             Fld(40, Head("WE", "1", "20261215", "05", "12").Substring(0, 25), "121509001121"),
             Fld(76, Head("AV", "1", "20261215", "05", "11"), "12150930", "07", Fld(36, "ウマ"), "001"),
@@ -69,10 +70,9 @@ Public Class RacingDataTests
 
     <Fact>
     Public Sub WinOddsRecordsFillTheWinOddsTables()
-        Dim t As String = " (RACE TEXT, HnoOdds INTEGER, TicketWin TEXT, OddsWin INTEGER);"
-        Schema("CREATE TABLE OddsWinB" & t & "CREATE TABLE OddsWinBB" & t & "CREATE TABLE OddsWin" & t &
-               "CREATE TABLE SelectRace (Race TEXT, BLN INTEGER, HNO INTEGER);" &
-               "INSERT INTO SelectRace VALUES ('052026050811', 11, 1), ('052026050811', 12, 2), ('052026050811', 13, 3);")
+        ' The chosen race's runners go in with the schema, from which the program makes the database.
+        File.AppendAllText(Path.Combine(MyPath, "HTExpectation.sql"),
+            vbLf & "INSERT INTO SelectRace (Race, BLN, HNO) VALUES ('052026050811', 11, 1), ('052026050811', 12, 2), ('052026050811', 13, 3);")
         ' Runner 3 has no odds ("----"); the win slots are 8 bytes from byte 44.
         WriteRecords("0B30",
             Fld(960, Head("O1", "1", "20261215", "05", "11"), "12151030", "03037777",
@@ -114,10 +114,6 @@ Public Class RacingDataTests
         Loop
         Return b.ToArray()
     End Function
-
-    Private Shared Sub Schema(ByVal sql As String)
-        File.WriteAllText(Path.Combine(MyPath, "HTExpectation.sql"), sql)
-    End Sub
 
     Private Shared Sub WriteRecords(ByVal spec As String, ByVal ParamArray records As Byte()())
         Dim d As String = Path.Combine(Environment.GetEnvironmentVariable("JVLINK_DIR"), spec)
