@@ -19,6 +19,9 @@ Public Class MainForm
         Try
             Call mWindowSize()
             MyExplainText = Label1
+            ' The date range of the statistics kept in HTStatistic.MDB, 0 when there are none: the
+            ' statistics screens ask before downloading only when there are some.
+            StaisticDate.statisticDateM()
             MyExplainText.Text = "Ready!"
 
         Catch ex As Exception

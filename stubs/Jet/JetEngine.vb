@@ -17,6 +17,7 @@ Namespace Global.System.Data.OleDb
         ' so opening is cheap and a reader and a writer on the same file never lock each other out.
         Private Shared ReadOnly Files As New Dictionary(Of String, SqliteConnection)
         Private Shared ReadOnly Paths As New Dictionary(Of String, String)
+        Private Shared ReadOnly Inodes As New Dictionary(Of String, Long)
         Private Shared ReadOnly Sqls As New Dictionary(Of SqliteConnection, Dictionary(Of String, String))
 
         Shared Sub New()
@@ -35,7 +36,16 @@ Namespace Global.System.Data.OleDb
                     Paths(connectionString) = path
                 End If
                 Dim db As SqliteConnection = Nothing
-                If Files.TryGetValue(path, db) Then Return db
+                If Files.TryGetValue(path, db) Then
+                    ' A database unpacked over the file (the downloads) is a new file: the
+                    ' connection to the one it replaced is closed and the new one opened.
+                    If Inodes(path) = Inode(path) Then Return db
+                    Files.Remove(path)
+                    SyncLock Sqls
+                        Sqls.Remove(db)
+                    End SyncLock
+                    db.Close()
+                End If
                 Try
                     db = New SqliteConnection("Data Source=" & path & ";Journal Mode=WAL")
                     db.Open()
@@ -46,8 +56,17 @@ Namespace Global.System.Data.OleDb
                     Throw New OleDbException(ex.Message, ex)
                 End Try
                 Files(path) = db
+                Inodes(path) = Inode(path)
                 Return db
             End SyncLock
+        End Function
+
+        Private Shared Function Inode(ByVal path As String) As Long
+            Try
+                Return CLng(New Mono.Unix.UnixFileInfo(path).Inode)
+            Catch ex As Exception
+                Return -1
+            End Try
         End Function
 
         Private Shared Function DataSource(ByVal connectionString As String) As String

@@ -108,11 +108,11 @@ static const char *next_arg(const char *p, char *arg, size_t size)
 
 int Unlha(int hwnd, const char *cmdline, char *output, int size)
 {
-    char arg[4096], archive[4096] = "", folder[4096] = "", tmp[4096], from[8192], to[8192];
+    char arg[4096], archive[4096] = "", folder[4096] = "", tmp[4096], from[8300], to[8192];
     char wopt[4200];
     char *argv[] = { "lha", wopt, archive, NULL };
     const char *p = cmdline;
-    int upper = 0, first = 1, rc;
+    int upper = 0, first = 1, replaced, rc;
     DIR *dir, *there;
     struct dirent *e, *o;
     size_t len;
@@ -158,10 +158,12 @@ int Unlha(int hwnd, const char *cmdline, char *output, int size)
         if (upper)
             for (char *c = arg; *c; c++)
                 *c = (char)toupper((unsigned char)*c);
+        replaced = 0;
         there = opendir(folder);
         while (there != NULL && (o = readdir(there)) != NULL)
             if (strcasecmp(o->d_name, e->d_name) == 0) {
                 snprintf(arg, sizeof arg, "%s", o->d_name);
+                replaced = 1;
                 break;
             }
         if (there != NULL)
@@ -170,6 +172,13 @@ int Unlha(int hwnd, const char *cmdline, char *output, int size)
         if (rename(from, to) != 0) {
             unlink(from);
             rc = 1;
+        } else if (replaced) {
+            /* The database stand-in (stubs/Jet) keeps SQLite's write-ahead log and its index
+               beside each database; those beside a file written over belong to the old one. */
+            snprintf(from, sizeof from, "%s-wal", to);
+            unlink(from);
+            snprintf(from, sizeof from, "%s-shm", to);
+            unlink(from);
         }
     }
     if (dir != NULL)

@@ -18,11 +18,17 @@ Public Class StartTests
 
     <Fact>
     Public Sub MainFormLoadMakesItsLabelTheStatusText()
+        ' Load also reads the date range of the statistics kept in HTStatistic.MDB.
+        MyPath = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
+        Directory.CreateDirectory(MyPath)
+        File.WriteAllText(Path.Combine(MyPath, "HTStatistic.sql"),
+                          "CREATE TABLE ItemsAnalize2 (RACE TEXT, YEAR INTEGER, Month INTEGER); INSERT INTO ItemsAnalize2 VALUES ('R1', 2010, 3);")
         Using f As New MainForm
             f.Show()
             Assert.Equal("Ready!", MyExplainText.Text)
             Assert.Same(f.Controls("Label1"), MyExplainText)
             Assert.True(MyWindowWidth > 0)
+            Assert.Equal("201003", StatisticDateMin)
         End Using
     End Sub
 

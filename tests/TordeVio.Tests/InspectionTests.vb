@@ -1,0 +1,156 @@
+Imports System.Collections.Generic
+Imports System.Linq
+Imports System.Net
+Imports System.Net.Sockets
+Imports System.Threading
+Imports Mono.Data.Sqlite
+
+''' <summary>Statistics download and unpack; past-prediction inspection as a table and as a graph.
+''' Each test writes its tables and rows as a schema file; the program makes the database from it.</summary>
+Public Class InspectionTests
+
+    ' Two turf and two dirt tickets in month 3 of 2012, and a dirt one that ACD 2 leaves out.
+    Private Const Kept As String =
+        "CREATE TABLE ItemsAnalizeKeep (RACE TEXT, BLN INTEGER, YEAR INTEGER, Month INTEGER, DGJ TEXT, ACD INTEGER);" &
+        "CREATE TABLE HitIncomeKeep (RACE TEXT, BLN INTEGER, HitWin INTEGER, IncomeWin REAL, HitPlace INTEGER, IncomePlace REAL);" &
+        "CREATE TABLE StatisticBase2 (SelectedItem TEXT, DGJ TEXT, DNum INTEGER, Hit INTEGER, Income REAL);" &
+        "INSERT INTO ItemsAnalizeKeep VALUES ('R1', 1, 2012, 3, '芝', 0), ('R1', 2, 2012, 3, '芝', 0)," &
+        " ('R2', 1, 2012, 3, 'ダ', 0), ('R2', 2, 2012, 3, 'ダ', 0), ('R2', 3, 2012, 3, 'ダ', 2);" &
+        "INSERT INTO HitIncomeKeep VALUES ('R1', 1, 1, 3.5, 1, 1.6), ('R1', 2, 0, 0, 1, 2.4)," &
+        " ('R2', 1, 0, 0, 0, 0), ('R2', 2, 0, 0, 1, 1.2), ('R2', 3, 1, 9.9, 1, 3.0);"
+
+    <Fact>
+    Public Sub StatisticsFromTheDownloadHostAreUnpackedAndTheirDatesRead()
+        Dim served As String = NewHtMdb()
+        Using cn As New SqliteConnection("Data Source=" & Path.Combine(served, "HTStatistic.MDB"))
+            cn.Open()
+            Using cmd As New SqliteCommand("CREATE TABLE ItemsAnalize2 (RACE TEXT, YEAR INTEGER, Month INTEGER);" &
+                                           "INSERT INTO ItemsAnalize2 VALUES ('R1', 2012, 11), ('R2', 2010, 3);", cn)
+                cmd.ExecuteNonQuery()
+            End Using
+        End Using
+        StoredLzh(Path.Combine(served, "HTStatistic.lzh"), Path.Combine(served, "HTStatistic.MDB"))
+
+        Dim listener As New TcpListener(IPAddress.Loopback, 0)
+        listener.Start()
+        Dim server As New Thread(Sub() Global.DownloadServer.DownloadServer.Serve(listener, served))
+        server.IsBackground = True
+        server.Start()
+        Dim proxy As IWebProxy = WebRequest.DefaultWebProxy
+        ' As http_proxy=http://127.0.0.1:PORT does for the program.
+        WebRequest.DefaultWebProxy = New WebProxy("http://127.0.0.1:" & CType(listener.LocalEndpoint, IPEndPoint).Port)
+        Try
+            MyPath = NewHtMdb("HTStatistic", "CREATE TABLE ItemsAnalize2 (RACE TEXT, YEAR INTEGER, Month INTEGER);")
+            MyExplainText = New Label
+            ' As at the start: no statistics yet, so the form fetches them without asking.
+            StaisticDate.statisticDateM()
+            Assert.Equal("0", StatisticDateMin)
+            InspectionKind = 3
+            Using f As New InspectionGraphChoice
+                f.Show()
+                Assert.Equal("201003", StatisticDateMin)
+                Assert.Equal("201211", StatisticDateMax)
+                Assert.Equal({"-", "2010", "2011", "2012"}, f.ComboBox1.Items.Cast(Of Object).Select(Function(o) o.ToString()))
+            End Using
+            Assert.Empty(Directory.GetFiles(MyPath, "*.lzh"))
+        Finally
+            WebRequest.DefaultWebProxy = proxy
+            listener.Stop()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub PastInspectionTableGivesHitAndReturnRatesPerGroup()
+        MyPath = NewHtMdb("HTInspection", Kept)
+        MyExplainText = New Label
+        InspectionKind = 2
+        Using f As New MultiInspection
+            f.Show()
+            f.CheckBoxDG.Checked = True
+            f.Button2.PerformClick()
+            ' Each row: DGJ, tickets, place (hits, income, hit rate, return rate), win (the same).
+            Assert.Equal({"芝", "2", "2 4 100.0% 200.0%", "1 4 50.0% 175.0%"}, RowOf(f, "芝"))
+            Assert.Equal({"ダ", "2", "1 1 50.0% 60.0%", "0 0 0.0% 0.0%"}, RowOf(f, "ダ"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub PastInspectionGraphCountsTurfAndDirtPerItem()
+        MyPath = NewHtMdb("HTInspection", Kept)
+        MyExplainText = New Label
+        StatisticDateMin = "0"
+        StatisticDateMax = "0"
+        InspectionKind = 4
+        Using f As New InspectionGraphChoice
+            f.Show()
+            f.RadioButton1.Checked = True   ' win return rate
+            f.RadioButton6.Checked = True   ' by month
+            f.Button1.PerformClick()
+            Assert.Equal("戻る", f.Button1.Text)
+        End Using
+        ' The bar is 100 * Income / DNum percent.
+        Assert.Equal({"3|ダ|2|0|0", "3|芝|2|1|175"},
+                     Rows("SELECT SelectedItem, DGJ, DNum, Hit, 100 * Income / DNum FROM StatisticBase2 WHERE DNum > 0 ORDER BY SelectedItem, DGJ"))
+    End Sub
+
+    ''' <summary>The texts, spaces squeezed, of the result row whose first cell is the given DGJ.</summary>
+    Private Shared Function RowOf(ByVal f As MultiInspection, ByVal dgj As String) As String()
+        For row As Integer = 1 To 9
+            Dim r As Integer = row
+            Dim cells() As String = Enumerable.Range(1, 4).Select(
+                Function(c) f.Panel2.Controls("MyLabelVlaue" & r & c)).Where(Function(l) l IsNot Nothing).Select(
+                Function(l) String.Join(" ", l.Text.Split(New Char() {" "c}, StringSplitOptions.RemoveEmptyEntries))).ToArray()
+            If cells.Length = 4 AndAlso cells(0) = dgj Then Return cells
+        Next
+        Return Nothing
+    End Function
+
+    ''' <summary>The rows of a query on the HTInspection database the program made, as "a|b" lines.</summary>
+    Private Shared Function Rows(ByVal sql As String) As String()
+        Dim lines As New List(Of String)
+        Using cn As New SqliteConnection("Data Source=" & Path.Combine(MyPath, "HTInspection.MDB") & ";Journal Mode=WAL")
+            cn.Open()
+            Using cmd As New SqliteCommand(sql, cn), r As SqliteDataReader = cmd.ExecuteReader()
+                While r.Read()
+                    lines.Add(String.Join("|", Enumerable.Range(0, r.FieldCount).Select(Function(i) CStr(r.GetValue(i)))))
+                End While
+            End Using
+        End Using
+        Return lines.ToArray()
+    End Function
+
+    ''' <summary>A fresh HtMdb folder; the database named is made from the schema given.</summary>
+    Private Shared Function NewHtMdb(Optional ByVal mdb As String = Nothing, Optional ByVal schema As String = Nothing) As String
+        Dim dir As String = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName(), "HtMdb")
+        Directory.CreateDirectory(dir)
+        If mdb IsNot Nothing Then File.WriteAllText(Path.Combine(dir, mdb & ".sql"), schema)
+        Return dir
+    End Function
+
+    ''' <summary>An LZH archive holding the file stored (method -lh0-, level-0 header): lha only unpacks.</summary>
+    Private Shared Sub StoredLzh(ByVal archive As String, ByVal file As String)
+        Dim data() As Byte = IO.File.ReadAllBytes(file)
+        Dim name() As Byte = Text.Encoding.ASCII.GetBytes(Path.GetFileName(file))
+        Dim crc As Integer = 0
+        For Each b As Byte In data
+            crc = crc Xor b
+            For k As Integer = 1 To 8
+                crc = If((crc And 1) = 1, (crc >> 1) Xor &HA001, crc >> 1)
+            Next
+        Next
+        Dim head As New MemoryStream
+        Dim w As New BinaryWriter(head)
+        w.Write(Text.Encoding.ASCII.GetBytes("-lh0-"))
+        w.Write(data.Length) : w.Write(data.Length) : w.Write(&H5A210000) : w.Write(CByte(&H20)) : w.Write(CByte(0))
+        w.Write(CByte(name.Length)) : w.Write(name) : w.Write(CUShort(crc))
+        Dim h() As Byte = head.ToArray()
+        Using o As New FileStream(archive, FileMode.Create)
+            o.WriteByte(CByte(h.Length))
+            o.WriteByte(CByte(h.Sum(Function(b) CInt(b)) And &HFF))
+            o.Write(h, 0, h.Length)
+            o.Write(data, 0, data.Length)
+            o.WriteByte(0)
+        End Using
+    End Sub
+
+End Class
