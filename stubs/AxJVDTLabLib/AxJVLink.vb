@@ -40,6 +40,11 @@ Namespace Global.AxJVDTLabLib
         ''' <summary>Set by the designers from their resources; the stand-in keeps no state in it.</summary>
         Public Property OcxState As System.Windows.Forms.AxHost.State
 
+        ' The control has nothing to show: like the real one at run time, it stays out of sight.
+        Public Sub New()
+            Visible = False
+        End Sub
+
         Public Sub BeginInit() Implements System.ComponentModel.ISupportInitialize.BeginInit
         End Sub
 
