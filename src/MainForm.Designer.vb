@@ -216,6 +216,7 @@ Partial Class MainForm
         Me.Controls.Add(Me.MenuStrip1)
         Me.MainMenuStrip = Me.MenuStrip1
         Me.Name = "MainForm"
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
         Me.Text = "TordeVio"
         Me.MenuStrip1.ResumeLayout(False)
         Me.ResumeLayout(False)

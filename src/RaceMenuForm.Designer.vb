@@ -401,7 +401,6 @@ Partial Public Class RaceMenuForm
         '
         'RaceMenuForm
         '
-        Me.AutoScaleBaseSize = New System.Drawing.Size(5, 12)
         Me.ClientSize = New System.Drawing.Size(442, 484)
         Me.ControlBox = False
         Me.Controls.Add(Me.Label17)

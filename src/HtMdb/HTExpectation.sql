@@ -1333,22 +1333,64 @@ CREATE TABLE [馬番の影響データ表] (
 );
 
 -- LastTableKeep: supplied data: no code inserts into it, it ships empty, only read and row-deleted
---   only read (MenuDraw.vb:119, PastResultDelete.vb:213) and row-deleted by ADODB (PastResultDelete.vb:57-74), never inserted
+--   only read (MenuDraw.vb:119, PastResultDelete.vb:213, MainForm's kept list: LastTableKeep.* INTO ResultMain) and row-deleted by
+--   ADODB (PastResultDelete.vb:57-74), never inserted; a kept race's LastTable rows, so LastTable's columns
 CREATE TABLE LastTableKeep (
     RACE TEXT,
+    HTIME TEXT,
     YEAR INTEGER,
     Month INTEGER,
     Day INTEGER,
+    TRNA INTEGER,
     TRNAJ TEXT,
     RaceNo INTEGER,
+    HONDAI TEXT,
+    GRADEJ TEXT,
+    DG INTEGER,
     DGJ TEXT,
     KYORI INTEGER,
+    TRACKJ TEXT,
+    SHUBETUJ TEXT,
     TOUSUU INTEGER,
-    NoDatFlg INTEGER
+    CondGrcd INTEGER,
+    CondWeather INTEGER,
+    CondHno INTEGER,
+    Tenkai INTEGER,
+    BLN INTEGER,
+    [馬券ランク] TEXT,
+    [勝率ランク] TEXT,
+    NoDatFlg INTEGER,
+    DataNum INTEGER,
+    BNO INTEGER,
+    HNO INTEGER,
+    HNAME TEXT,
+    MF INTEGER,
+    MFKanji TEXT,
+    HAGE INTEGER,
+    JockeyWeight REAL,
+    JNO INTEGER,
+    TRNO INTEGER,
+    KISKANJI TEXT,
+    CHOKANJI TEXT,
+    RunChar2 INTEGER,
+    BaseAbl2Lst REAL,
+    AvgL3FAblLst REAL,
+    Probability REAL,
+    ProbOrder INTEGER,
+    Expectation REAL,
+    ExpectOrder INTEGER,
+    AvgOrderRateLst REAL,
+    Odds REAL,
+    OddsGetTime TEXT
 );
 
 -- ExpIndexKeep: supplied data: no code inserts into it, it ships empty, only read and row-deleted
---   only row-deleted by ADODB (PastResultDelete.vb:82-92), never inserted, only RACE used
+--   row-deleted by ADODB (PastResultDelete.vb:82-92), read by MainForm's kept list into ExpIndexMain, never inserted;
+--   a kept race's ExpIndexStock rows, so ExpIndexStock's columns
 CREATE TABLE ExpIndexKeep (
-    RACE TEXT
+    RACE TEXT,
+    HNO INTEGER,
+    BLN INTEGER,
+    ExpIndex INTEGER,
+    ExpIndexWin INTEGER
 );
