@@ -213,6 +213,7 @@ Partial Class MailTransForm
         Me.Controls.Add(Me.ListBox1)
         Me.Controls.Add(Me.Label20)
         Me.Controls.Add(Me.Label6)
+        Me.ControlBox = False
         Me.Name = "MailTransForm"
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
         Me.Text = "予想メール送信"

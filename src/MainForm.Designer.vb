@@ -32,6 +32,8 @@ Partial Class MainForm
     Friend WithEvents Day3Menu As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents Day4Menu As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents SourcePMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MailMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MailTransMenu As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents Label1 As System.Windows.Forms.Label
     Friend WithEvents Label2 As System.Windows.Forms.Label
     Friend WithEvents ListBox1 As System.Windows.Forms.ListBox
@@ -62,6 +64,8 @@ Partial Class MainForm
         Me.Day3Menu = New System.Windows.Forms.ToolStripMenuItem
         Me.Day4Menu = New System.Windows.Forms.ToolStripMenuItem
         Me.SourcePMenu = New System.Windows.Forms.ToolStripMenuItem
+        Me.MailMenu = New System.Windows.Forms.ToolStripMenuItem
+        Me.MailTransMenu = New System.Windows.Forms.ToolStripMenuItem
         Me.Label1 = New System.Windows.Forms.Label
         Me.Label2 = New System.Windows.Forms.Label
         Me.ListBox1 = New System.Windows.Forms.ListBox
@@ -70,7 +74,7 @@ Partial Class MainForm
         '
         'MenuStrip1
         '
-        Me.MenuStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.FileMenu, Me.ForecastMenu, Me.InspectionMenu, Me.DownLoadMenu, Me.HelpMenu})
+        Me.MenuStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.FileMenu, Me.ForecastMenu, Me.InspectionMenu, Me.DownLoadMenu, Me.MailMenu, Me.HelpMenu})
         Me.MenuStrip1.Location = New System.Drawing.Point(0, 0)
         Me.MenuStrip1.Name = "MenuStrip1"
         Me.MenuStrip1.Size = New System.Drawing.Size(800, 24)
@@ -164,6 +168,17 @@ Partial Class MainForm
         '
         Me.SourcePMenu.Name = "SourcePMenu"
         Me.SourcePMenu.Text = "HTSourceP のデータ"
+        '
+        'MailMenu
+        '
+        Me.MailMenu.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.MailTransMenu})
+        Me.MailMenu.Name = "MailMenu"
+        Me.MailMenu.Text = "メール(&M)"
+        '
+        'MailTransMenu
+        '
+        Me.MailTransMenu.Name = "MailTransMenu"
+        Me.MailTransMenu.Text = "予想メール送信"
         '
         'HelpMenu
         '

@@ -23,10 +23,11 @@ Public Class MainForm
             ' statistics screens ask before downloading only when there are some.
             StaisticDate.statisticDateM()
             MyExplainText.Text = "Ready!"
-            ' RaceMenuFormFlg and ResultMenuFlg are True while their form is closed: each form's own
-            ' close button sets its flag again.
+            ' RaceMenuFormFlg, ResultMenuFlg and MailTransFormFlg are True while their form is closed:
+            ' each form's own close button sets its flag again.
             RaceMenuFormFlg = True
             ResultMenuFlg = True
+            MailTransFormFlg = True
             MyListBox2 = ListBox1
             Call MenuDraw.MenuDataDrawM2()
             ' ResultMenu is the left-hand list of the latest results, which every forecast run refills.
@@ -213,6 +214,15 @@ Public Class MainForm
             DownLoadFlg = False
             UnLha32Class.LzhThawM(Folder & "\" & LzhName, Folder & "\")
             Kill(Folder & "\" & LzhName)
+        End If
+    End Sub
+
+    Private Sub MailTransMenu_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MailTransMenu.Click
+        ' Opened once: its close button (Button4) sets MailTransFormFlg again.
+        If MailTransFormFlg = True Then
+            MailTransFormFlg = False
+            Dim MailForm As New MailTransForm
+            MailForm.Show()
         End If
     End Sub
 

@@ -148,54 +148,57 @@ Namespace Global.System.Data.OleDb
     Public NotInheritable Class OleDbDataReader
         Implements IDisposable
 
+        ' The rows are taken when the reader opens and its SQLite statement is finished at once: SQLite
+        ' refuses a DROP TABLE on a connection with a statement still running, which Jet allows (the mail
+        ' run drops and remakes ResultMain while it reads MailRaceList).
         Private ReadOnly Conn As OleDbConnection
-        Private ReadOnly Jet As JetFile
-        Private ReadOnly Cmd As SqliteCommand
-        Private Reader As SqliteDataReader
+        Private ReadOnly Rows As New List(Of Object())
+        Private Row As Integer = -1
+        Private Open As Boolean = True
         Private ReadOnly Names As New Dictionary(Of String, Integer)(StringComparer.OrdinalIgnoreCase)
 
         Friend Sub New(ByVal conn As OleDbConnection, ByVal jet As JetFile, ByVal cmd As SqliteCommand, ByVal reader As SqliteDataReader)
             Me.Conn = conn
-            Me.Jet = jet
-            Me.Cmd = cmd
-            Me.Reader = reader
             For i As Integer = 0 To reader.FieldCount - 1
                 If Not Names.ContainsKey(reader.GetName(i)) Then Names.Add(reader.GetName(i), i)
             Next
+            Try
+                Do While reader.Read()
+                    Dim values(reader.FieldCount - 1) As Object
+                    For i As Integer = 0 To reader.FieldCount - 1
+                        values(i) = JetEngine.Value(reader, i)
+                    Next
+                    Rows.Add(values)
+                Loop
+            Finally
+                reader.Close()
+                cmd.Dispose()
+            End Try
         End Sub
 
         Public Function Read() As Boolean
-            If Reader Is Nothing Then Throw New InvalidOperationException("Invalid attempt to call Read when reader is closed.")
-            SyncLock Jet
-                Try
-                    Return Reader.Read()
-                Catch ex As SqliteException
-                    Throw New OleDbException(ex.Message, ex)
-                End Try
-            End SyncLock
+            If Not Open Then Throw New InvalidOperationException("Invalid attempt to call Read when reader is closed.")
+            If Row < Rows.Count Then Row += 1
+            Return Row < Rows.Count
         End Function
 
         Default Public ReadOnly Property Item(ByVal name As String) As Object
             Get
                 Dim i As Integer
                 If Not Names.TryGetValue(name, i) Then Throw New IndexOutOfRangeException(name)
-                Return JetEngine.Value(Reader, i)
+                Return Rows(Row)(i)
             End Get
         End Property
 
         Public ReadOnly Property IsClosed As Boolean
             Get
-                Return Reader Is Nothing
+                Return Not Open
             End Get
         End Property
 
         Public Sub Close()
-            If Reader Is Nothing Then Return
-            SyncLock Jet
-                Reader.Close()
-                Cmd.Dispose()
-            End SyncLock
-            Reader = Nothing
+            If Not Open Then Return
+            Open = False
             Conn.Closed(Me)
         End Sub
 
