@@ -191,6 +191,7 @@ Partial Class MailTransForm
         'Timer1
         '
         Me.Timer1.Interval = 30000
+        Me.Timer1.SynchronizingObject = Me
         '
         'MailTransForm
         '
