@@ -6,17 +6,15 @@ Imports System.Threading
 Imports Mono.Data.Sqlite
 
 ''' <summary>Statistics download and unpack; past-prediction inspection as a table and as a graph.
-''' Each test writes its tables and rows as a schema file; the program makes the database from it.</summary>
+''' Each test writes the program's schema and its own rows as the schema file; the program makes
+''' the database from it.</summary>
 Public Class InspectionTests
 
     ' Two turf and two dirt tickets in month 3 of 2012, and a dirt one that ACD 2 leaves out.
     Private Const Kept As String =
-        "CREATE TABLE ItemsAnalizeKeep (RACE TEXT, BLN INTEGER, YEAR INTEGER, Month INTEGER, DGJ TEXT, ACD INTEGER);" &
-        "CREATE TABLE HitIncomeKeep (RACE TEXT, BLN INTEGER, HitWin INTEGER, IncomeWin REAL, HitPlace INTEGER, IncomePlace REAL);" &
-        "CREATE TABLE StatisticBase2 (SelectedItem TEXT, DGJ TEXT, DNum INTEGER, Hit INTEGER, Income REAL);" &
-        "INSERT INTO ItemsAnalizeKeep VALUES ('R1', 1, 2012, 3, '芝', 0), ('R1', 2, 2012, 3, '芝', 0)," &
+        "INSERT INTO ItemsAnalizeKeep (RACE, BLN, YEAR, Month, DGJ, ACD) VALUES ('R1', 1, 2012, 3, '芝', 0), ('R1', 2, 2012, 3, '芝', 0)," &
         " ('R2', 1, 2012, 3, 'ダ', 0), ('R2', 2, 2012, 3, 'ダ', 0), ('R2', 3, 2012, 3, 'ダ', 2);" &
-        "INSERT INTO HitIncomeKeep VALUES ('R1', 1, 1, 3.5, 1, 1.6), ('R1', 2, 0, 0, 1, 2.4)," &
+        "INSERT INTO HitIncomeKeep (RACE, BLN, HitWin, IncomeWin, HitPlace, IncomePlace) VALUES ('R1', 1, 1, 3.5, 1, 1.6), ('R1', 2, 0, 0, 1, 2.4)," &
         " ('R2', 1, 0, 0, 0, 0), ('R2', 2, 0, 0, 1, 1.2), ('R2', 3, 1, 9.9, 1, 3.0);"
 
     <Fact>
@@ -24,8 +22,8 @@ Public Class InspectionTests
         Dim served As String = NewHtMdb()
         Using cn As New SqliteConnection("Data Source=" & Path.Combine(served, "HTStatistic.MDB"))
             cn.Open()
-            Using cmd As New SqliteCommand("CREATE TABLE ItemsAnalize2 (RACE TEXT, YEAR INTEGER, Month INTEGER);" &
-                                           "INSERT INTO ItemsAnalize2 VALUES ('R1', 2012, 11), ('R2', 2010, 3);", cn)
+            Using cmd As New SqliteCommand(Schema("HTStatistic") &
+                                           "INSERT INTO ItemsAnalize2 (RACE, YEAR, Month) VALUES ('R1', 2012, 11), ('R2', 2010, 3);", cn)
                 cmd.ExecuteNonQuery()
             End Using
         End Using
@@ -40,7 +38,7 @@ Public Class InspectionTests
         ' As http_proxy=http://127.0.0.1:PORT does for the program.
         WebRequest.DefaultWebProxy = New WebProxy("http://127.0.0.1:" & CType(listener.LocalEndpoint, IPEndPoint).Port)
         Try
-            MyPath = NewHtMdb("HTStatistic", "CREATE TABLE ItemsAnalize2 (RACE TEXT, YEAR INTEGER, Month INTEGER);")
+            MyPath = NewHtMdb("HTStatistic")
             MyExplainText = New Label
             ' As at the start: no statistics yet, so the form fetches them without asking.
             StaisticDate.statisticDateM()
@@ -108,7 +106,7 @@ Public Class InspectionTests
     ''' <summary>The rows of a query on the HTInspection database the program made, as "a|b" lines.</summary>
     Private Shared Function Rows(ByVal sql As String) As String()
         Dim lines As New List(Of String)
-        Using cn As New SqliteConnection("Data Source=" & Path.Combine(MyPath, "HTInspection.MDB") & ";Journal Mode=WAL")
+        Using cn As New SqliteConnection("Data Source=" & Path.Combine(MyPath, "HTInspection.MDB"))
             cn.Open()
             Using cmd As New SqliteCommand(sql, cn), r As SqliteDataReader = cmd.ExecuteReader()
                 While r.Read()
@@ -119,12 +117,16 @@ Public Class InspectionTests
         Return lines.ToArray()
     End Function
 
-    ''' <summary>A fresh HtMdb folder; the database named is made from the schema given.</summary>
-    Private Shared Function NewHtMdb(Optional ByVal mdb As String = Nothing, Optional ByVal schema As String = Nothing) As String
+    ''' <summary>A fresh HtMdb folder; the database named is made from its schema and the rows given.</summary>
+    Private Shared Function NewHtMdb(Optional ByVal mdb As String = Nothing, Optional ByVal rows As String = "") As String
         Dim dir As String = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName(), "HtMdb")
         Directory.CreateDirectory(dir)
-        If mdb IsNot Nothing Then File.WriteAllText(Path.Combine(dir, mdb & ".sql"), schema)
+        If mdb IsNot Nothing Then File.WriteAllText(Path.Combine(dir, mdb & ".sql"), Schema(mdb) & rows)
         Return dir
+    End Function
+
+    Private Shared Function Schema(ByVal mdb As String) As String
+        Return File.ReadAllText(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "HtMdb", mdb & ".sql"))
     End Function
 
     ''' <summary>An LZH archive holding the file stored (method -lh0-, level-0 header): lha only unpacks.</summary>
