@@ -29,7 +29,8 @@ Public Class SplForm
 
             ' Any failure here, such as a missing image, is swallowed by the empty Catch, and the
             ' form still closes on the timer.
-            PictureBox1.Image = Image.FromFile(MyPath & "\LogoHotttipsForSoft2.jpg")
+            ' Read through a file stream, which maps the path's \ as the program's other file reads do.
+            PictureBox1.Image = Image.FromStream(IO.File.OpenRead(MyPath & "\LogoHotttipsForSoft2.jpg"))
 
 
         Catch ex As Exception

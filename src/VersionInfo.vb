@@ -45,7 +45,8 @@ Public Class VersionInfo
                 .SizeMode = System.Windows.Forms.PictureBoxSizeMode.StretchImage
                 .Size = New System.Drawing.Size(341, 123)
                 'イメージファイルをフォーム(ソースバイナリの直下にあること)からロード
-                .Image = Image.FromFile(MyPath & "\LogoDorvirenForSoft2.jpg")
+                ' Read through a file stream, which maps the path's \ as the program's other file reads do.
+                .Image = Image.FromStream(IO.File.OpenRead(MyPath & "\LogoDorvirenForSoft2.jpg"))
             End With
 
             '********  ラベル1（プログラム名）
