@@ -420,10 +420,9 @@ Partial Public Class RaceMenuForm
             MyExplainText.Text = "Calculating Past Data Number!"
             MyExplainText.Refresh()
 
-            ' The thread is started and not joined, so start runs alongside LastTableAddM and the
-            ' ResultTable rebuild that follow.
-            MyThread = New System.Threading.Thread(AddressOf start)
-            MyThread.Start()
+            ' start writes to this form's controls and the status label, so it runs on this form's
+            ' thread: from a second thread Mono's drawing crashes (double free in libgdiplus).
+            Call start()
 
             MyExplainText.Text = "Registering stocked data!"
             MyExplainText.Refresh()
