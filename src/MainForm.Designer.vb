@@ -231,7 +231,8 @@ Partial Class MainForm
         Me.Controls.Add(Me.MenuStrip1)
         Me.MainMenuStrip = Me.MenuStrip1
         Me.Name = "MainForm"
-        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
+        Me.Location = New System.Drawing.Point(150, 0)
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.Manual
         Me.Text = "TordeVio"
         Me.MenuStrip1.ResumeLayout(False)
         Me.ResumeLayout(False)
