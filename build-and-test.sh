@@ -10,5 +10,13 @@ fi
 dotnet build tests/TordeVio.Tests/TordeVio.Tests.vbproj -nologo -v q
 # The runner goes beside the tests, so that their base folder is the one that holds the program's HtMdb.
 cp ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/* tests/TordeVio.Tests/bin/
+log=$(mktemp)
+status=0
 MONO_IOMAP=all LANG=ja_JP.UTF-8 timeout 1800 xvfb-run -a -s "-screen 0 1280x1024x24" \
-  mono tests/TordeVio.Tests/bin/xunit.console.exe tests/TordeVio.Tests/bin/TordeVio.Tests.dll -parallel none -noappdomain
+  mono tests/TordeVio.Tests/bin/xunit.console.exe tests/TordeVio.Tests/bin/TordeVio.Tests.dll -parallel none -noappdomain \
+  | tee "$log" || status=$?
+# The runner's summary as a plain closing line.
+sed -n 's/.*Total: \([0-9]*\), Errors: \([0-9]*\), Failed: \([0-9]*\), Skipped: \([0-9]*\).*/\1 \2 \3 \4/p' "$log" |
+  { read -r total errors failed skipped && echo "$((total - failed - skipped)) passed, $((failed + errors)) failed, $skipped skipped"; }
+rm -f "$log"
+exit $status
