@@ -1,46 +1,23 @@
-Imports System.Collections.Generic
-Imports System.Reflection
-Imports Mono.Data.Sqlite
-
-''' <summary>The database jobs, through the program's own modules, on a temporary HtMdb. Each test
-''' writes its tables and rows as HTExpectation.sql; the program makes the database from it.</summary>
+''' <summary>The database jobs, through the program's own modules, on a temporary HtMdb. The program
+''' makes each database from its schema file: the test's own tables and rows, or the program's.</summary>
 Public Class DatabaseTests
 
-    Private Sub NewHtMdb(ByVal schema As String)
-        MyPath = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName(), "HtMdb")
-        Directory.CreateDirectory(MyPath)
-        File.WriteAllText(Path.Combine(MyPath, "HTExpectation.sql"), schema)
+    ' A fresh HtMdb whose HTExpectation.MDB is made from the test's own tables and rows.
+    Private Shared Sub NewOwnDb(ByVal sql As String)
+        File.WriteAllText(Path.Combine(NewHtMdb(), "HTExpectation.sql"), sql)
     End Sub
-
-    ' The rows of a query on the database the program made, as "a|b|c" lines.
-    Private Function Rows(ByVal sql As String) As String
-        Dim lines As New List(Of String)
-        Using cn As New SqliteConnection("Data Source=" & Path.Combine(MyPath, "HTExpectation.MDB"))
-            cn.Open()
-            Using cmd As New SqliteCommand(sql, cn), r As SqliteDataReader = cmd.ExecuteReader()
-                While r.Read()
-                    Dim cols As New List(Of String)
-                    For i As Integer = 0 To r.FieldCount - 1
-                        cols.Add(If(r.IsDBNull(i), "Null", CStr(r.GetValue(i))))
-                    Next
-                    lines.Add(String.Join("|", cols))
-                End While
-            End Using
-        End Using
-        Return String.Join(" ", lines)
-    End Function
 
     <Fact>
     Public Sub ClearingATableKeepsTheRowsWhoseKeyIsNull()
-        NewHtMdb("CREATE TABLE SelectRace (Race TEXT, BLN INTEGER, HNO INTEGER);" &
+        NewOwnDb("CREATE TABLE SelectRace (Race TEXT, BLN INTEGER, HNO INTEGER);" &
                  "INSERT INTO SelectRace VALUES ('052024010101', 11, 1), (NULL, 12, 2), ('052024010101', 13, 3);")
         CommonInitializeM("SelectRace")
-        Assert.Equal("12", Rows("SELECT BLN FROM SelectRace"))
+        Assert.Equal("12", Rows("HTExpectation", "SELECT BLN FROM SelectRace"))
     End Sub
 
     <Fact>
     Public Sub DataCountCountsTheKeysThatAreNotNull()
-        NewHtMdb("CREATE TABLE MailRaceList (Race TEXT);" &
+        NewOwnDb("CREATE TABLE MailRaceList (Race TEXT);" &
                  "INSERT INTO MailRaceList VALUES ('052024010101'), (NULL), ('052024010102');")
         Assert.Equal(2, DataCount("\HTExpectation.MDB", "MailRaceList", "Race"))
     End Sub
@@ -49,7 +26,7 @@ Public Class DatabaseTests
     ' Horse 12 has no going data and gets the neutral 1 for every factor.
     <Fact>
     Public Sub GoingFactorAndTheFactorListComeOutAsWorkedByHand()
-        NewHtMdb("CREATE TABLE SelectRace (Race TEXT, BLN INTEGER, HNO INTEGER);" &
+        NewOwnDb("CREATE TABLE SelectRace (Race TEXT, BLN INTEGER, HNO INTEGER);" &
                  "CREATE TABLE ConditionTable (RACE TEXT, CondGrcd INTEGER);" &
                  "CREATE TABLE AptitudeGroundCLST (RACE TEXT, BLN INTEGER, AvgGRCD REAL, Ｙ切片 REAL, 傾き REAL);" &
                  "CREATE TABLE ExpAblCal06B1 (Race TEXT, BLN INTEGER, CondGrcd INTEGER, AvgGRCD REAL, Ｙ切片 REAL, 傾き REAL);" &
@@ -63,14 +40,14 @@ Public Class DatabaseTests
         GrcdCalM()
         TotalCalM()
         Assert.Equal("R1|11|1.001|1|1 R1|12|1|1|1",
-                     Rows("SELECT Race, BLN, round(GrcdAbl, 5), WeatherAbl, HnoAbl FROM ExpAblCalLST2 ORDER BY BLN"))
+                     Rows("HTExpectation", "SELECT Race, BLN, round(GrcdAbl, 5), WeatherAbl, HnoAbl FROM ExpAblCalLST2 ORDER BY BLN"))
     End Sub
 
     ' Horse 12 (number 1) has no base-ability row and is scratched: defaults, CancelFlg 1, and
     ' BaseAbl2Lst 1 for its missing FinalAbl1. Horse 11 keeps its values and 2*3 = 6.
     <Fact>
     Public Sub BaseAbilityListTakesDefaultsForMissingRowsInHorseNumberOrder()
-        NewHtMdb("CREATE TABLE SelectRace (Race TEXT, BLN INTEGER, HNO INTEGER);" &
+        NewOwnDb("CREATE TABLE SelectRace (Race TEXT, BLN INTEGER, HNO INTEGER);" &
                  "CREATE TABLE ExpBaseAbl01 (RACE TEXT, BLN INTEGER, RunChar2 INTEGER, DataNum INTEGER, AvgOrderRate REAL, StOrderRate REAL, StAbl REAL, VarAbl REAL, AvgL3FAbl REAL, StL3FAbl REAL, VarL3FAbl REAL);" &
                  "CREATE TABLE JVDTorikeshi (RACE TEXT, HNO INTEGER, Flg INTEGER);" &
                  "CREATE TABLE ExpFinalAbl (Race TEXT, BLN INTEGER, BaseAbl REAL, FinalAbl1 REAL, FinalAbl2 REAL);" &
@@ -83,70 +60,33 @@ Public Class DatabaseTests
                  "INSERT INTO ExpFinalAbl VALUES ('R1', 11, 50, 2, 3), ('R1', 12, 40, NULL, 3);")
         ExpBaseAblLSTM()
         Assert.Equal("12|1|0|1|0.013|0|0|1|40|1 11|2|4|0.5|0.2|0.01|3|0|50|6",
-                     Rows("SELECT BLN, HNO, DataNumLst, AvgOrderRateLst, StOrderRateLst, VarAblLst, RunChar2, CancelFlg, BaseAbl1Lst, BaseAbl2Lst FROM ExpBaseAblLST"))
+                     Rows("HTExpectation", "SELECT BLN, HNO, DataNumLst, AvgOrderRateLst, StOrderRateLst, VarAblLst, RunChar2, CancelFlg, BaseAbl1Lst, BaseAbl2Lst FROM ExpBaseAblLST"))
     End Sub
 
-    ' ResultMenu's make-table: drop the old ResultMain, then SELECT ... INTO it for one race,
-    ' through the program's own OleDb classes, called as the code calls them.
-    <Fact>
-    Public Sub DropThenSelectIntoMakesTheTableAgain()
-        NewHtMdb("CREATE TABLE LastTable (RACE TEXT, HNO INTEGER, HNAME TEXT);" &
-                 "CREATE TABLE ResultMain (RACE TEXT, HNO INTEGER, HNAME TEXT);" &
-                 "INSERT INTO ResultMain VALUES ('OLD', 1, 'old');" &
-                 "INSERT INTO LastTable VALUES ('R1', 2, 'b'), ('R2', 1, 'x'), ('R1', 1, 'a');")
-        Dim program As Assembly = GetType(Module2).Assembly
-        Dim cn As Object = Activator.CreateInstance(program.GetType("System.Data.OleDb.OleDbConnection"),
-                                                    "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & MyPath & "\HTExpectation.MDB")
-        cn.Open()
-        Dim cmd As Object = cn.CreateCommand()
-        cmd.CommandText = "DROP TABLE ResultMain"
-        cmd.ExecuteNonQuery()
-        cmd = cn.CreateCommand()
-        cmd.CommandText = "SELECT LastTable.* INTO ResultMain FROM LastTable WHERE (((LastTable.RACE)=?)) ORDER BY LastTable.HNO;"
-        cmd.Parameters.AddWithValue("@RACE", "R1")
-        cmd.ExecuteNonQuery()
-        ' Dropping a table that is not there fails, as in Jet: the code's On Error relies on it.
-        cmd.CommandText = "DROP TABLE NoSuchTable"
-        Dim failure As Exception = Assert.ThrowsAny(Of Exception)(Sub() cmd.ExecuteNonQuery())
-        Assert.Equal("System.Data.OleDb.OleDbException", failure.GetType().FullName)
-        cn.Close()
-        Assert.Equal("R1|1|a R1|2|b", Rows("SELECT * FROM ResultMain"))
-    End Sub
-
-    ' CoefficientF writes one weight into CoEfTable's row ID = 1 in place.
-    <Fact>
-    Public Sub CoefficientWriteChangesOnlyThatWeightOfRowOne()
-        NewHtMdb("CREATE TABLE CoEfTable (ID INTEGER, CoEf01 INTEGER, CoEf03 INTEGER);" &
-                 "INSERT INTO CoEfTable VALUES (2, 5, 5), (1, 5, 5);")
-        Using f As New CoefficientF
-            GetType(CoefficientF).GetMethod("CoefficientWriteM", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(f, {"RadioButton3", 8})
-        End Using
-        Assert.Equal("2|5|5 1|5|8", Rows("SELECT * FROM CoEfTable"))
-    End Sub
-
-    ' PastResultDelete's scan: delete the current row where RACE matches, MoveNext on. On an empty
-    ' table MoveFirst fails, which ends that procedure.
+    ' PastResultDelete's Button2 scans each kept table and deletes the chosen race's rows (the
+    ' race ID taken back out of its list line), leaving the others; the list is drawn again. Each
+    ' table holds a row: on an empty one MoveFirst fails and the Catch shows a message box.
     <Fact>
     Public Sub ScanAndDeleteRemovesExactlyTheMatchingRows()
-        NewHtMdb("CREATE TABLE LastTableKeep (RACE TEXT, HNO INTEGER); CREATE TABLE ExpIndexKeep (RACE TEXT);" &
-                 "INSERT INTO LastTableKeep VALUES ('A', 1), ('B', 1), ('A', 2), ('C', 1);")
-        Dim ExpMaster As New ADODB.Connection
-        Dim rse As New ADODB.Recordset
-        ExpMaster.ConnectionString = "Provider=Microsoft.Jet.OLEDB.4.0;" & "Data Source=" & MyPath & "\HTExpectation.MDB"
-        ExpMaster.Open()
-        rse.LockType = ADODB.LockTypeEnum.adLockOptimistic
-        rse.Open("Select * From LastTableKeep", ExpMaster)
-        rse.MoveFirst()
-        Do Until rse.EOF
-            If CStr(rse.Fields("race").Value) = "A" Then rse.Delete(ADODB.AffectEnum.adAffectCurrent)
-            rse.MoveNext()
-        Loop
-        rse.Close()
-        rse.Open("Select * From ExpIndexKeep", ExpMaster)
-        Assert.ThrowsAny(Of Exception)(Sub() rse.MoveFirst())
-        rse.Close()
-        ExpMaster.Close()
-        Assert.Equal("B|1 C|1", Rows("SELECT * FROM LastTableKeep"))
+        NewHtMdb()
+        Sql("HTExpectation", "INSERT INTO LastTableKeep (RACE, YEAR, Month, Day, TRNAJ, RaceNo, DGJ, KYORI, TOUSUU, NoDatFlg, HNO) VALUES " &
+            "('052026050301',2026,3,1,'東京',1,'芝',1600,2,0,1), ('052026050302',2026,3,1,'東京',2,'芝',1600,1,0,1)," &
+            "('052026050301',2026,3,1,'東京',1,'芝',1600,2,0,2), ('052026050303',2026,3,1,'東京',3,'芝',1600,1,0,1)",
+            "INSERT INTO ExpIndexKeep (RACE, HNO) VALUES ('052026050301', 1), ('052026050302', 1)")
+        Sql("HTInspection", Array.ConvertAll({"JVDSeiRa", "JVDSeiSe", "JVDSeiHr", "ItemsAnalizeKeep", "HitIncomeKeep"},
+                                             Function(t) "INSERT INTO " & t & " (RACE) VALUES ('052026050302'), ('052026050301')"))
+        MyListBox2 = New ListBox
+        Using f As New PastResultDelete
+            f.Show()
+            f.ListBox1.SelectedIndex = 0
+            f.Button2.PerformClick()
+            Assert.Equal(2, f.ListBox1.Items.Count)
+        End Using
+        Assert.Equal("052026050302|1 052026050303|1", Rows("HTExpectation", "SELECT RACE, HNO FROM LastTableKeep"))
+        Assert.Equal("052026050302", Rows("HTExpectation", "SELECT RACE FROM ExpIndexKeep"))
+        Assert.Equal("052026050302 052026050302 052026050302 052026050302 052026050302",
+                     Rows("HTInspection", "SELECT RACE FROM JVDSeiRa UNION ALL SELECT RACE FROM JVDSeiSe UNION ALL SELECT RACE FROM JVDSeiHr " &
+                          "UNION ALL SELECT RACE FROM ItemsAnalizeKeep UNION ALL SELECT RACE FROM HitIncomeKeep"))
     End Sub
 
 End Class

@@ -1,7 +1,6 @@
 Imports System.Collections.Generic
 Imports System.Reflection
 Imports System.Text
-Imports Mono.Data.Sqlite
 
 ''' <summary>The forecast run (RaceMenuForm), weather and going (ConditionF), the weights (CoefficientF),
 ''' the results menu and kept predictions, on a week of two races of today at venue 05 with three runners
@@ -13,8 +12,7 @@ Public Class ForecastTests
     Private Sub NewWeek()
         Dim d As Date = Today
         Dim ymd As String = d.ToString("yyyyMMdd"), md As String = d.ToString("MMdd")
-        Dim sql As New StringBuilder(File.ReadAllText(Path.Combine(Path.GetDirectoryName(GetType(ForecastTests).Assembly.Location), "HtMdb", "HTExpectation.sql")))
-        sql.AppendLine("INSERT INTO CodeTrna VALUES ('東京');")
+        Dim sql As New StringBuilder("INSERT INTO CodeTrna VALUES ('東京');")
         For r As Integer = 1 To 2
             Dim race As String = Races(r - 1)
             sql.AppendFormat("INSERT INTO RaceRa VALUES ('{0}','1{1}00',{2},{3},{4},5,'東京',{1},'テスト{1}','','1','芝',1600,'左','サラ系',3,1,-1,0);", race, r, d.Year, d.Month, d.Day)
@@ -30,14 +28,8 @@ Public Class ForecastTests
                 sql.AppendLine()
             Next
         Next
-        MyPath = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName(), "HtMdb")
-        Directory.CreateDirectory(MyPath)
-        File.WriteAllText(Path.Combine(MyPath, "HTExpectation.sql"), sql.ToString())
-        For Each mdb As String In {"HTSource", "HTSource2", "HTStatistic", "HTInspection"}
-            File.Copy(Path.Combine(Path.GetDirectoryName(GetType(ForecastTests).Assembly.Location), "HtMdb", mdb & ".sql"), Path.Combine(MyPath, mdb & ".sql"))
-        Next
+        NewHtMdb("HTExpectation", sql.ToString())
 
-        Dim jv As String = Path.Combine(MyPath, "..", "jv")
         Dim o1 As New List(Of String), odds() As Integer = {35, 52, 120}
         For r As Integer = 1 To 2
             Dim rec As String = ("O11" & ymd & ymd & "0505030" & r & md & "1000" & "03").PadRight(43)
@@ -46,46 +38,19 @@ Public Class ForecastTests
             Next
             o1.Add(rec.PadRight(960))
         Next
-        Record(jv, "0B30", o1.ToArray())
-        Record(jv, "0B14", ("AV1" & ymd & ymd & "05050302" & md & "0900" & "03").PadRight(76),
-                           ("WE1" & ymd & ymd & "050503" & md & "0800" & "1231").PadRight(40))
-        Environment.SetEnvironmentVariable("JVLINK_DIR", jv)
-        MyExplainText = New Label
+        Records("0B30", o1.ToArray())
+        Records("0B14", ("AV1" & ymd & ymd & "05050302" & md & "0900" & "03").PadRight(76),
+                        ("WE1" & ymd & ymd & "050503" & md & "0800" & "1231").PadRight(40))
         MyListBox1 = New ListBox
         mWindowSize()
     End Sub
 
-    Private Shared Sub Record(ByVal jv As String, ByVal spec As String, ByVal ParamArray lines() As String)
-        Directory.CreateDirectory(Path.Combine(jv, spec))
-        File.WriteAllText(Path.Combine(jv, spec, "records.txt"), String.Join(vbCrLf, lines) & vbCrLf, Encoding.GetEncoding(932))
-    End Sub
-
-    Private Shared Function Rows(ByVal sql As String) As String
-        Dim lines As New List(Of String)
-        Using cn As New SqliteConnection("Data Source=" & Path.Combine(MyPath, "HTExpectation.MDB"))
-            cn.Open()
-            Using cmd As New SqliteCommand(sql, cn), r As SqliteDataReader = cmd.ExecuteReader()
-                While r.Read()
-                    Dim cols As New List(Of String)
-                    For i As Integer = 0 To r.FieldCount - 1
-                        cols.Add(If(r.IsDBNull(i), "Null", CStr(r.GetValue(i))))
-                    Next
-                    lines.Add(String.Join("|", cols))
-                End While
-            End Using
-        End Using
-        Return String.Join(" ", lines)
-    End Function
-
-    ' The run as the user starts it: both races chosen, Button1; then the thread it starts.
+    ' The run as the user starts it: both races chosen, Button1, which runs the whole forecast.
     Private Shared Sub Run(ByVal f As RaceMenuForm)
         f.Show()
         f.ListBox1.SetSelected(0, True)
         f.ListBox1.SetSelected(1, True)
         f.Button1.PerformClick()
-        While ThreadMoveFlg
-            Application.DoEvents()
-        End While
     End Sub
 
     ' Runs check on the first shown form of type T, then closes it. A modal form blocks the caller;
@@ -116,11 +81,11 @@ Public Class ForecastTests
         Assert.Equal("Ready!", MyExplainText.Text)
         Assert.Equal("052026050301|1|3.5|1 052026050301|2|5.2|2 052026050301|3|12|3 " &
                      "052026050302|1|3.5|1 052026050302|2|5.2|2 052026050302|3|12|3",
-                     Rows("SELECT RACE, HNO, Odds, ProbOrder FROM LastTable ORDER BY RACE, HNO"))
-        Assert.Equal("0|取消", Rows("SELECT Probability, 馬券ランク FROM LastTable WHERE RACE='052026050302' AND HNO=3"))
-        Assert.Equal("0 0 0 0 0 0", Rows("SELECT round(Expectation - Probability / 100 * Odds, 4) FROM LastTable"))
-        Assert.Equal("100 100", Rows("SELECT round(sum(Probability)) FROM LastTable GROUP BY RACE"))
-        Assert.Equal("052026050301|3 052026050302|3", Rows("SELECT RaNo, TOUSUU FROM ResultTable ORDER BY RaNo"))
+                     Rows("HTExpectation", "SELECT RACE, HNO, Odds, ProbOrder FROM LastTable ORDER BY RACE, HNO"))
+        Assert.Equal("0|取消", Rows("HTExpectation", "SELECT Probability, 馬券ランク FROM LastTable WHERE RACE='052026050302' AND HNO=3"))
+        Assert.Equal("0 0 0 0 0 0", Rows("HTExpectation", "SELECT round(Expectation - Probability / 100 * Odds, 4) FROM LastTable"))
+        Assert.Equal("100 100", Rows("HTExpectation", "SELECT round(sum(Probability)) FROM LastTable GROUP BY RACE"))
+        Assert.Equal("052026050301|3 052026050302|3", Rows("HTExpectation", "SELECT RaNo, TOUSUU FROM ResultTable ORDER BY RaNo"))
         Assert.Equal(2, MyListBox1.Items.Count)
     End Sub
 
@@ -143,8 +108,8 @@ Public Class ForecastTests
             Assert.False(f.Button9.Visible)
             Assert.True(f.Button2.Enabled)
         End Using
-        Assert.Equal("3", Rows("SELECT count(*) FROM SelectRace"))
-        Assert.Equal("0", Rows("SELECT count(*) FROM LastTable"))
+        Assert.Equal("3", Rows("HTExpectation", "SELECT count(*) FROM SelectRace"))
+        Assert.Equal("0", Rows("HTExpectation", "SELECT count(*) FROM LastTable"))
     End Sub
 
     ' The WE record (08:00: weather 2, turf 3) applies to both races, which start later.
@@ -155,7 +120,7 @@ Public Class ForecastTests
             f.Show()
             f.Button1.PerformClick()
             Assert.Equal("052026050301|3|2 052026050302|3|2",
-                         Rows("SELECT RACE, CondGrcd, CondWeather FROM ConditionTable ORDER BY RACE"))
+                         Rows("HTExpectation", "SELECT RACE, CondGrcd, CondWeather FROM ConditionTable ORDER BY RACE"))
         End Using
     End Sub
 
@@ -168,7 +133,7 @@ Public Class ForecastTests
             f.TrackBar1.Value = 8
             GetType(TrackBar).GetMethod("OnScroll", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f.TrackBar1, {EventArgs.Empty})
         End Using
-        Assert.Equal("8|5", Rows("SELECT CoEf03, CoEf04 FROM CoEfTable WHERE ID = 1"))
+        Assert.Equal("8|5", Rows("HTExpectation", "SELECT CoEf03, CoEf04 FROM CoEfTable WHERE ID = 1"))
     End Sub
 
     <Fact>
@@ -180,7 +145,7 @@ Public Class ForecastTests
         Dim seen As String = Nothing
         Using m As New ResultMenu
             m.Show()
-            WhenShown(Of ResultForm)(Sub(r) seen = Rows("SELECT HNAME FROM ResultMain ORDER BY HNO"))
+            WhenShown(Of ResultForm)(Sub(r) seen = Rows("HTExpectation", "SELECT HNAME FROM ResultMain ORDER BY HNO"))
             m.ListBox1.SelectedIndex = 1
         End Using
         Assert.Equal("ウマ21 ウマ22 ウマ23", seen)
@@ -194,13 +159,13 @@ Public Class ForecastTests
         Using f As New RaceMenuForm
             Run(f)
         End Using
-        Rows("INSERT INTO LastTableKeep SELECT * FROM LastTable WHERE RACE='052026050301';" &
-             "INSERT INTO ExpIndexKeep SELECT * FROM ExpIndex WHERE RACE='052026050301'")
+        Sql("HTExpectation", "INSERT INTO LastTableKeep SELECT * FROM LastTable WHERE RACE='052026050301'",
+            "INSERT INTO ExpIndexKeep SELECT * FROM ExpIndex WHERE RACE='052026050301'")
         Dim seen As String = Nothing
         Using m As New MainForm
             m.Show()
             WhenShown(Of ResultForm)(Sub(r) seen = MyExpMethod & " " & r.Button4.Text & " " & r.Button10.Enabled & " " &
-                                                   Rows("SELECT count(*) FROM ExpIndexMain"))
+                                                   Rows("HTExpectation", "SELECT count(*) FROM ExpIndexMain"))
             DirectCast(MyListBox2, ListBox).SelectedIndex = 0
         End Using
         Assert.Equal("4 レース結果 False 3", seen)

@@ -1,13 +1,10 @@
-Imports System.Collections.Generic
 Imports System.Linq
 Imports System.Net
 Imports System.Net.Sockets
 Imports System.Threading
-Imports Mono.Data.Sqlite
 
 ''' <summary>Statistics download and unpack; past-prediction inspection as a table and as a graph.
-''' Each test writes the program's schema and its own rows as the schema file; the program makes
-''' the database from it.</summary>
+''' Each test adds its own rows to the program's schema; the program makes the database from it.</summary>
 Public Class InspectionTests
 
     ' Two turf and two dirt tickets in month 3 of 2012, and a dirt one that ACD 2 leaves out.
@@ -20,13 +17,7 @@ Public Class InspectionTests
     <Fact>
     Public Sub StatisticsFromTheDownloadHostAreUnpackedAndTheirDatesRead()
         Dim served As String = NewHtMdb()
-        Using cn As New SqliteConnection("Data Source=" & Path.Combine(served, "HTStatistic.MDB"))
-            cn.Open()
-            Using cmd As New SqliteCommand(Schema("HTStatistic") &
-                                           "INSERT INTO ItemsAnalize2 (RACE, YEAR, Month) VALUES ('R1', 2012, 11), ('R2', 2010, 3);", cn)
-                cmd.ExecuteNonQuery()
-            End Using
-        End Using
+        Sql("HTStatistic", "INSERT INTO ItemsAnalize2 (RACE, YEAR, Month) VALUES ('R1', 2012, 11), ('R2', 2010, 3);")
         StoredLzh(Path.Combine(served, "HTStatistic.lzh"), Path.Combine(served, "HTStatistic.MDB"))
 
         Dim listener As New TcpListener(IPAddress.Loopback, 0)
@@ -38,8 +29,7 @@ Public Class InspectionTests
         ' As http_proxy=http://127.0.0.1:PORT does for the program.
         WebRequest.DefaultWebProxy = New WebProxy("http://127.0.0.1:" & CType(listener.LocalEndpoint, IPEndPoint).Port)
         Try
-            MyPath = NewHtMdb("HTStatistic")
-            MyExplainText = New Label
+            NewHtMdb()
             ' As at the start: no statistics yet, so the form fetches them without asking.
             StaisticDate.statisticDateM()
             Assert.Equal("0", StatisticDateMin)
@@ -59,8 +49,7 @@ Public Class InspectionTests
 
     <Fact>
     Public Sub PastInspectionTableGivesHitAndReturnRatesPerGroup()
-        MyPath = NewHtMdb("HTInspection", Kept)
-        MyExplainText = New Label
+        NewHtMdb("HTInspection", Kept)
         InspectionKind = 2
         Using f As New MultiInspection
             f.Show()
@@ -74,8 +63,7 @@ Public Class InspectionTests
 
     <Fact>
     Public Sub PastInspectionGraphCountsTurfAndDirtPerItem()
-        MyPath = NewHtMdb("HTInspection", Kept)
-        MyExplainText = New Label
+        NewHtMdb("HTInspection", Kept)
         StatisticDateMin = "0"
         StatisticDateMax = "0"
         InspectionKind = 4
@@ -87,8 +75,8 @@ Public Class InspectionTests
             Assert.Equal("戻る", f.Button1.Text)
         End Using
         ' The bar is 100 * Income / DNum percent.
-        Assert.Equal({"3|ダ|2|0|0", "3|芝|2|1|175"},
-                     Rows("SELECT SelectedItem, DGJ, DNum, Hit, 100 * Income / DNum FROM StatisticBase2 WHERE DNum > 0 ORDER BY SelectedItem, DGJ"))
+        Assert.Equal("3|ダ|2|0|0 3|芝|2|1|175",
+                     Rows("HTInspection", "SELECT SelectedItem, DGJ, DNum, Hit, 100 * Income / DNum FROM StatisticBase2 WHERE DNum > 0 ORDER BY SelectedItem, DGJ"))
     End Sub
 
     ''' <summary>The texts, spaces squeezed, of the result row whose first cell is the given DGJ.</summary>
@@ -101,32 +89,6 @@ Public Class InspectionTests
             If cells.Length = 4 AndAlso cells(0) = dgj Then Return cells
         Next
         Return Nothing
-    End Function
-
-    ''' <summary>The rows of a query on the HTInspection database the program made, as "a|b" lines.</summary>
-    Private Shared Function Rows(ByVal sql As String) As String()
-        Dim lines As New List(Of String)
-        Using cn As New SqliteConnection("Data Source=" & Path.Combine(MyPath, "HTInspection.MDB"))
-            cn.Open()
-            Using cmd As New SqliteCommand(sql, cn), r As SqliteDataReader = cmd.ExecuteReader()
-                While r.Read()
-                    lines.Add(String.Join("|", Enumerable.Range(0, r.FieldCount).Select(Function(i) CStr(r.GetValue(i)))))
-                End While
-            End Using
-        End Using
-        Return lines.ToArray()
-    End Function
-
-    ''' <summary>A fresh HtMdb folder; the database named is made from its schema and the rows given.</summary>
-    Private Shared Function NewHtMdb(Optional ByVal mdb As String = Nothing, Optional ByVal rows As String = "") As String
-        Dim dir As String = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName(), "HtMdb")
-        Directory.CreateDirectory(dir)
-        If mdb IsNot Nothing Then File.WriteAllText(Path.Combine(dir, mdb & ".sql"), Schema(mdb) & rows)
-        Return dir
-    End Function
-
-    Private Shared Function Schema(ByVal mdb As String) As String
-        Return File.ReadAllText(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "HtMdb", mdb & ".sql"))
     End Function
 
     ''' <summary>An LZH archive holding the file stored (method -lh0-, level-0 header): lha only unpacks.</summary>

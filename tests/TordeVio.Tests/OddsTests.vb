@@ -129,16 +129,6 @@ Public Class OddsTests
     ''' race chosen as ResultForm chooses it, with MyOddsKind set as its odds button sets it.
     ''' </summary>
     Private Shared Sub OpenRace(ByVal kind As Integer, ByVal withOdds As Boolean)
-        Dim dir As String = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
-        MyPath = Path.Combine(dir, "HtMdb")
-        Directory.CreateDirectory(MyPath)
-        For Each f As String In Directory.GetFiles(Path.Combine(Path.GetDirectoryName(GetType(OddsTests).Assembly.Location), "HtMdb"), "*.sql")
-            File.Copy(f, Path.Combine(MyPath, Path.GetFileName(f)))
-        Next
-        Directory.CreateDirectory(Path.Combine(dir, "jv", "0B30"))
-        Environment.SetEnvironmentVariable("JVLINK_DIR", Path.Combine(dir, "jv"))
-        If withOdds Then File.WriteAllText(Path.Combine(dir, "jv", "0B30", "race.txt"), OddsRecords(), System.Text.Encoding.ASCII)
-
         ' The race's rows go in with the schema the program makes HTExpectation.MDB from.
         Dim rows As New System.Text.StringBuilder
         Dim win() As Integer = {0, 40, 30, 20, 10, 0, 0, 0, 0, 0}
@@ -147,11 +137,11 @@ Public Class OddsTests
                               "VALUES ('{0}', 2026, 12, 13, 6, '阪神', 11, 'テストS', '芝', 9, {1}, {2}, {3}, {4});", Race, Math.Min(h, 8), h, win(h), win(h) / 10)
             rows.AppendFormat("INSERT INTO ExpIndexMain (RACE, BNO, HNO, ExpIndex, ExpIndexWin) VALUES ('{0}', {1}, {2}, 100, 100);", Race, Math.Min(h, 8), h)
         Next
-        File.AppendAllText(Path.Combine(MyPath, "HTExpectation.sql"), rows.ToString())
+        NewHtMdb("HTExpectation", rows.ToString())
+        If withOdds Then Records("0B30", OddsRecords())
         NowRace = Race : NowYear = 2026 : NowMonth = 12 : NowDay = 13 : NowTrna = 6 : NowTrnaJ = "阪神"
         NowRaceNo = 11 : NowHnum = 9 : NowDGJ = "芝" : NowHonDai = "テストS"
         MyOddsKind = kind
-        MyExplainText = New Label
         MyWindowWidth = 1280 : MyWindowHeight = 1024
     End Sub
 
@@ -161,7 +151,7 @@ Public Class OddsTests
     ''' 1.1-1.5, quinella 1-2 3.0, wide 1-2 1.2-1.8, exacta 1-2 5.5, trio 1-2-3 4.5, trifecta 1-2-3 60.0;
     ''' every other combination of the 9 runners costs more than 10.0.
     ''' </summary>
-    Private Shared Function OddsRecords() As String
+    Private Shared Function OddsRecords() As String()
         Dim o1 As Char() = Record("O1", 960)
         For h As Integer = 1 To 9
             Put(o1, 8 * h + 36, Format(h, "00") & Format(If(h = 1, 25, 100 * h), "0000"))
@@ -202,7 +192,7 @@ Public Class OddsTests
                 Next
             Next
         Next
-        Return String.Join(vbCrLf, New String(o1), New String(o2), New String(o3), New String(o4), New String(o5), New String(o6)) & vbCrLf
+        Return {New String(o1), New String(o2), New String(o3), New String(o4), New String(o5), New String(o6)}
     End Function
 
     ''' <summary>A record of the race with its common header and the 9 registered runners.</summary>

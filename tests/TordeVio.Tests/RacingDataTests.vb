@@ -11,16 +11,9 @@ Public Class RacingDataTests
     Implements IDisposable
 
     Private Shared ReadOnly Sjis As Encoding = Encoding.GetEncoding(932)
-    Private ReadOnly Dir As String = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
+    Private ReadOnly Dir As String = Path.GetDirectoryName(NewHtMdb())
 
     Public Sub New()
-        MyPath = Path.Combine(Dir, "HtMdb")
-        Directory.CreateDirectory(MyPath)
-        For Each f As String In Directory.GetFiles(Path.Combine(Path.GetDirectoryName(GetType(RacingDataTests).Assembly.Location), "HtMdb"), "*.sql")
-            File.Copy(f, Path.Combine(MyPath, Path.GetFileName(f)))
-        Next
-        Environment.SetEnvironmentVariable("JVLINK_DIR", Path.Combine(Dir, "jv"))
-        MyExplainText = New Label
         NowYear = 2026 : NowMonth = 12 : NowDay = 15 : NowTrna = 5 : NowRaceNo = 11
     End Sub
 
@@ -42,7 +35,7 @@ Public Class RacingDataTests
         For i As Integer = 3 To 18
             slots.AddRange(Fld(45, "00"))
         Next
-        WriteRecords("0B11",
+        Records("0B11",
             Fld(845, Head("WH", "1", "20261215", "05", "11"), "12151030", slots.ToArray()),
             Fld(845, Head("WH", "1", "20261215", "05", "12"), "12151030", slots.ToArray()))
 
@@ -50,13 +43,13 @@ Public Class RacingDataTests
         JVDAccess.JVDImport(New AxJVDTLabLib.AxJVLink, 2000, "0B11", "20261215", 0, noData, 1, 19)
 
         Assert.False(noData)
-        Assert.Equal({"052026050811|1|480|+|004", "052026050811|2|502|-|002"},
-                     Sql("SELECT RACE, HNo, HWeight, PM, WeightDif FROM JVDHorseWeight ORDER BY HNo"))
+        Assert.Equal("052026050811|1|480|+|004 052026050811|2|502|-|002",
+                     Rows("HTExpectation", "SELECT RACE, HNo, HWeight, PM, WeightDif FROM JVDHorseWeight ORDER BY HNo"))
     End Sub
 
     <Fact>
     Public Sub ScratchRecordsFillTorikeshi()
-        WriteRecords("0B14",
+        Records("0B14",
             Fld(40, Head("WE", "1", "20261215", "05", "12").Substring(0, 25), "121509001121"),
             Fld(76, Head("AV", "1", "20261215", "05", "11"), "12150930", "07", Fld(36, "ウマ"), "001"),
             Fld(76, Head("AV", "2", "20261215", "05", "11"), "12150931", "12", Fld(36, "ホース"), "002"))
@@ -64,8 +57,8 @@ Public Class RacingDataTests
         Dim noData As Boolean
         JVDAccess.JVDImport(New AxJVDTLabLib.AxJVLink, 1000, "0B14", "20261215", 0, noData, 1, 10)
 
-        Assert.Equal({"052026050811|7|1", "052026050811|12|2"},
-                     Sql("SELECT RACE, HNO, Flg FROM JVDTorikeshi"))
+        Assert.Equal("052026050811|7|1 052026050811|12|2",
+                     Rows("HTExpectation", "SELECT RACE, HNO, Flg FROM JVDTorikeshi"))
     End Sub
 
     <Fact>
@@ -74,22 +67,22 @@ Public Class RacingDataTests
         File.AppendAllText(Path.Combine(MyPath, "HTExpectation.sql"),
             vbLf & "INSERT INTO SelectRace (Race, BLN, HNO) VALUES ('052026050811', 11, 1), ('052026050811', 12, 2), ('052026050811', 13, 3);")
         ' Runner 3 has no odds ("----"); the win slots are 8 bytes from byte 44.
-        WriteRecords("0B30",
+        Records("0B30",
             Fld(960, Head("O1", "1", "20261215", "05", "11"), "12151030", "03037777",
                 "01003502", "02012003", "03----00"))
 
         Dim noData As Boolean
         JVDAccess.JVDImport(New AxJVDTLabLib.AxJVLink, 20000, "0B30", "202612150511", 0, noData, 1, 18)
 
-        Assert.Equal({"052026050811|1|01|35", "052026050811|2|02|120"},
-                     Sql("SELECT RACE, HnoOdds, TicketWin, OddsWin FROM OddsWinB"))
-        Assert.Equal({"052026050811|1|1|35", "052026050811|2|2|120", "052026050811|3|3|0"},
-                     Sql("SELECT RACE, HnoOdds, TicketWin, OddsWin FROM OddsWin ORDER BY HnoOdds"))
+        Assert.Equal("052026050811|1|01|35 052026050811|2|02|120",
+                     Rows("HTExpectation", "SELECT RACE, HnoOdds, TicketWin, OddsWin FROM OddsWinB"))
+        Assert.Equal("052026050811|1|1|35 052026050811|2|2|120 052026050811|3|3|0",
+                     Rows("HTExpectation", "SELECT RACE, HnoOdds, TicketWin, OddsWin FROM OddsWin ORDER BY HnoOdds"))
     End Sub
 
     <Fact>
     Public Sub OpenWithNoMatchingRecordSetsNoDataFlg()
-        WriteRecords("0B30",
+        Records("0B30",
             Fld(960, Head("O1", "1", "20261215", "05", "11"), "12151030", "03037777", "01003502"))
 
         Dim noData As Boolean = False
@@ -113,35 +106,6 @@ Public Class RacingDataTests
             b.Add(32)
         Loop
         Return b.ToArray()
-    End Function
-
-    Private Shared Sub WriteRecords(ByVal spec As String, ByVal ParamArray records As Byte()())
-        Dim d As String = Path.Combine(Environment.GetEnvironmentVariable("JVLINK_DIR"), spec)
-        Directory.CreateDirectory(d)
-        Using s As FileStream = File.Create(Path.Combine(d, "records.txt"))
-            For Each r As Byte() In records
-                s.Write(r, 0, r.Length)
-                s.Write({13, 10}, 0, 2)
-            Next
-        End Using
-    End Sub
-
-    ''' <summary>The rows of a query on the database the program made, each as its fields joined by "|".</summary>
-    Private Shared Function Sql(ByVal text As String) As String()
-        Dim list As New List(Of String)
-        Using cn As New SqliteConnection("Data Source=" & Path.Combine(MyPath, "HTExpectation.MDB") & ";Journal Mode=WAL")
-            cn.Open()
-            Using cmd As New SqliteCommand(text, cn), r As SqliteDataReader = cmd.ExecuteReader()
-                While r.Read()
-                    Dim f(r.FieldCount - 1) As String
-                    For i As Integer = 0 To r.FieldCount - 1
-                        f(i) = CStr(r(i))
-                    Next
-                    list.Add(String.Join("|", f))
-                End While
-            End Using
-        End Using
-        Return list.ToArray()
     End Function
 
 End Class

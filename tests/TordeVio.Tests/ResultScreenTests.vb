@@ -1,41 +1,11 @@
 Imports System.Drawing
 Imports System.Text
-Imports Mono.Data.Sqlite
 
 ''' <summary>
 ''' The screens of one race's result: the graphs of predicted time and last 3F, the ticket picks,
 ''' the progeny records of a sire line and the stored result of a past race.
 ''' </summary>
 Public Class ResultScreenTests
-
-    ''' <summary>A fresh HtMdb folder with the program's schemas, made the program's data folder.</summary>
-    Private Shared Sub NewHtMdb()
-        MyPath = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName(), "HtMdb")
-        Directory.CreateDirectory(MyPath)
-        For Each f As String In Directory.GetFiles(Path.Combine(Path.GetDirectoryName(GetType(ResultScreenTests).Assembly.Location), "HtMdb"), "*.sql")
-            File.Copy(f, Path.Combine(MyPath, Path.GetFileName(f)))
-        Next
-        MyExplainText = New Label
-    End Sub
-
-    ''' <summary>Runs SQL on a database of the data folder, made from its schema when new.</summary>
-    Private Shared Sub Sql(ByVal db As String, ByVal ParamArray texts() As String)
-        Dim file As String = Path.Combine(MyPath, db & ".MDB")
-        Dim isNew As Boolean = Not IO.File.Exists(file)
-        Using cn As New SqliteConnection("Data Source=" & file)
-            cn.Open()
-            Using cm As SqliteCommand = cn.CreateCommand()
-                If isNew Then
-                    cm.CommandText = IO.File.ReadAllText(Path.Combine(MyPath, db & ".sql"))
-                    cm.ExecuteNonQuery()
-                End If
-                For Each t As String In texts
-                    cm.CommandText = t
-                    cm.ExecuteNonQuery()
-                Next
-            End Using
-        End Using
-    End Sub
 
     Private Shared Function Texts(ByVal f As Control) As List(Of String)
         Dim all As New List(Of String)
@@ -161,21 +131,12 @@ Public Class ResultScreenTests
     Public Sub ResultPastFormImportsAndShowsTheStoredResultOfTheRace()
         NewHtMdb()
         Sql("HTInspection", "DELETE FROM JVDSeiRa", "DELETE FROM JVDSeiSe", "DELETE FROM JVDSeiHr")
-        Dim dir As String = Path.Combine(Path.GetDirectoryName(MyPath), "jv")
-        Directory.CreateDirectory(Path.Combine(dir, "RACE"))
         Dim hondai As String = "テスト特別" & Space(50)
-        Dim lines As New List(Of Byte())
-        lines.Add(Record("RA", "7", 1272, 28, "1", 33, hondai, 612, "005", 617, "11", 698, "1600", 706, "11", 882, "02", 888, "111"))
-        lines.Add(Record("SE", "7", 555, 28, "3", 29, "05", 41, "ゴバン" & Space(30), 333, "02", 335, "02", 339, "1", 340, "346", 391, "350", 364, "02", 360, "0055"))
-        lines.Add(Record("SE", "7", 555, 28, "2", 29, "03", 41, "サンバン" & Space(28), 333, "01", 335, "01", 339, "1", 340, "345", 391, "345", 364, "01", 360, "0021"))
-        lines.Add(Record("HR", "2", 719, 103, "03", 105, "000000350", 142, "03", 144, "000000120", 155, "05", 157, "000000150"))
-        Using s As New FileStream(Path.Combine(dir, "RACE", "race.txt"), FileMode.Create)
-            For Each l As Byte() In lines
-                s.Write(l, 0, l.Length)
-                s.Write({13, 10}, 0, 2)
-            Next
-        End Using
-        Environment.SetEnvironmentVariable("JVLINK_DIR", dir)
+        Records("RACE",
+            Record("RA", "7", 1272, 28, "1", 33, hondai, 612, "005", 617, "11", 698, "1600", 706, "11", 882, "02", 888, "111"),
+            Record("SE", "7", 555, 28, "3", 29, "05", 41, "ゴバン" & Space(30), 333, "02", 335, "02", 339, "1", 340, "346", 391, "350", 364, "02", 360, "0055"),
+            Record("SE", "7", 555, 28, "2", 29, "03", 41, "サンバン" & Space(28), 333, "01", 335, "01", 339, "1", 340, "345", 391, "345", 364, "01", 360, "0021"),
+            Record("HR", "2", 719, 103, "03", 105, "000000350", 142, "03", 144, "000000120", 155, "05", 157, "000000150"))
         NowRace = "052026050111" : NowYear = 2026 : NowMonth = 12 : NowDay = 13
         ResultKind = 2
         Using f As New ResultPastForm
