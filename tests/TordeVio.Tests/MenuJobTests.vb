@@ -63,18 +63,34 @@ Public Class MenuJobTests
     End Sub
 
     <Fact>
-    Public Sub IkkakuSenkinSaysNoTicketsForARaceWithNoKeyHorse()
-        ' TicketChoiceF's Button2 opens it on the race being shown; ResultMain holds no runner to
-        ' take as a key, and JV-Link has no 0B30 odds of the race.
-        NewHtMdb()
+    Public Sub IkkakuSenkinListsTheTrioOfItsKeyAndPartners()
+        ' Horse 1 is the key: its place index 150 is in group 140-159, worth 150 on turf. Horses 2
+        ' (ProbOrder 2) and 3 (place index 80) are partners; 4 is neither. One O5 record gives
+        ' the trio 1-2-3 odds of 12.3.
+        NewHtMdb("HTSource", "INSERT INTO InspectionByIndex1DG VALUES ('芝', '140-159', 150, 0, 0);")
+        Dim runners As String = ""
+        For Each h As Integer() In {({1, 150, 40, 1}), ({2, 50, 30, 2}), ({3, 80, 20, 3}), ({4, 50, 10, 4})}
+            Sql("HTExpectation", "INSERT INTO ResultMain (RACE, HNO, HNAME, DGJ, TOUSUU, [馬券ランク], DataNum, Probability, ProbOrder, Expectation, Odds) " &
+                "VALUES ('R', " & h(0) & ", 'ウマ" & h(0) & "', '芝', 4, 'A', 1, " & h(2) & ", " & h(3) & ", 1, 2)",
+                "INSERT INTO ExpIndexMain (RACE, HNO, ExpIndex, ExpIndexWin) VALUES ('R', " & h(0) & ", " & h(1) & ", 0)")
+        Next
+        ' Trio slots of 15 characters from position 41, one for each ascending triple of 18 horses.
+        Dim rec As New Text.StringBuilder("O51202612132026121305010111121310000418")
+        rec.Append(" "c)
+        For x As Integer = 1 To 16 : For y As Integer = x + 1 To 17 : For z As Integer = y + 1 To 18
+                    rec.Append(Format(x, "00") & Format(y, "00") & Format(z, "00") & If(x = 1 And y = 2 And z = 3, "000123", Space(6)) & "   ")
+                Next : Next : Next
+        Records("0B30", rec.ToString())
         NowYear = 2026 : NowMonth = 12 : NowDay = 13 : NowTrna = 5 : NowRaceNo = 11
         Using f As New TicketChoiceF
             f.Show()
             f.Button2.PerformClick()
-            Dim ik As IkkakuSenkin = Application.OpenForms.OfType(Of IkkakuSenkin).Single()
-            Using ik
+            Using ik As IkkakuSenkin = Application.OpenForms.OfType(Of IkkakuSenkin).Single()
                 Assert.StartsWith("一獲千金・３連複勝負  2026-12-13", ik.Label1.Text)
-                Assert.Equal({"推奨する馬券はありません。"}, ik.Panel1.Controls.Cast(Of Control).Select(Function(c) c.Text))
+                ' Hit rate: the six finishing orders of 40%, 30% and 20%; expectation 12.3 x 55.119%;
+                ' ★★: (5 key stars + 1 + 1) / 3.
+                Assert.Contains(" 1|-| 2|-| 3|55.119%|    12.3|  6.78|★★",
+                                String.Join("|", ik.Panel1.Controls.Cast(Of Control).Select(Function(c) c.Text)))
             End Using
         End Using
     End Sub
