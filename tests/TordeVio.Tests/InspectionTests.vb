@@ -91,30 +91,4 @@ Public Class InspectionTests
         Return Nothing
     End Function
 
-    ''' <summary>An LZH archive holding the file stored (method -lh0-, level-0 header): lha only unpacks.</summary>
-    Private Shared Sub StoredLzh(ByVal archive As String, ByVal file As String)
-        Dim data() As Byte = IO.File.ReadAllBytes(file)
-        Dim name() As Byte = Text.Encoding.ASCII.GetBytes(Path.GetFileName(file))
-        Dim crc As Integer = 0
-        For Each b As Byte In data
-            crc = crc Xor b
-            For k As Integer = 1 To 8
-                crc = If((crc And 1) = 1, (crc >> 1) Xor &HA001, crc >> 1)
-            Next
-        Next
-        Dim head As New MemoryStream
-        Dim w As New BinaryWriter(head)
-        w.Write(Text.Encoding.ASCII.GetBytes("-lh0-"))
-        w.Write(data.Length) : w.Write(data.Length) : w.Write(&H5A210000) : w.Write(CByte(&H20)) : w.Write(CByte(0))
-        w.Write(CByte(name.Length)) : w.Write(name) : w.Write(CUShort(crc))
-        Dim h() As Byte = head.ToArray()
-        Using o As New FileStream(archive, FileMode.Create)
-            o.WriteByte(CByte(h.Length))
-            o.WriteByte(CByte(h.Sum(Function(b) CInt(b)) And &HFF))
-            o.Write(h, 0, h.Length)
-            o.Write(data, 0, data.Length)
-            o.WriteByte(0)
-        End Using
-    End Sub
-
 End Class

@@ -13,8 +13,7 @@ Public Class MenuJobTests
         Dim served As String = NewHtMdb()
         For Each name As String In {"HTSource", "HTSource2"}
             File.WriteAllText(Path.Combine(served, name & ".MDB"), name & " of this week")
-            GetType(InspectionTests).GetMethod("StoredLzh", BindingFlags.NonPublic Or BindingFlags.Static).Invoke(
-                Nothing, New Object() {Path.Combine(served, name & ".lzh"), Path.Combine(served, name & ".MDB")})
+            StoredLzh(Path.Combine(served, name & ".lzh"), Path.Combine(served, name & ".MDB"))
         Next
 
         Dim listener As New TcpListener(IPAddress.Loopback, 0)
