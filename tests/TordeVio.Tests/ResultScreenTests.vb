@@ -23,7 +23,7 @@ Public Class ResultScreenTests
     End Function
 
     ''' <summary>The topmost row of the bitmap that holds each colour.</summary>
-    Private Shared Function Tops(ByVal bmp As Bitmap) As Dictionary(Of Integer, Integer)
+    Friend Shared Function Tops(ByVal bmp As Bitmap) As Dictionary(Of Integer, Integer)
         Dim top As New Dictionary(Of Integer, Integer)
         For y As Integer = 0 To bmp.Height - 1
             For x As Integer = 0 To bmp.Width - 1
@@ -34,7 +34,7 @@ Public Class ResultScreenTests
         Return top
     End Function
 
-    Private Shared Function Painted(ByVal f As Form) As Bitmap
+    Friend Shared Function Painted(ByVal f As Form) As Bitmap
         Dim bmp As New Bitmap(792, 566)
         Using g As Graphics = Graphics.FromImage(bmp)
             Dim onPaint = GetType(Control).GetMethod("OnPaint", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
@@ -110,7 +110,7 @@ Public Class ResultScreenTests
     End Sub
 
     ''' <summary>A record of the racing data: kind, data-making code, date made, race, fields at byte places.</summary>
-    Private Shared Function Record(ByVal kind As String, ByVal made As String, ByVal length As Integer, ByVal ParamArray fields() As Object) As Byte()
+    Friend Shared Function Record(ByVal kind As String, ByVal made As String, ByVal length As Integer, ByVal ParamArray fields() As Object) As Byte()
         Dim sjis As Encoding = Encoding.GetEncoding(932)
         Dim b(length - 1) As Byte
         For i As Integer = 0 To length - 1
