@@ -2,7 +2,7 @@ Imports System.Drawing
 
 ''' <summary>
 ''' ResultForm's other screens of race 11 at Tokyo on 2026-12-13: the live result (結果速報), the
-''' return index (回収指数), the aptitude index (適性指数) and the graphs of ResultMain (Graph01-03).
+''' return index (回収指数), the aptitude index (適性指数) and the graphs of ResultMain and ResultPastData (Graph01-04).
 ''' </summary>
 Public Class ResultFormScreenTests
 
@@ -85,21 +85,30 @@ Public Class ResultFormScreenTests
 
     ' Graph01 plots each runner's Probability, Graph02 its Expectation, Graph03 its odds, as bars in
     ' its frame's colour (3 red, 4 blue, 6 green): the higher the value, the higher the bar's top.
+    ' Graph04 joins each runner's past 能力２ in ResultPastData by a line of its number's colour
+    ' (2 red, 3 blue).
     <Fact>
-    Public Sub Graph01To03DrawEachRunnersValueFromResultMain()
-        NewHtMdb("HTExpectation", ResultMainRow(1, 3, 40, 0.8, 2.5) & ResultMainRow(2, 4, 20, 1.6, 12.0) & ResultMainRow(3, 6, 30, 1.2, 6.0))
+    Public Sub Graph01To04DrawEachRunnersValue()
+        NewHtMdb("HTExpectation", ResultMainRow(1, 3, 40, 0.8, 2.5) & ResultMainRow(2, 4, 20, 1.6, 12.0) & ResultMainRow(3, 6, 30, 1.2, 6.0) &
+                 "INSERT INTO ResultPastData (RACE,馬番,期日,能力２,事故,TOUSUU) VALUES ('" & Race & "',2,13000,1.06,0,3),('" & Race & "',2,13100,1.04,0,3)," &
+                 "('" & Race & "',3,13000,0.96,0,3),('" & Race & "',3,13100,0.98,0,3);")
+        Sql("HTExpectation")
+        Sql("HTExpectation", Rows("HTExpectation", "SELECT name FROM pragma_table_info('ResultPastData')").Split(" "c).
+            Select(Function(c) "UPDATE ResultPastData SET [" & c & "]=0 WHERE [" & c & "] IS NULL").ToArray())
         SetRace()
         Dim red As Integer = Color.Red.ToArgb(), green As Integer = Color.Green.ToArgb(), blue As Integer = Color.Blue.ToArgb()
-        Using g1 As New Graph01, g2 As New Graph02, g3 As New Graph03
-            For Each g As Form In {g1, g2, g3}
+        Using g1 As New Graph01, g2 As New Graph02, g3 As New Graph03, g4 As New Graph04
+            For Each g As Form In {g1, g2, g3, g4}
                 g.Show()
             Next
             Dim t1 = ResultScreenTests.Tops(ResultScreenTests.Painted(g1))
             Dim t2 = ResultScreenTests.Tops(ResultScreenTests.Painted(g2))
             Dim t3 = ResultScreenTests.Tops(ResultScreenTests.Painted(g3))
+            Dim t4 = ResultScreenTests.Tops(ResultScreenTests.Painted(g4))
             Assert.True(t1(red) < t1(green) And t1(green) < t1(blue))
             Assert.True(t2(blue) < t2(green) And t2(green) < t2(red))
             Assert.True(t3(blue) < t3(green) And t3(green) < t3(red))
+            Assert.True(t4(red) < t4(blue))
         End Using
     End Sub
 
