@@ -3,7 +3,8 @@ Option Explicit On
 Imports System.Data.OleDb
 ''' <summary>
 ''' The predicted running time of each runner (BaseAbl2Lst of ResultMain, the 能力TIME column of
-''' ResultForm), one bar per horse number. Graph06 is the same for the last three furlongs.
+''' ResultForm), one bar per horse number. Graph06 draws another column of ResultMain the same way:
+''' it sets MyColumn and the titles.
 ''' </summary>
 Public Class Graph05
     Dim MyFormSizeX As Integer = 792
@@ -14,9 +15,13 @@ Public Class Graph05
     Dim Hno As Integer
     Dim Bno As Integer
     Dim HName As String
-    Dim BaseAbl2Lst As Single
+    Dim MyValue As Single
+    ''' <summary>The ResultMain column drawn, the graph's title and the y axis title.</summary>
+    Protected MyColumn As String = "BaseAbl2Lst"
+    Protected MyTitle As String = "予測走破タイム"
+    Protected MyAxisTitle As String = "能力タイム"
     ''' <summary>
-    ''' The highest and lowest BaseAbl2Lst in ResultMain, found in Load and used by Paint to size
+    ''' The highest and lowest MyColumn in ResultMain, found in Load and used by Paint to size
     ''' the y axis. Both start at 1, so the axis always shows the 1.000 line.
     ''' </summary>
     Dim MaxAbl As Single
@@ -72,9 +77,9 @@ Public Class Graph05
                 MaxWet = DataCorrectClass.HnoChangeM(dr("CondHno"))
                 Hnum = dr("TOUSUU")
                 Tenkai = DataCorrectClass.TenkaiChangeM(dr("Tenkai"))
-                BaseAbl2Lst = dr("BaseAbl2Lst")
-                If MaxAbl < BaseAbl2Lst Then MaxAbl = BaseAbl2Lst
-                If MinAbl > BaseAbl2Lst Then MinAbl = BaseAbl2Lst
+                MyValue = dr(MyColumn)
+                If MaxAbl < MyValue Then MaxAbl = MyValue
+                If MinAbl > MyValue Then MinAbl = MyValue
             End While
             dr.Close()
             cn.Close()
@@ -83,7 +88,7 @@ Public Class Graph05
             Label1.Size = New Size(400, 16)
             Label1.Location = New System.Drawing.Point(10, 2)
             Label1.Font = New Font("MS UI Gothic", 12, FontStyle.Regular, GraphicsUnit.Point, CType(128, Byte))
-            Label1.Text = "予測走破タイム" & "　" & CStr(YearN) & "-" & CStr(MonthN) & "-" & CStr(DayN) _
+            Label1.Text = MyTitle & "　" & CStr(YearN) & "-" & CStr(MonthN) & "-" & CStr(DayN) _
                      & " " & TrnaJ & " " _
                & Mid(Race, 11, 2) & "R " & HONDAI
 
@@ -117,9 +122,9 @@ Public Class Graph05
                 Hno = dr("HNO")
                 Bno = dr("BNO")
                 HName = dr("HNAME")
-                BaseAbl2Lst = dr("BaseAbl2Lst")
+                MyValue = dr(MyColumn)
                 ' The bar rises from the bottom of the axis (yMin) to the runner's value.
-                GraphPaint.GraphDraw1M(e, CSng(Hno) - xMin, BaseAbl2Lst - yMin, Format(BaseAbl2Lst, "0.000"), HName, CInt(Bno))
+                GraphPaint.GraphDraw1M(e, CSng(Hno) - xMin, MyValue - yMin, Format(MyValue, "0.000"), HName, CInt(Bno))
             End While
             dr.Close()
             cn.Close()
@@ -144,7 +149,7 @@ Public Class Graph05
 
             Label4.AutoSize = False
             Label4.BackColor = Color.WhiteSmoke
-            Label4.Text = "能力タイム"
+            Label4.Text = MyAxisTitle
             Label4.Size = New Size(14, 100)
             Label4.Location = New System.Drawing.Point(10, 64)
 

@@ -1,173 +1,19 @@
 Option Explicit On
 
-Imports System.Data.OleDb
 ''' <summary>
 ''' The predicted time over the last three furlongs of each runner (AvgL3FAblLst of ResultMain,
 ''' the L3F能力TIME column of ResultForm), one bar per horse number, drawn as Graph05 draws the
 ''' running time.
 ''' </summary>
 Public Class Graph06
-    Dim MyFormSizeX As Integer = 792
-    Dim MyFormSizeY As Integer = 566
-    Dim Hnum As Integer 'Number of Head
-    Dim Race As String
+    Inherits Graph05
 
-    Dim Hno As Integer
-    Dim Bno As Integer
-    Dim HName As String
-    Dim AvgL3FAblLst As Single
-    ''' <summary>
-    ''' The highest and lowest AvgL3FAblLst in ResultMain, found in Load and used by Paint to size
-    ''' the y axis. Both start at 1, so the axis always shows the 1.000 line.
-    ''' </summary>
-    Dim MaxAbl As Single
-    Dim MinAbl As Single
-
-    Private Sub Graph06_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Dim cn As OleDbConnection
-        Dim cm As OleDbCommand
-        Dim dr As OleDbDataReader
-        Dim sql As String
-        Dim DGJ, TrnaJ, TRACKJ, SHUBETUJ, HONDAI As String
-        Dim KyoriJ As Integer
-        Dim GrcdJ As String
-        Dim Tenkai As String
-        Dim GradeJ As String
-        Dim Windspeed As String
-        Dim MaxWet As String
-        Dim MonthN As Integer
-        Dim DayN As Integer
-        Dim YearN As Long
-
-        Try
-
-            Me.FormBorderStyle = Windows.Forms.FormBorderStyle.FixedSingle
-            Me.StartPosition = FormStartPosition.CenterScreen
-            Me.Size = New Size(MyFormSizeX, MyFormSizeY)
-            Button1.Location = New System.Drawing.Point(MyFormSizeX - 100, MyFormSizeY - 65)
-            Button1.Size = New Size(80, 24)
-
-            cn = New System.Data.OleDb.OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & Module2.MyPath & "\" & "HTExpectation.MDB")
-
-            MaxAbl = 1
-            MinAbl = 1
-            sql = "SELECT * From ResultMain;"
-            cm = cn.CreateCommand()
-            cm.CommandText = sql
-            cn.Open()
-            dr = cm.ExecuteReader()
-            While dr.Read()
-                Race = dr("RACE")
-                YearN = dr("Year")
-                MonthN = dr("Month")
-                DayN = dr("Day")
-                TrnaJ = dr("TrnaJ")
-                DGJ = dr("DGJ")
-                KyoriJ = dr("Kyori")
-                TRACKJ = dr("TRACKJ")
-                SHUBETUJ = dr("SHUBETUJ")
-                HONDAI = dr("HONDAI")
-                GradeJ = dr("GRADEJ")
-                GrcdJ = DataCorrectClass.GRCDM(dr("CondGrcd"))
-                Windspeed = DataCorrectClass.WeatherChangeM(dr("CondWeather"))
-                MaxWet = DataCorrectClass.HnoChangeM(dr("CondHno"))
-                Hnum = dr("TOUSUU")
-                Tenkai = DataCorrectClass.TenkaiChangeM(dr("Tenkai"))
-                AvgL3FAblLst = dr("AvgL3FAblLst")
-                If MaxAbl < AvgL3FAblLst Then MaxAbl = AvgL3FAblLst
-                If MinAbl > AvgL3FAblLst Then MinAbl = AvgL3FAblLst
-            End While
-            dr.Close()
-            cn.Close()
-
-            Label1.AutoSize = True
-            Label1.Size = New Size(400, 16)
-            Label1.Location = New System.Drawing.Point(10, 2)
-            Label1.Font = New Font("MS UI Gothic", 12, FontStyle.Regular, GraphicsUnit.Point, CType(128, Byte))
-            Label1.Text = "予測ラスト3Fタイム" & "　" & CStr(YearN) & "-" & CStr(MonthN) & "-" & CStr(DayN) _
-                     & " " & TrnaJ & " " _
-               & Mid(Race, 11, 2) & "R " & HONDAI
-
-            Label2.AutoSize = True
-            Label2.Size = New Size(400, 12)
-            Label2.Location = New System.Drawing.Point(10, 20)
-            Label2.Font = New Font("MS UI Gothic", 10, FontStyle.Regular, GraphicsUnit.Point, CType(128, Byte))
-            Label2.Text = DGJ & " " & CStr(KyoriJ) & "m " & TRACKJ + " Grade:" + GradeJ + " " + SHUBETUJ + " " + CStr(Hnum) + "頭" + Chr(13) + Chr(10)
-            Label3.AutoSize = True
-            Label3.Size = New Size(300, 12)
-            Label3.Location = New System.Drawing.Point(410, 24)
-            Label3.Font = New Font("MS UI Gothic", 9, FontStyle.Regular, GraphicsUnit.Point, CType(128, Byte))
-            Label3.Text = "馬場状態:" + GrcdJ + "   天候:" + Windspeed _
-            + "   荒れ具合:" + MaxWet + "   展開予想:" + Tenkai
-
-        Catch ex As Exception
-            MsgBox(Err.Description)
-        End Try
-    End Sub
-
-    Private Sub GraphDraw(ByVal e As System.Windows.Forms.PaintEventArgs, ByVal xMin As Single, ByVal yMin As Single)
-        Try
-            Dim cn As New System.Data.OleDb.OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & Module2.MyPath & "\" & "HTExpectation.MDB")
-            Dim dr As OleDbDataReader
-            Dim sql As String = "SELECT * From ResultMain;"
-            Dim cm As OleDbCommand = cn.CreateCommand
-            cm.CommandText = sql
-            cn.Open()
-            dr = cm.ExecuteReader()
-            While dr.Read()
-                Hno = dr("HNO")
-                Bno = dr("BNO")
-                HName = dr("HNAME")
-                AvgL3FAblLst = dr("AvgL3FAblLst")
-                ' The bar rises from the bottom of the axis (yMin) to the runner's value.
-                GraphPaint.GraphDraw1M(e, CSng(Hno) - xMin, AvgL3FAblLst - yMin, Format(AvgL3FAblLst, "0.000"), HName, CInt(Bno))
-            End While
-            dr.Close()
-            cn.Close()
-        Catch ex As Exception
-            MsgBox(Err.Description)
-        End Try
-
-    End Sub
-    Private Sub Graph06_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles MyBase.Paint
-        Dim Xmax, Ymax, Xmin, Ymin As Single
-
-        Try
-
-            Xmax = Hnum
-            Xmin = 0
-            ' The y axis runs in steps of 0.1 and leaves at least 0.05 below the lowest and above
-            ' the highest value: 0.952 to 1.034 gives 0.9 to 1.1.
-            Ymax = Int(MaxAbl * 10 + 0.5) / 10 + 0.1
-            Ymin = Int(MinAbl * 10 - 0.5) / 10
-
-            GraphPaint.AxisDrawM(e, Xmax, Ymax, Xmin, Ymin, 1, 0.01, 1, 0.05, 1)
-
-            Label4.AutoSize = False
-            Label4.BackColor = Color.WhiteSmoke
-            Label4.Text = "L3F能力タイム"
-            Label4.Size = New Size(14, 100)
-            Label4.Location = New System.Drawing.Point(10, 64)
-
-            Label5.AutoSize = False
-            Label5.BackColor = Color.WhiteSmoke
-            Label5.TextAlign = ContentAlignment.MiddleRight
-            Label5.Text = "馬番"
-            Label5.Size = New Size(100, 14)
-            Label5.Location = New System.Drawing.Point(MyFormSizeX - 120, MyFormSizeY - 88)
-
-            GraphDraw(e, Xmin, Ymin)
-
-        Catch ex As Exception
-            MsgBox(Err.Description)
-        End Try
-    End Sub
-
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
-        Try
-            Me.Close()
-        Catch ex As Exception
-            MsgBox(Err.Description)
-        End Try
+    Public Sub New()
+        MyBase.New()
+        MyColumn = "AvgL3FAblLst"
+        MyTitle = "予測ラスト3Fタイム"
+        MyAxisTitle = "L3F能力タイム"
+        Me.Name = "Graph06"
+        Me.Text = "Graph06"
     End Sub
 End Class
