@@ -53,6 +53,8 @@ Partial Public Class MailTransForm
 
             SendNum = 0
             CalFinishFlg = True
+            ' A send starts with the cancel flag clear: a cancel of an earlier run does not stop it.
+            CalCacelFlg = False
             ' Pumps pending window messages so the wait cursor and status text show before the
             ' buttons change.
             For i = 1 To 1000
@@ -70,9 +72,9 @@ Partial Public Class MailTransForm
 
             MyConnection = New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & MyPath & "\HTExpectation.MDB")
             ListNum = DataCountM.DataCount("\HTExpectation.MDB", "MailRaceList", "Race")
-            ' ReDim gives indexes 0 to ListNum, so every EntryNo in MailRaceList must fall in that
-            ' range or the lookup below throws into the inner Catch.
-            ReDim AlreadySend(ListNum)
+            ' ReDim gives indexes 0 to EntryNo, the highest number given to an entry, so every
+            ' EntryNo in MailRaceList falls in that range.
+            ReDim AlreadySend(EntryNo)
             For i = 1 To ListNum
                 AlreadySend(i) = False
             Next

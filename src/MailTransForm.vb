@@ -288,8 +288,7 @@ Partial Public Class MailTransForm
             Else
 
                 For Each SelectData In Me.ListBox2.SelectedItems
-                    ' Keeps the entry counter in step with removed entries.
-                    EntryNo = EntryNo - 1
+                    ' The entry counter stays as it is, so the next entry gets a number of its own.
                     RaceNo = VB.Mid(SelectData, 4, 12)
 
                     ' The connection is opened and closed again for each selected item.
@@ -356,6 +355,7 @@ Partial Public Class MailTransForm
 
             SendNum = 0
             CalFinishFlg = True
+            CalCacelFlg = False
 
             ' Lets pending window messages run so the wait cursor and label update before the
             ' buttons are disabled.
@@ -375,9 +375,9 @@ Partial Public Class MailTransForm
             myconnection = New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & MyPath & "\HTExpectation.MDB")
             ListNum = DataCount("\HTExpectation.MDB", "MailRaceList", "Race")
 
-            ' Indexes run from 0 to ListNum, so EntryNo values from 1 to ListNum index AlreadySend
-            ' directly. A larger EntryNo raises an error in the timer handler.
-            ReDim AlreadySend(ListNum)
+            ' Indexes run from 0 to EntryNo, the highest number given to an entry, so every EntryNo
+            ' in MailRaceList indexes AlreadySend directly.
+            ReDim AlreadySend(EntryNo)
             For WaitTime = 1 To ListNum
                 AlreadySend(WaitTime) = False
             Next

@@ -12,11 +12,13 @@ Partial Public Class RaceMenuForm
     ''' ability and cancellation steps, then imports odds and computes probability and expectation
     ''' per race, and finally rebuilds LastTable, ResultTable and the result menu. CalCacelFlg is
     ''' checked only between steps, so a cancel takes effect at the next check, never inside a step.
-    ''' Each check resets the flag, re-enables the controls through ObjRenew and jumps to L0.
+    ''' Each check resets the flag, re-enables the controls through ObjRenew and jumps to L0. A run
+    ''' starts with the flag clear, so a cancel that came after the last check does not stop it.
     ''' </summary>
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         Try
             ThreadMoveFlg = True
+            CalCacelFlg = False
             Cursor.Current = Cursors.WaitCursor
             ' The wait cursor and Button9 are painted before the long work starts. The DoEvents
             ' calls that follow also let pending clicks run on this same thread during the

@@ -112,6 +112,21 @@ Public Class ForecastTests
         Assert.Equal("0", Rows("HTExpectation", "SELECT count(*) FROM LastTable"))
     End Sub
 
+    ' 予想開始 with no race chosen says so and leaves Button9 shown; pressed then, it does not stop
+    ' the next run, which starts with the flag clear and builds LastTable.
+    <Fact>
+    Public Sub Button9BeforeARunLeavesTheRunWhole()
+        NewWeek()
+        Using f As New RaceMenuForm
+            f.Show()
+            Assert.Equal({"レースが選択されていません。1レース以上選択してから予想を開始してください。"},
+                         MessagesOf(Sub() f.Button1.PerformClick()))
+            f.Button9.PerformClick()
+            Run(f)
+        End Using
+        Assert.Equal("6", Rows("HTExpectation", "SELECT count(*) FROM LastTable"))
+    End Sub
+
     ' The WE record (08:00: weather 2, turf 3) applies to both races, which start later.
     <Fact>
     Public Sub ConditionButton1AppliesTodaysWeatherRecords()

@@ -74,6 +74,27 @@ Friend Module TestData
         End Using
     End Sub
 
+    ''' <summary>
+    ''' Runs the steps, answering each message box they show, and returns the boxes' messages: a box
+    ''' then fails the test instead of blocking the run.
+    ''' </summary>
+    Function MessagesOf(ByVal steps As Action) As List(Of String)
+        Dim seen As New List(Of String)
+        Dim idle As EventHandler = Sub()
+                                       Dim box As Form = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.GetType().Name = "MessageBoxForm")
+                                       If box Is Nothing Then Return
+                                       seen.Add(CStr(box.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(box)))
+                                       box.Close()
+                                   End Sub
+        AddHandler Application.Idle, idle
+        Try
+            steps()
+        Finally
+            RemoveHandler Application.Idle, idle
+        End Try
+        Return seen
+    End Function
+
     ''' <summary>An LZH archive holding the file stored (method -lh0-, level-0 header): lha only unpacks.</summary>
     Sub StoredLzh(ByVal archive As String, ByVal file As String)
         Dim data() As Byte = IO.File.ReadAllBytes(file)
