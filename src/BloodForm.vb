@@ -135,19 +135,6 @@ Public Class BloodForm
             Dim NewLb1 As Label
             Dim MyMyLabel As String
 
-            KETTOFNo = 0
-            KETTOF = ""
-            KETTOMNo = 0
-            KETTOM = ""
-            KETTOFFNo = 0
-            KETTOFF = ""
-            KETTOFMNo = 0
-            KETTOFM = ""
-            KETTOMFNo = 0
-            KETTOMF = ""
-            KETTOMMNo = 0
-            KETTOMM = ""
-
             RecordCount = 0
 
             MyMyLabel = "NowBloodTable"
@@ -177,6 +164,20 @@ Public Class BloodForm
                 MyHname = MyDataReaderE("HNAME")
                 MyBLN = MyDataReaderE("BLN")
                 MyRace = MyDataReaderE("RACE")
+
+                ' Cleared for each runner, so one with no JVDUmaThisWeek row shows no pedigree.
+                KETTOFNo = 0
+                KETTOF = ""
+                KETTOMNo = 0
+                KETTOM = ""
+                KETTOFFNo = 0
+                KETTOFF = ""
+                KETTOFMNo = 0
+                KETTOFM = ""
+                KETTOMFNo = 0
+                KETTOMF = ""
+                KETTOMMNo = 0
+                KETTOMM = ""
 
                 ' The padding gives every horse number two characters, so the per-runner label
                 ' names have a fixed layout. Column 3 for horse 7 gives "MyLabel307".

@@ -125,10 +125,10 @@ Public Class Graph04
             ' The first paint shows horse numbers 1 to 6.
             MaxHno = 6
             MinHno = 1
-            ' These seeds are replaced by the first row. If no rows are read they stay as they
-            ' are, so MinDate 10000 puts the axis start at 1990 + 27 = 2017.
+            ' These seeds are replaced by the first row: MinDate starts above any day count from
+            ' 1990 (100000 days is the year 2263), so the earliest past race starts the axis.
             MaxDate = 0
-            MinDate = 10000
+            MinDate = 100000
             MaxAbl = 0
             MinAbl = 1
 

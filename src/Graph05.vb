@@ -21,6 +21,13 @@ Public Class Graph05
     Protected MyTitle As String = "予測走破タイム"
     Protected MyAxisTitle As String = "能力タイム"
     ''' <summary>
+    ''' The y axis: a tick every MyTick, a label every MyLabelStep, both ends on steps of 1 /
+    ''' MyPerUnit. Graph06 sets steps for its last-3F times of some 31 to 39 seconds.
+    ''' </summary>
+    Protected MyTick As Single = 0.01
+    Protected MyLabelStep As Single = 0.05
+    Protected MyPerUnit As Single = 10
+    ''' <summary>
     ''' The highest and lowest MyColumn in ResultMain, found in Load and used by Paint to size
     ''' the y axis. Both start at 1, so the axis always shows the 1.000 line.
     ''' </summary>
@@ -140,12 +147,12 @@ Public Class Graph05
 
             Xmax = Hnum
             Xmin = 0
-            ' The y axis runs in steps of 0.1 and leaves at least 0.05 below the lowest and above
-            ' the highest value: 0.952 to 1.034 gives 0.9 to 1.1.
-            Ymax = Int(MaxAbl * 10 + 0.5) / 10 + 0.1
-            Ymin = Int(MinAbl * 10 - 0.5) / 10
+            ' The y axis runs in steps of 1 / MyPerUnit (0.1) and leaves at least half a step below
+            ' the lowest and above the highest value: 0.952 to 1.034 gives 0.9 to 1.1.
+            Ymax = Int(MaxAbl * MyPerUnit + 0.5) / MyPerUnit + 1 / MyPerUnit
+            Ymin = Int(MinAbl * MyPerUnit - 0.5) / MyPerUnit
 
-            GraphPaint.AxisDrawM(e, Xmax, Ymax, Xmin, Ymin, 1, 0.01, 1, 0.05, 1)
+            GraphPaint.AxisDrawM(e, Xmax, Ymax, Xmin, Ymin, 1, MyTick, 1, MyLabelStep, 1)
 
             Label4.AutoSize = False
             Label4.BackColor = Color.WhiteSmoke

@@ -13,6 +13,9 @@ Public Class Graph06
         MyColumn = "AvgL3FAblLst"
         MyTitle = "予測ラスト3Fタイム"
         MyAxisTitle = "L3F能力タイム"
+        MyTick = 1
+        MyLabelStep = 5
+        MyPerUnit = 1
         Me.Name = "Graph06"
         Me.Text = "Graph06"
     End Sub

@@ -41,8 +41,8 @@ Public Class HorseWeightForm
             '========== 馬体重収得済みの場合・・・ ==========
             '----- 馬体重、描画
             Call WeightDrawM()
-            '----- ラベル初期化
-            Label1.Text = ""
+            '----- ラベル初期化 (the no-data message stays)
+            If HorseWeightDataFlg = True Then Label1.Text = ""
         Catch ex As Exception
             MsgBox(Err.Description)
         End Try

@@ -541,7 +541,12 @@ JVDImportDataExit:
                     MyCom.Parameters.AddWithValue("?", CStr(Trno))
                     MyCom.Parameters.AddWithValue("?", CStr(Fav))
                     MyCom.Parameters.AddWithValue("?", CStr(OddsValue))
+                    ' A race that a later import brings again replaces its stored runner.
+                    Dim DelCom As New System.Data.OleDb.OleDbCommand("DELETE FROM JVDSeiSe WHERE RACE = ? AND HNO = ?", MyCon)
+                    DelCom.Parameters.AddWithValue("?", RaceBaSein)
+                    DelCom.Parameters.AddWithValue("?", UmaBan)
                     MyCon.Open()
+                    DelCom.ExecuteNonQuery()
                     MyCom.ExecuteNonQuery()
                     MyCon.Close()
                 ElseIf DataMethod = 2 And NowRace = RaceBaSein Then
@@ -694,7 +699,11 @@ JVDImportDataExit:
                     MyCom.Parameters.AddWithValue("?", CStr(Baba))
                     MyCom.Parameters.AddWithValue("?", CStr(Baba2))
                     MyCom.Parameters.AddWithValue("?", CStr(Tousuu))
+                    ' A race that a later import brings again replaces its stored row.
+                    Dim DelCom As New System.Data.OleDb.OleDbCommand("DELETE FROM JVDSeiRa WHERE RACE = ?", MyCon)
+                    DelCom.Parameters.AddWithValue("?", RaceBaSein)
                     MyCon.Open()
+                    DelCom.ExecuteNonQuery()
                     MyCom.ExecuteNonQuery()
                     MyCon.Close()
                 ElseIf DataMethod = 2 And NowRace = RaceBaSein Then
@@ -922,7 +931,11 @@ JVDImportDataExit:
                     For Each HrValue As String In HrValues
                         MyCom.Parameters.AddWithValue("?", HrValue)
                     Next
+                    ' A race that a later import brings again replaces its stored payouts.
+                    Dim DelCom As New System.Data.OleDb.OleDbCommand("DELETE FROM JVDSeiHr WHERE Race = ?", MyCon)
+                    DelCom.Parameters.AddWithValue("?", RaceBaSein)
                     MyCon.Open()
+                    DelCom.ExecuteNonQuery()
                     MyCom.ExecuteNonQuery()
                     MyCon.Close()
                 ElseIf DataMethod = 2 And NowRace = RaceBaSein Then

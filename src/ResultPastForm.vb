@@ -150,7 +150,11 @@ Public Class ResultPastForm
                 .Size = New System.Drawing.Size(80, 24)
             End With
 
-            MyRaceM()
+            ' Without a stored result the message is shown and the form does not open.
+            If MyRaceM() = False Then
+                Close()
+                Exit Sub
+            End If
             MyValueDrawM()
 
             'レースコントロール
@@ -198,9 +202,10 @@ Public Class ResultPastForm
 
     ''' <summary>
     ''' Finds the RACE key of the race ResultKind names among the stored results. If it is not
-    ''' there, the stored results made from the race date on are imported first.
+    ''' there, the stored results made from the race date on are imported first. False when it is
+    ''' not there after that either.
     ''' </summary>
-    Private Sub MyRaceM()
+    Private Function MyRaceM() As Boolean
         Dim MyYMD As String
         Dim NoDataFlg As Boolean
 
@@ -218,13 +223,15 @@ Public Class ResultPastForm
                 MyExplainText.Text = "Ready!"
                 If MyRaceFindM(MyYMD) = False Then
                     MsgBox("確定情報はありません！")
+                    Exit Function
                 End If
             End If
+            MyRaceM = True
 
         Catch ex As Exception
             MsgBox(Err.Description)
         End Try
-    End Sub
+    End Function
 
     Private Function MyRaceFindM(ByVal MyYMD As String) As Boolean
         Dim conRs As System.Data.OleDb.OleDbConnection

@@ -109,7 +109,8 @@ Partial Module TicketChice
             ElseCount = 0
 
             ' "-" marks an empty slot and is written to the table as-is when a tier has fewer
-            ' horses than slots.
+            ' horses than slots. The slots are text, so they are compared with CStr of HNO: "-"
+            ' against the number itself would have to convert to a number.
             Hit1 = "-"
             Hit2 = "-"
             Hit3 = "-"
@@ -217,7 +218,7 @@ Partial Module TicketChice
 
                         ' A horse number already in the tier does not advance the count, so a
                         ' repeated entry is not listed twice.
-                        If Hit1 <> ChcMainDr("HNO") Then
+                        If Hit1 <> CStr(ChcMainDr("HNO")) Then
 
                             Hit4Count = Hit4Count + 1
                             Hit2 = ChcMainDr("HNO")
@@ -226,7 +227,7 @@ Partial Module TicketChice
 
                     ElseIf (MyExpIndex >= 200 Or MyExpIndexWin >= 200) And Hit4Count = 2 And ChcMainDr("Odds") > 0 Then
 
-                        If Hit1 <> ChcMainDr("HNO") And Hit2 <> ChcMainDr("HNO") Then
+                        If Hit1 <> CStr(ChcMainDr("HNO")) And Hit2 <> CStr(ChcMainDr("HNO")) Then
 
                             Hit4Count = Hit4Count + 1
                             Hit3 = ChcMainDr("HNO")
@@ -235,7 +236,7 @@ Partial Module TicketChice
 
                     ElseIf (MyExpIndex >= 200 Or MyExpIndexWin >= 200) And Hit4Count = 3 And ChcMainDr("Odds") > 0 Then
 
-                        If Hit1 <> ChcMainDr("HNO") And Hit2 <> ChcMainDr("HNO") And Hit3 <> ChcMainDr("HNO") Then
+                        If Hit1 <> CStr(ChcMainDr("HNO")) And Hit2 <> CStr(ChcMainDr("HNO")) And Hit3 <> CStr(ChcMainDr("HNO")) Then
 
                             Hit4Count = Hit4Count + 1
                             Hit4 = ChcMainDr("HNO")
@@ -249,7 +250,7 @@ Partial Module TicketChice
                     ' already placed in tier A is skipped.
                     If (MyExpIndex >= 140 And MyExpIndex < 200 Or MyExpIndexWin >= 140 And MyExpIndexWin < 200) And Hit3Count = 0 And ChcMainDr("Odds") > 0 Then
 
-                        If Hit1 <> ChcMainDr("HNO") And Hit2 <> ChcMainDr("HNO") And Hit3 <> ChcMainDr("HNO") And Hit4 <> ChcMainDr("HNO") Then
+                        If Hit1 <> CStr(ChcMainDr("HNO")) And Hit2 <> CStr(ChcMainDr("HNO")) And Hit3 <> CStr(ChcMainDr("HNO")) And Hit4 <> CStr(ChcMainDr("HNO")) Then
 
                             Hit3Count = Hit3Count + 1
                             Hit5 = ChcMainDr("HNO")
@@ -258,9 +259,9 @@ Partial Module TicketChice
 
                     ElseIf (MyExpIndex >= 140 And MyExpIndex < 200 Or MyExpIndexWin >= 140 And MyExpIndexWin < 200) And Hit3Count = 1 And ChcMainDr("Odds") > 0 Then
 
-                        If Hit1 <> ChcMainDr("HNO") And Hit2 <> ChcMainDr("HNO") And Hit3 <> ChcMainDr("HNO") And Hit4 <> ChcMainDr("HNO") Then
+                        If Hit1 <> CStr(ChcMainDr("HNO")) And Hit2 <> CStr(ChcMainDr("HNO")) And Hit3 <> CStr(ChcMainDr("HNO")) And Hit4 <> CStr(ChcMainDr("HNO")) Then
 
-                            If Hit5 <> ChcMainDr("HNO") Then
+                            If Hit5 <> CStr(ChcMainDr("HNO")) Then
 
                                 Hit3Count = Hit3Count + 1
                                 Hit6 = ChcMainDr("HNO")
@@ -271,9 +272,9 @@ Partial Module TicketChice
 
                     ElseIf (MyExpIndex >= 140 And MyExpIndex < 200 Or MyExpIndexWin >= 140 And MyExpIndexWin < 200) And Hit3Count = 2 And ChcMainDr("Odds") > 0 Then
 
-                        If Hit1 <> ChcMainDr("HNO") And Hit2 <> ChcMainDr("HNO") And Hit3 <> ChcMainDr("HNO") And Hit4 <> ChcMainDr("HNO") Then
+                        If Hit1 <> CStr(ChcMainDr("HNO")) And Hit2 <> CStr(ChcMainDr("HNO")) And Hit3 <> CStr(ChcMainDr("HNO")) And Hit4 <> CStr(ChcMainDr("HNO")) Then
 
-                            If Hit5 <> ChcMainDr("HNO") And Hit6 <> ChcMainDr("HNO") Then
+                            If Hit5 <> CStr(ChcMainDr("HNO")) And Hit6 <> CStr(ChcMainDr("HNO")) Then
 
                                 Hit3Count = Hit3Count + 1
                                 Hit7 = ChcMainDr("HNO")
@@ -284,9 +285,9 @@ Partial Module TicketChice
 
                     ElseIf (MyExpIndex >= 140 And MyExpIndex < 200 Or MyExpIndexWin >= 140 And MyExpIndexWin < 200) And Hit3Count = 3 And ChcMainDr("Odds") > 0 Then
 
-                        If Hit1 <> ChcMainDr("HNO") And Hit2 <> ChcMainDr("HNO") And Hit3 <> ChcMainDr("HNO") And Hit4 <> ChcMainDr("HNO") Then
+                        If Hit1 <> CStr(ChcMainDr("HNO")) And Hit2 <> CStr(ChcMainDr("HNO")) And Hit3 <> CStr(ChcMainDr("HNO")) And Hit4 <> CStr(ChcMainDr("HNO")) Then
 
-                            If Hit5 <> ChcMainDr("HNO") And Hit6 <> ChcMainDr("HNO") And Hit7 <> ChcMainDr("HNO") Then
+                            If Hit5 <> CStr(ChcMainDr("HNO")) And Hit6 <> CStr(ChcMainDr("HNO")) And Hit7 <> CStr(ChcMainDr("HNO")) Then
 
                                 Hit3Count = Hit3Count + 1
                                 Hit8 = ChcMainDr("HNO")
@@ -297,9 +298,9 @@ Partial Module TicketChice
 
                     ElseIf (MyExpIndex >= 140 And MyExpIndex < 200 Or MyExpIndexWin >= 140 And MyExpIndexWin < 200) And Hit3Count = 4 And ChcMainDr("Odds") > 0 Then
 
-                        If Hit1 <> ChcMainDr("HNO") And Hit2 <> ChcMainDr("HNO") And Hit3 <> ChcMainDr("HNO") And Hit4 <> ChcMainDr("HNO") Then
+                        If Hit1 <> CStr(ChcMainDr("HNO")) And Hit2 <> CStr(ChcMainDr("HNO")) And Hit3 <> CStr(ChcMainDr("HNO")) And Hit4 <> CStr(ChcMainDr("HNO")) Then
 
-                            If Hit5 <> ChcMainDr("HNO") And Hit6 <> ChcMainDr("HNO") And Hit7 <> ChcMainDr("HNO") And Hit8 <> ChcMainDr("HNO") Then
+                            If Hit5 <> CStr(ChcMainDr("HNO")) And Hit6 <> CStr(ChcMainDr("HNO")) And Hit7 <> CStr(ChcMainDr("HNO")) And Hit8 <> CStr(ChcMainDr("HNO")) Then
 
                                 Hit3Count = Hit3Count + 1
                                 Hit9 = ChcMainDr("HNO")
@@ -310,11 +311,11 @@ Partial Module TicketChice
 
                     ElseIf (MyExpIndex >= 140 And MyExpIndex < 200 Or MyExpIndexWin >= 140 And MyExpIndexWin < 200) And Hit3Count = 5 And ChcMainDr("Odds") > 0 Then
 
-                        If Hit1 <> ChcMainDr("HNO") And Hit2 <> ChcMainDr("HNO") And Hit3 <> ChcMainDr("HNO") And Hit4 <> ChcMainDr("HNO") Then
+                        If Hit1 <> CStr(ChcMainDr("HNO")) And Hit2 <> CStr(ChcMainDr("HNO")) And Hit3 <> CStr(ChcMainDr("HNO")) And Hit4 <> CStr(ChcMainDr("HNO")) Then
 
-                            If Hit5 <> ChcMainDr("HNO") And Hit6 <> ChcMainDr("HNO") And Hit7 <> ChcMainDr("HNO") And Hit8 <> ChcMainDr("HNO") Then
+                            If Hit5 <> CStr(ChcMainDr("HNO")) And Hit6 <> CStr(ChcMainDr("HNO")) And Hit7 <> CStr(ChcMainDr("HNO")) And Hit8 <> CStr(ChcMainDr("HNO")) Then
 
-                                If Hit9 <> ChcMainDr("HNO") Then
+                                If Hit9 <> CStr(ChcMainDr("HNO")) Then
 
                                     Hit3Count = Hit3Count + 1
                                     Hit10 = ChcMainDr("HNO")
@@ -337,7 +338,7 @@ Partial Module TicketChice
 
                     ElseIf (MyExpIndex >= 100 And MyExpIndex < 140 Or MyExpIndexWin >= 100 And MyExpIndexWin < 140) And Hit2Count = 1 And ChcMainDr("Odds") > 0 Then
 
-                        If Hit11 <> ChcMainDr("HNO") Then
+                        If Hit11 <> CStr(ChcMainDr("HNO")) Then
 
                             Hit2Count = Hit2Count + 1
                             Hit12 = ChcMainDr("HNO")
@@ -346,7 +347,7 @@ Partial Module TicketChice
 
                     ElseIf (MyExpIndex >= 100 And MyExpIndex < 140 Or MyExpIndexWin >= 100 And MyExpIndexWin < 140) And Hit2Count = 2 And ChcMainDr("Odds") > 0 Then
 
-                        If Hit11 <> ChcMainDr("HNO") And Hit12 <> ChcMainDr("HNO") Then
+                        If Hit11 <> CStr(ChcMainDr("HNO")) And Hit12 <> CStr(ChcMainDr("HNO")) Then
 
                             Hit2Count = Hit2Count + 1
                             Hit13 = ChcMainDr("HNO")
@@ -355,7 +356,7 @@ Partial Module TicketChice
 
                     ElseIf (MyExpIndex >= 100 And MyExpIndex < 140 Or MyExpIndexWin >= 100 And MyExpIndexWin < 140) And Hit2Count = 3 And ChcMainDr("Odds") > 0 Then
 
-                        If Hit11 <> ChcMainDr("HNO") And Hit12 <> ChcMainDr("HNO") And Hit13 <> ChcMainDr("HNO") Then
+                        If Hit11 <> CStr(ChcMainDr("HNO")) And Hit12 <> CStr(ChcMainDr("HNO")) And Hit13 <> CStr(ChcMainDr("HNO")) Then
 
                             Hit2Count = Hit2Count + 1
                             Hit14 = ChcMainDr("HNO")
@@ -364,7 +365,7 @@ Partial Module TicketChice
 
                     ElseIf (MyExpIndex >= 100 And MyExpIndex < 140 Or MyExpIndexWin >= 100 And MyExpIndexWin < 140) And Hit2Count = 4 And ChcMainDr("Odds") > 0 Then
 
-                        If Hit11 <> ChcMainDr("HNO") And Hit12 <> ChcMainDr("HNO") And Hit13 <> ChcMainDr("HNO") And Hit14 <> ChcMainDr("HNO") Then
+                        If Hit11 <> CStr(ChcMainDr("HNO")) And Hit12 <> CStr(ChcMainDr("HNO")) And Hit13 <> CStr(ChcMainDr("HNO")) And Hit14 <> CStr(ChcMainDr("HNO")) Then
 
                             Hit2Count = Hit2Count + 1
                             Hit15 = ChcMainDr("HNO")
@@ -373,9 +374,9 @@ Partial Module TicketChice
 
                     ElseIf (MyExpIndex >= 100 And MyExpIndex < 140 Or MyExpIndexWin >= 100 And MyExpIndexWin < 140) And Hit2Count = 5 And ChcMainDr("Odds") > 0 Then
 
-                        If Hit11 <> ChcMainDr("HNO") And Hit12 <> ChcMainDr("HNO") And Hit13 <> ChcMainDr("HNO") And Hit14 <> ChcMainDr("HNO") Then
+                        If Hit11 <> CStr(ChcMainDr("HNO")) And Hit12 <> CStr(ChcMainDr("HNO")) And Hit13 <> CStr(ChcMainDr("HNO")) And Hit14 <> CStr(ChcMainDr("HNO")) Then
 
-                            If Hit15 <> ChcMainDr("HNO") Then
+                            If Hit15 <> CStr(ChcMainDr("HNO")) Then
 
                                 Hit2Count = Hit2Count + 1
                                 Hit16 = ChcMainDr("HNO")
@@ -395,7 +396,7 @@ Partial Module TicketChice
 
                     ElseIf MyExpIndex >= 70 And MyExpIndex < 100 And Hit1Count = 1 And ChcMainDr("Odds") > 0 Then
 
-                        If Hit17 <> ChcMainDr("HNO") Then
+                        If Hit17 <> CStr(ChcMainDr("HNO")) Then
 
                             Hit1Count = Hit1Count + 1
                             Hit18 = ChcMainDr("HNO")
@@ -404,7 +405,7 @@ Partial Module TicketChice
 
                     ElseIf MyExpIndex >= 70 And MyExpIndex < 100 And Hit1Count = 2 And ChcMainDr("Odds") > 0 Then
 
-                        If Hit17 <> ChcMainDr("HNO") And Hit18 <> ChcMainDr("HNO") Then
+                        If Hit17 <> CStr(ChcMainDr("HNO")) And Hit18 <> CStr(ChcMainDr("HNO")) Then
 
                             Hit1Count = Hit1Count + 1
                             Hit19 = ChcMainDr("HNO")
@@ -413,7 +414,7 @@ Partial Module TicketChice
 
                     ElseIf MyExpIndex >= 70 And MyExpIndex < 100 And Hit1Count = 3 And ChcMainDr("Odds") > 0 Then
 
-                        If Hit17 <> ChcMainDr("HNO") And Hit18 <> ChcMainDr("HNO") And Hit19 <> ChcMainDr("HNO") Then
+                        If Hit17 <> CStr(ChcMainDr("HNO")) And Hit18 <> CStr(ChcMainDr("HNO")) And Hit19 <> CStr(ChcMainDr("HNO")) Then
 
                             Hit1Count = Hit1Count + 1
                             Hit20 = ChcMainDr("HNO")
@@ -422,7 +423,7 @@ Partial Module TicketChice
 
                     ElseIf MyExpIndex >= 70 And MyExpIndex < 100 And Hit1Count = 4 And ChcMainDr("Odds") > 0 Then
 
-                        If Hit17 <> ChcMainDr("HNO") And Hit18 <> ChcMainDr("HNO") And Hit19 <> ChcMainDr("HNO") And Hit20 <> ChcMainDr("HNO") Then
+                        If Hit17 <> CStr(ChcMainDr("HNO")) And Hit18 <> CStr(ChcMainDr("HNO")) And Hit19 <> CStr(ChcMainDr("HNO")) And Hit20 <> CStr(ChcMainDr("HNO")) Then
 
                             Hit1Count = Hit1Count + 1
                             Hit21 = ChcMainDr("HNO")
@@ -431,9 +432,9 @@ Partial Module TicketChice
 
                     ElseIf MyExpIndex >= 70 And MyExpIndex < 100 And Hit1Count = 5 And ChcMainDr("Odds") > 0 Then
 
-                        If Hit17 <> ChcMainDr("HNO") And Hit18 <> ChcMainDr("HNO") And Hit19 <> ChcMainDr("HNO") And Hit20 <> ChcMainDr("HNO") Then
+                        If Hit17 <> CStr(ChcMainDr("HNO")) And Hit18 <> CStr(ChcMainDr("HNO")) And Hit19 <> CStr(ChcMainDr("HNO")) And Hit20 <> CStr(ChcMainDr("HNO")) Then
 
-                            If Hit21 <> ChcMainDr("HNO") Then
+                            If Hit21 <> CStr(ChcMainDr("HNO")) Then
 
                                 Hit1Count = Hit1Count + 1
                                 Hit22 = ChcMainDr("HNO")
@@ -455,7 +456,7 @@ Partial Module TicketChice
 
                     ElseIf MyExpIndex < 50 And ElseCount = 1 And ChcMainDr("Odds") > 0 And ChcMainDr("Odds") < (Tousuu / 2) And ChcMainDr("Expectation") < 0.5 Then
 
-                        If Hit23 <> ChcMainDr("HNO") Then
+                        If Hit23 <> CStr(ChcMainDr("HNO")) Then
 
                             ElseCount = ElseCount + 1
                             Hit24 = ChcMainDr("HNO")
@@ -464,7 +465,7 @@ Partial Module TicketChice
 
                     ElseIf MyExpIndex < 50 And ElseCount = 2 And ChcMainDr("Odds") > 0 And ChcMainDr("Odds") < (Tousuu / 2) And ChcMainDr("Expectation") < 0.5 Then
 
-                        If Hit23 <> ChcMainDr("HNO") And Hit24 <> ChcMainDr("HNO") Then
+                        If Hit23 <> CStr(ChcMainDr("HNO")) And Hit24 <> CStr(ChcMainDr("HNO")) Then
 
                             ElseCount = ElseCount + 1
                             Hit25 = ChcMainDr("HNO")

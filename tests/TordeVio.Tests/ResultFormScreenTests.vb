@@ -109,6 +109,26 @@ Public Class ResultFormScreenTests
             Assert.True(t2(blue) < t2(green) And t2(green) < t2(red))
             Assert.True(t3(blue) < t3(green) And t3(green) < t3(red))
             Assert.True(t4(red) < t4(blue))
+            ' Graph04's x axis runs from the year before the earliest race (13000 days from 1990, in
+            ' 2025) to the year after the latest: 2024 to 2026, so the line begins past the middle.
+            Dim bmp As Bitmap = ResultScreenTests.Painted(g4), left As Integer = bmp.Width
+            For x As Integer = bmp.Width - 1 To 0 Step -1
+                For y As Integer = 0 To bmp.Height - 1
+                    If bmp.GetPixel(x, y).ToArgb() = red Then left = x
+                Next
+            Next
+            Assert.InRange(left, 560, 680)
+        End Using
+    End Sub
+
+    ' 馬体重 with no WH record for the race keeps its message.
+    <Fact>
+    Public Sub HorseWeightFormWithoutRecordsSaysSo()
+        NewHtMdb()
+        SetRace()
+        Using f As New HorseWeightForm
+            f.Show()
+            Assert.Equal("該当する馬体重データがありません!", f.Label1.Text)
         End Using
     End Sub
 

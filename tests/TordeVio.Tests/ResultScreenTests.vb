@@ -48,9 +48,9 @@ Public Class ResultScreenTests
         NewHtMdb()
         ' Frame 3 is red, 4 blue, 6 green (GraphPaint.GraphDraw1M).
         Sql("HTExpectation", "DELETE FROM ResultMain",
-            ResultMainRow(1, 3, "アカ", 1.02, 0.96),
-            ResultMainRow(2, 4, "アオ", 0.98, 1.04),
-            ResultMainRow(3, 6, "ミドリ", 1.0, 1.0))
+            ResultMainRow(1, 3, "アカ", 1.02, 34.6),
+            ResultMainRow(2, 4, "アオ", 0.98, 35.4),
+            ResultMainRow(3, 6, "ミドリ", 1.0, 35.0))
         Using g5 As New Graph05, g6 As New Graph06
             g5.Show()
             g6.Show()
@@ -61,6 +61,13 @@ Public Class ResultScreenTests
             ' The higher the value, the higher the bar's top: time 1.02 > 1.00 > 0.98, last 3F the other way.
             Assert.True(t5(red) < t5(green) And t5(green) < t5(blue))
             Assert.True(t6(blue) < t6(green) And t6(green) < t6(red))
+            ' Graph06's y axis has a tick every second (0 to 36), not every hundredth: the ticks
+            ' cross the column beside the axis on few of the frame's 400 rows.
+            Dim bmp As Bitmap = Painted(g6), ticks As Integer = 0
+            For y As Integer = 60 To 455
+                If bmp.GetPixel(50, y).ToArgb() = Color.Black.ToArgb() Then ticks += 1
+            Next
+            Assert.InRange(ticks, 30, 40)
         End Using
     End Sub
 
@@ -85,6 +92,39 @@ Public Class ResultScreenTests
             Assert.Contains("12番 ", all)
             Assert.Contains("5番 ", all)
             Assert.Contains("該当なし", all)
+        End Using
+    End Sub
+
+    ' TicketChoicePelveBexM, as ResultMenu calls it: each runner goes in the tier of its return index
+    ' (A from 200, B 140-199, C 100-139), a tier B runner read while tier A is still empty included.
+    <Fact>
+    Public Sub PelveBexPutsEachRunnerInTheTierOfItsIndex()
+        NewHtMdb()
+        Dim row As String = "('052026050111',2026,12,13,5,'東京',11,'テスト特別',3,{0},{0},5.5,{0},0.8)"
+        Sql("HTExpectation", "DELETE FROM ResultMain", "DELETE FROM ExpIndexMain",
+            "INSERT INTO ResultMain (RACE,YEAR,Month,Day,TRNA,TRNAJ,RaceNo,HONDAI,TOUSUU,BNO,HNO,Odds,ProbOrder,Expectation) VALUES " &
+            String.Format(row, 1) & "," & String.Format(row, 2) & "," & String.Format(row, 3),
+            "INSERT INTO ExpIndexMain (RACE,HNO,ExpIndex,ExpIndexWin,NoDatFlg) VALUES " &
+            "('052026050111',1,150,90,0),('052026050111',2,210,90,0),('052026050111',3,120,90,0)")
+        Assert.Empty(MessagesOf(Sub() TicketChice.TicketChoicePelveBexM("052026050111")))
+        Assert.Equal("1|1|1|2|1|3|-", Rows("HTExpectation",
+            "SELECT TcRcmdACount, TcRcmdBCount, TcRcmdCCount, TcRcmdA1, TcRcmdB1, TcRcmdC1, TcRcmdC2 FROM TicketChoicePelveBex"))
+    End Sub
+
+    ' BloodForm shows each runner's parents from JVDUmaThisWeek; a runner without a row there shows none.
+    <Fact>
+    Public Sub BloodFormShowsEachRunnersOwnPedigree()
+        NewHtMdb()
+        Sql("HTExpectation", "DELETE FROM ResultMain",
+            "INSERT INTO ResultMain (RACE,YEAR,Month,Day,TRNAJ,HONDAI,TOUSUU,BNO,HNO,HNAME,BLN) VALUES " &
+            "('052026050111',2026,12,13,'東京','テスト特別',2,1,1,'イチ',101),('052026050111',2026,12,13,'東京','テスト特別',2,2,2,'ニ',102)")
+        Sql("HTSource2", "INSERT INTO JVDUmaThisWeek (KettoNum,Ketto3No0,Ketto3Name0,Ketto3No1,Ketto3Name1,Ketto3No2,Ketto3Name2," &
+            "Ketto3No3,Ketto3Name3,Ketto3No4,Ketto3Name4,Ketto3No5,Ketto3Name5) VALUES (101,11,'チチA',12,'ハハA',21,'ソフA',22,'ソボA',31,'ボA',32,'ボボA')")
+        mWindowSize()
+        Using f As New BloodForm
+            f.Show()
+            Assert.Equal("チチA", f.Controls("MyLabel101").Text)
+            Assert.Equal("", f.Controls("MyLabel102").Text)
         End Using
     End Sub
 
@@ -155,6 +195,14 @@ Public Class ResultScreenTests
             f.Show()
             Assert.Contains("1分34秒6", Texts(f))
         End Using
+        ' A race not stored: the import brings the stored race again, which stays there once, and
+        ' after the message no form opens.
+        ShussoubaRaceNo = 12
+        Using f As New ResultPastForm
+            Assert.Equal({"確定情報はありません！"}, MessagesOf(Sub() f.Show()))
+            Assert.False(f.Visible)
+        End Using
+        Assert.Equal("1|2|1", Rows("HTInspection", "SELECT (SELECT count(*) FROM JVDSeiRa), (SELECT count(*) FROM JVDSeiSe), (SELECT count(*) FROM JVDSeiHr)"))
     End Sub
 
 End Class
