@@ -12,8 +12,8 @@ dotnet build tests/TordeVio.Tests/TordeVio.Tests.vbproj -nologo -v q
 cp ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/* tests/TordeVio.Tests/bin/
 log=$(mktemp)
 status=0
-# The tests run with the program's fonts, as the README's start command does.
-FONTCONFIG_FILE="$PWD/TordeVio/fonts.conf" MONO_IOMAP=all LANG=ja_JP.UTF-8 timeout 1800 xvfb-run -a -s "-screen 0 1280x1024x24" \
+# The tests run with the program's fonts and layout, as the README's start command does.
+FONTCONFIG_FILE="$PWD/TordeVio/fonts.conf" MONO_MWF_SCALING=disable MONO_IOMAP=all LANG=ja_JP.UTF-8 timeout 1800 xvfb-run -a -s "-screen 0 1280x1024x24" \
   mono tests/TordeVio.Tests/bin/xunit.console.exe tests/TordeVio.Tests/bin/TordeVio.Tests.dll -parallel none -noappdomain \
   | tee "$log" || status=$?
 # The runner's summary as a plain closing line.

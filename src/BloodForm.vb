@@ -63,25 +63,25 @@ Public Class BloodForm
             ' buttons share y = 506.
             Button1.Location = New Point(MyFormSizeX - 100, MyFormSizeY - 65)
             Label1.AutoSize = False
-            Label1.Size = New System.Drawing.Size(MyFormSizeX - 300, 15)
+            Label1.Size = New System.Drawing.Size(MyFormSizeX - 300, 17)
             Label1.Location = New Point(10, 5)
             Label1.Font = New Font("MS UI Gothic", 12, FontStyle.Regular, GraphicsUnit.Point, 128)
             ' Characters 11 and 12 of NowRace are shown before "R".
             Label1.Text = "血統" & "   " & NowYear & "-" & NowMonth & "-" & NowDay & " " & NowTrnaJ & " " & Mid(NowRace, 11, 2) & "R " & NowHonDai
             Label1.Refresh()
-            Button2.Size = New System.Drawing.Size(120, 20)
+            Button2.Size = New System.Drawing.Size(120, 21)
             Button2.Location = New Point(20, MyFormSizeY - 60)
             Button2.Font = New Font("MS UI Gothic", 9, FontStyle.Regular, GraphicsUnit.Point, 128)
             Button2.Text = "産駒成績・父"
             Button2.Refresh()
             ToolTip1.SetToolTip(Button2, "父の産駒の芝・ダート・距離区分別成績を表示します。")
-            Button3.Size = New System.Drawing.Size(120, 20)
+            Button3.Size = New System.Drawing.Size(120, 21)
             Button3.Location = New Point(160, MyFormSizeY - 60)
             Button3.Font = New Font("MS UI Gothic", 9, FontStyle.Regular, GraphicsUnit.Point, 128)
             Button3.Text = "産駒成績・父の父"
             Button3.Refresh()
             ToolTip1.SetToolTip(Button3, "父の父の産駒の芝・ダート・距離区分別成績を表示します。")
-            Button4.Size = New System.Drawing.Size(120, 20)
+            Button4.Size = New System.Drawing.Size(120, 21)
             Button4.Location = New Point(300, MyFormSizeY - 60)
             Button4.Font = New Font("MS UI Gothic", 9, FontStyle.Regular, GraphicsUnit.Point, 128)
             Button4.Text = "産駒成績・母の父"

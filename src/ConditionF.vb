@@ -411,7 +411,7 @@ Partial Public Class ConditionF
                         .TabIndex = MyTabIndex
                         MyTabIndex += 1
                         .Location = New Point(8, 16)
-                        .Size = New Size(50, 12)
+                        .Size = New Size(50, 14)
                         .Text = "[" & TrnaName & "]"
                     End With
                 Case 2
@@ -424,7 +424,7 @@ Partial Public Class ConditionF
                         .TabIndex = MyTabIndex
                         MyTabIndex += 1
                         .Location = New Point(8, 86)
-                        .Size = New Size(50, 12)
+                        .Size = New Size(50, 14)
                         .Text = "[" & TrnaName & "]"
                     End With
                 Case 3
@@ -437,7 +437,7 @@ Partial Public Class ConditionF
                         .TabIndex = MyTabIndex
                         MyTabIndex += 1
                         .Location = New Point(8, 156)
-                        .Size = New Size(50, 12)
+                        .Size = New Size(50, 14)
                         .Text = "[" & TrnaName & "]"
                     End With
             End Select

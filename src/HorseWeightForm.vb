@@ -198,7 +198,7 @@ Public Class HorseWeightForm
                     Me.Controls.Add(MyXObj)
 
                     With MyYObj
-                        .Size = New Size(96, 12)
+                        .Size = New Size(96, 14)
                         .Name = "MyLabel2" & MyX.ToString
                         .Location = New Point(41, MyX * YUnit + 102)
                         .Text = MyHName
@@ -207,7 +207,7 @@ Public Class HorseWeightForm
                     Me.Controls.Add(MyYObj)
 
                     With MyV101
-                        .Size = New Size(48, 12)
+                        .Size = New Size(48, 14)
                         .Name = "MyLabel3" & MyX.ToString
                         .Location = New Point(141, MyX * YUnit + 102)
                         .Text = MyWeight
@@ -216,7 +216,7 @@ Public Class HorseWeightForm
                     Me.Controls.Add(MyV101)
 
                     With MyPM
-                        .Size = New Size(48, 12)
+                        .Size = New Size(48, 14)
                         .Name = "MyLabel4" & MyX.ToString
                         .Location = New Point(210, MyX * YUnit + 102)
                         .Text = MyPMV & MyWeightDiff

@@ -140,7 +140,7 @@ Public Class MultiInspection
                 "選択項目によっては時間がかかる場合がありますのでご注意ください。 "
             End With
             With Button1
-                .Location = New Point(MyFormSizeX - 93, MyFormSizeY - 62)
+                .Location = New Point(MyFormSizeX - 93, MyFormSizeY - 52)
                 .Size = New Size(80, 24)
                 .Text = "閉じる"
                 .Refresh()

@@ -180,7 +180,7 @@ Public Class OddsForm3Q
             Label14.Font = New System.Drawing.Font("MS UI Gothic", 9, FontStyle.Regular, GraphicsUnit.Point, CType(128, Byte))
             Label14.Text = ""
             Label1.AutoSize = False
-            Label1.Size = New Size(MyFormSizeX - 300, 15)
+            Label1.Size = New Size(MyFormSizeX - 300, 17)
             Label1.Location = New Point(10, 5)
             Label1.Font = New System.Drawing.Font("MS UI Gothic", 12, FontStyle.Regular, GraphicsUnit.Point, CType(128, Byte))
             Label1.Text = "３連複オッズ   " & NowYear & "-" & NowMonth & "-" & NowDay & " " & NowTrnaJ & " " & Mid(NowRace, 11, 2) & "R " & NowHonDai

@@ -178,7 +178,7 @@ Public Class OddsForm3QW
             MyLeft = MyLeft + MyWidth + 28
 
             Label1.AutoSize = False
-            Label1.Size = New Size(MyFormSizeX - 300, 15)
+            Label1.Size = New Size(MyFormSizeX - 300, 17)
             Label1.Location = New Point(10, 5)
             Label1.Font = New Font("MS UI Gothic", 12, FontStyle.Regular, GraphicsUnit.Point, CType(128, Byte))
             ' Characters 11-12 of NowRace are shown as the race number.

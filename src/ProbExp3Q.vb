@@ -49,6 +49,8 @@ Public Class ProbExp3Q
             Label1.AutoSize = True
             Label1.Size = New System.Drawing.Size(390, 16)
             Label1.Location = New System.Drawing.Point(10, 4)
+            ' The help label's designer place (740, 5) lies outside this 400-pixel-wide form.
+            Label17.Location = New System.Drawing.Point(MyFormSizeX - 45, 5)
             Label1.Font = New System.Drawing.Font("MS UI Gothic", 12, FontStyle.Regular, GraphicsUnit.Point, CType(128, Byte))
             ' Characters 11-12 of NowRace are shown as the race number.
             Label1.Text = "オッズ・的中率・期待値（３連複）   " & NowTrnaJ & " " & Mid(NowRace, 11, 2) & "R "

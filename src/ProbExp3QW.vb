@@ -24,6 +24,8 @@ Partial Public Class ProbExp3QW
             Label1.AutoSize = True
             Label1.Size = New Size(390, 16)
             Label1.Location = New Point(10, 4)
+            ' The help label's designer place (740, 5) lies outside this 400-pixel-wide form.
+            Label17.Location = New Point(MyFormSizeX - 45, 5)
             Label1.Font = New Font("MS UI Gothic", 12, _
                  FontStyle.Regular, GraphicsUnit.Point, CType(128, Byte))
             Label1.Text = "オッズ・的中率・期待値（３連単）   " & NowTrnaJ & " " & Mid(NowRace, 11, 2) & "R "

@@ -35,6 +35,8 @@ Public Class ProbExpQw
             Label1.AutoSize = True
             Label1.Size = New System.Drawing.Size(390, 16)
             Label1.Location = New System.Drawing.Point(10, 4)
+            ' The help label's designer place (740, 5) lies outside this 400-pixel-wide form.
+            Label17.Location = New System.Drawing.Point(MyFormSizeX - 45, 5)
             Label1.Font = New Font("MS UI Gothic", 12, FontStyle.Regular, GraphicsUnit.Point, CType(128, Byte))
             Label1.Text = "オッズ・的中率・期待値（馬単）   " & NowTrnaJ & " " & Mid(NowRace, 11, 2) & "R "
             Label1.Refresh()

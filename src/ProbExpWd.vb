@@ -40,6 +40,8 @@ Public Class ProbExpWd
             Label1.Size = New System.Drawing.Size(390, 16)
             'Label1（タイトル）の表示位置を左上にする
             Label1.Location = New System.Drawing.Point(10, 4)
+            ' The help label's designer place (740, 5) lies outside this 400-pixel-wide form.
+            Label17.Location = New System.Drawing.Point(MyFormSizeX - 45, 5)
 
             'Label1（タイトル）のフォントを指定する
             Label1.Font = New Font("MS UI Gothic", 12, FontStyle.Regular, GraphicsUnit.Point, CType(128, Byte))

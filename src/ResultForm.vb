@@ -849,7 +849,7 @@ Public Class ResultForm
 
             Label4.AutoSize = True
             Label4.Size = New Size(200, 12)
-            Label4.Location = New Point(560, 42)
+            Label4.Location = New Point(520, 42)
             Label4.Font = New System.Drawing.Font("MS UI Gothic", 8, FontStyle.Regular, GraphicsUnit.Point, CType(128, Byte))
             Label4.Text = OddsGetTime & "    " & NowHTIME
             FieldNameM()

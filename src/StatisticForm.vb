@@ -148,12 +148,12 @@ Public Class StatisticForm
             Label5.Font = New Font("MS UI Gothic", 10, FontStyle.Regular, GraphicsUnit.Point, CType(128, Byte))
             Label5.Text = "抽出する条件を選択（３項目以内）して「分析」ボタンをクリックしてください。レース条件および各出走馬の予想結果・出走条件に合致する選択項目条件の検証結果が表示されます。 選択項目によっては時間がかかる場合がありますのでご注意ください。 "
 
-            Button1.Location = New Point(MyFormSizeX - 93, MyFormSizeY - 60)
+            Button1.Location = New Point(MyFormSizeX - 93, MyFormSizeY - 52)
             Button1.Size = New Size(80, 24)
             Button1.Text = "閉じる"
             Button1.Refresh()
 
-            Button3.Location = New Point(MyFormSizeX - 93, MyFormSizeY - 87)
+            Button3.Location = New Point(MyFormSizeX - 177, MyFormSizeY - 52)
             Button3.Size = New Size(80, 24)
             Button3.Text = "マルチ検証"
             Button3.Refresh()

@@ -69,7 +69,7 @@ Public Class ThisWeekHorseInfo
             Label1.AutoSize = False
             ' Fixed at 792 - 300 = 492 px wide because AutoSize is off, so longer titles are
             ' cut.
-            Label1.Size = New System.Drawing.Size(MyFormSizeX - 300, 15)
+            Label1.Size = New System.Drawing.Size(MyFormSizeX - 300, 17)
             Label1.Location = New System.Drawing.Point(10, 5)
             Label1.Font = New Font("MS UI Gothic", 12, FontStyle.Regular, GraphicsUnit.Point, CType(128, Byte))
 
