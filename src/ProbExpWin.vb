@@ -68,7 +68,7 @@ Public Class ProbExpWin
             Label3.Text = OddsGetTime
 
             Label4.AutoSize = True
-            Label4.Location = New System.Drawing.Point(MyFormSizeX - 70, MyFormSizeY - 60)    'フォーム上の位置指定
+            Label4.Location = New System.Drawing.Point(MyFormSizeX - 180, MyFormSizeY - 60)    'フォーム上の位置指定
             Label4.Name = "Label17"
             Label4.Size = New System.Drawing.Size(100, 11)
             Label4.Text = "オッズ読込み中！"
