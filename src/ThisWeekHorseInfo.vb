@@ -16,7 +16,7 @@ Public Class ThisWeekHorseInfo
     ''' values. The label and connector positions are fixed numbers that do not follow them.
     ''' </summary>
     Dim MyFormSizeX As Integer = 792
-    Dim MyFormSizeY As Integer = 566
+    Dim MyFormSizeY As Integer = 585
     Dim MyHno As Integer
     Dim MyHname As String
     Dim MyBLN As Long
@@ -50,7 +50,7 @@ Public Class ThisWeekHorseInfo
 
             ' 表示位置
             PanelX = 4
-            ' 22 keeps the panel below the title label, which sits at y 5 and is 15 high.
+            ' 22 keeps the panel below the title label, which sits at y 5 and is 17 high.
             PanelY = 22
 
             ' フォーム
@@ -77,7 +77,7 @@ Public Class ThisWeekHorseInfo
             Panel1.Location = New Point(PanelX, PanelY)
             ' WhiteSmoke matches CommonObj's label background, so unstyled labels show no box.
             Panel1.BackColor = Color.WhiteSmoke
-            ' 792 - 14 = 778 wide by 566 - 58 = 508 high. PanelSizeX and PanelSizeY below must
+            ' 792 - 14 = 778 wide by 585 - 58 = 527 high. PanelSizeX and PanelSizeY below must
             ' equal this size, because the Paint frame width and the button position are
             ' computed from them.
             Panel1.Size = New System.Drawing.Size(MyFormSizeX - 14, MyFormSizeY - 58)
@@ -149,9 +149,9 @@ Public Class ThisWeekHorseInfo
                     ' columns sit 98 px apart with an 18 px gap, and the last ends at 770,
                     ' inside the 778 px panel.
                     Dim sngSeisu As Single = 9.8
-                    ' Vertical step. The box rows use intKasanariY * r - c, giving y 156, 245,
-                    ' 333 and 422. Each box is 85 high, so rows leave 3 to 4 px gaps and the
-                    ' last row ends at 507, one pixel inside the 508 px panel.
+                    ' Vertical step. The box rows use intKasanariY * r - c, giving y 156, 249,
+                    ' 342 and 435. Each box is 91 high, so rows leave 2 px gaps and the last
+                    ' row ends at 526, one pixel inside the 527 px panel.
                     Dim intKasanariY As Integer = 16
                     Dim intFirstLeft As Integer = 24
                     Dim intFirstTop As Integer = 100
@@ -241,12 +241,12 @@ Public Class ThisWeekHorseInfo
                     Call CommonObj(MyLabel, MyTabIndex, MyIdx)
                     With MyLabel
                         .AutoSize = False
-                        .Size = New System.Drawing.Size(200, 72)
+                        .Size = New System.Drawing.Size(200, 78)
                         .Location = New System.Drawing.Point(sngSeisu * 1 - 6, intKasanariY * 11 - 20)
                         ' FormatCurrency with -1 uses the regional default for decimals, and
                         ' the symbol also follows regional settings. PadLeft(14) right-aligns
                         ' each amount in the fixed-width font so the six totals line up. Six
-                        ' lines in 72 px gives 12 px per line, and the width of 200 from x 4
+                        ' lines of 13 px need 78, and the width of 200 from x 4
                         ' ends at 204, just left of the running-style box at 206.
                         .Text = "平地本賞金累計　:" & FormatCurrency(MyOleDbDataReader("RuikeiHonsyoHeiti"), -1).PadLeft(14, " ") & vbCrLf & "障害本賞金累計　:" & FormatCurrency(MyOleDbDataReader("RuikeiHonsyoSyogai"), -1).PadLeft(14, " ") & vbCrLf & "平地付加賞金累計:" & FormatCurrency(MyOleDbDataReader("RuikeiFukaHeichi"), -1).PadLeft(14, " ") & vbCrLf & "障害付加賞金累計:" & FormatCurrency(MyOleDbDataReader("RuikeiFukaSyogai"), -1).PadLeft(14, " ") & vbCrLf & "平地収得賞金累計:" & FormatCurrency(MyOleDbDataReader("RuikeiSyutokuHeichi"), -1).PadLeft(14, " ") & vbCrLf & "障害収得賞金累計:" & FormatCurrency(MyOleDbDataReader("RuikeiSyutokuSyogai"), -1).PadLeft(14, " ")
                     End With
@@ -256,7 +256,7 @@ Public Class ThisWeekHorseInfo
                     Call CommonObj(MyLabel, MyTabIndex, MyIdx)
                     With MyLabel
                         .AutoSize = False
-                        .Size = New System.Drawing.Size(70, 60)
+                        .Size = New System.Drawing.Size(70, 65)
                         ' x is 9.8 * 21 = 205.8, rounded to 206, with no -6 offset. This box
                         ' therefore starts 6 px right of the grid column at 200 used by ダ・左
                         ' below.
@@ -272,11 +272,11 @@ Public Class ThisWeekHorseInfo
                     Call CommonObj(MyLabel, MyTabIndex, MyIdx)
                     With MyLabel
                         .AutoSize = False
-                        .Size = New System.Drawing.Size(80, 85)
+                        .Size = New System.Drawing.Size(80, 91)
                         .Location = New System.Drawing.Point(sngSeisu * 31 - 6, intKasanariY * 11 - 20)
                         .BackColor = Color.LightSkyBlue
                         ' Each box shows six lines from field suffixes 0 to 5: 1st to 5th
-                        ' place, then 着外. Six lines fit the 85 px height.
+                        ' place, then 着外. With the title, seven lines of 13 px fill the 91 px height.
                         .Text = "[総合]　" & vbCrLf & "１着: " & CStr(CInt(MyOleDbDataReader("ChakuSogokaisu0"))).PadLeft(3, " ") & vbCrLf & "２着: " & CStr(CInt(MyOleDbDataReader("ChakuSogokaisu1"))).PadLeft(3, " ") & vbCrLf & "３着: " & CStr(CInt(MyOleDbDataReader("ChakuSogokaisu2"))).PadLeft(3, " ") & vbCrLf & "４着: " & CStr(CInt(MyOleDbDataReader("ChakuSogokaisu3"))).PadLeft(3, " ") & vbCrLf & "５着: " & CStr(CInt(MyOleDbDataReader("ChakuSogokaisu4"))).PadLeft(3, " ") & vbCrLf & "着外: " & CStr(CInt(MyOleDbDataReader("ChakuSogokaisu5"))).PadLeft(3, " ")
                     End With
                     Panel1.Controls.Add(MyLabel)
@@ -285,7 +285,7 @@ Public Class ThisWeekHorseInfo
                     Call CommonObj(MyLabel, MyTabIndex, MyIdx)
                     With MyLabel
                         .AutoSize = False
-                        .Size = New System.Drawing.Size(80, 85)
+                        .Size = New System.Drawing.Size(80, 91)
                         .Location = New System.Drawing.Point(sngSeisu * 41 - 6, intKasanariY * 11 - 20)
                         .BackColor = Color.LightSkyBlue
                         .Text = "[中央合計]　" & vbCrLf & "１着: " & CStr(CInt(MyOleDbDataReader("ChakuChuokaisu0"))).PadLeft(3, " ") & vbCrLf & "２着: " & CStr(CInt(MyOleDbDataReader("ChakuChuokaisu1"))).PadLeft(3, " ") & vbCrLf & "３着: " & CStr(CInt(MyOleDbDataReader("ChakuChuokaisu2"))).PadLeft(3, " ") & vbCrLf & "４着: " & CStr(CInt(MyOleDbDataReader("ChakuChuokaisu3"))).PadLeft(3, " ") & vbCrLf & "５着: " & CStr(CInt(MyOleDbDataReader("ChakuChuokaisu4"))).PadLeft(3, " ") & vbCrLf & "着外: " & CStr(CInt(MyOleDbDataReader("ChakuChuokaisu5"))).PadLeft(3, " ")
@@ -298,7 +298,7 @@ Public Class ThisWeekHorseInfo
                     Call CommonObj(MyLabel, MyTabIndex, MyIdx)
                     With MyLabel
                         .AutoSize = False
-                        .Size = New System.Drawing.Size(80, 85)
+                        .Size = New System.Drawing.Size(80, 91)
                         .Location = New System.Drawing.Point(sngSeisu * 51 - 6, intKasanariY * 11 - 20)
                         .BackColor = Color.LightGreen
                         ' First of the course boxes. ChakuKaisuBa{k}{j} uses k for the
@@ -314,7 +314,7 @@ Public Class ThisWeekHorseInfo
                     Call CommonObj(MyLabel, MyTabIndex, MyIdx)
                     With MyLabel
                         .AutoSize = False
-                        .Size = New System.Drawing.Size(80, 85)
+                        .Size = New System.Drawing.Size(80, 91)
                         .Location = New System.Drawing.Point(sngSeisu * 61 - 6, intKasanariY * 11 - 20)
                         .BackColor = Color.LightGreen
                         .Text = "[芝･右]　" & vbCrLf & "１着: " & CStr(CInt(MyOleDbDataReader("ChakuKaisuBa10"))).PadLeft(3, " ") & vbCrLf & "２着: " & CStr(CInt(MyOleDbDataReader("ChakuKaisuBa11"))).PadLeft(3, " ") & vbCrLf & "３着: " & CStr(CInt(MyOleDbDataReader("ChakuKaisuBa12"))).PadLeft(3, " ") & vbCrLf & "４着: " & CStr(CInt(MyOleDbDataReader("ChakuKaisuBa13"))).PadLeft(3, " ") & vbCrLf & "５着: " & CStr(CInt(MyOleDbDataReader("ChakuKaisuBa14"))).PadLeft(3, " ") & vbCrLf & "着外: " & CStr(CInt(MyOleDbDataReader("ChakuKaisuBa15"))).PadLeft(3, " ")
@@ -325,7 +325,7 @@ Public Class ThisWeekHorseInfo
                     Call CommonObj(MyLabel, MyTabIndex, MyIdx)
                     With MyLabel
                         .AutoSize = False
-                        .Size = New System.Drawing.Size(80, 85)
+                        .Size = New System.Drawing.Size(80, 91)
                         .Location = New System.Drawing.Point(sngSeisu * 71 - 6, intKasanariY * 11 - 20)
                         .BackColor = Color.LightGreen
                         .Text = "[芝･左]　" & vbCrLf & "１着: " & CStr(CInt(MyOleDbDataReader("ChakuKaisuBa20"))).PadLeft(3, " ") & vbCrLf & "２着: " & CStr(CInt(MyOleDbDataReader("ChakuKaisuBa21"))).PadLeft(3, " ") & vbCrLf & "３着: " & CStr(CInt(MyOleDbDataReader("ChakuKaisuBa22"))).PadLeft(3, " ") & vbCrLf & "４着: " & CStr(CInt(MyOleDbDataReader("ChakuKaisuBa23"))).PadLeft(3, " ") & vbCrLf & "５着: " & CStr(CInt(MyOleDbDataReader("ChakuKaisuBa24"))).PadLeft(3, " ") & vbCrLf & "着外: " & CStr(CInt(MyOleDbDataReader("ChakuKaisuBa25"))).PadLeft(3, " ")
@@ -336,10 +336,10 @@ Public Class ThisWeekHorseInfo
                     Call CommonObj(MyLabel, MyTabIndex, MyIdx)
                     With MyLabel
                         .AutoSize = False
-                        .Size = New System.Drawing.Size(80, 85)
+                        .Size = New System.Drawing.Size(80, 91)
                         ' Row two opens with the three dirt course boxes at x 4, 102 and 200,
                         ' then jump at 298.
-                        .Location = New System.Drawing.Point(sngSeisu * 1 - 6, intKasanariY * 17 - 27)
+                        .Location = New System.Drawing.Point(sngSeisu * 1 - 6, intKasanariY * 17 - 23)
                         .BackColor = Color.SaddleBrown
                         ' White text for contrast on the SaddleBrown dirt boxes.
                         .ForeColor = Color.White
@@ -351,8 +351,8 @@ Public Class ThisWeekHorseInfo
                     Call CommonObj(MyLabel, MyTabIndex, MyIdx)
                     With MyLabel
                         .AutoSize = False
-                        .Size = New System.Drawing.Size(80, 85)
-                        .Location = New System.Drawing.Point(sngSeisu * 11 - 6, intKasanariY * 17 - 27)
+                        .Size = New System.Drawing.Size(80, 91)
+                        .Location = New System.Drawing.Point(sngSeisu * 11 - 6, intKasanariY * 17 - 23)
                         .BackColor = Color.SaddleBrown
                         .ForeColor = Color.White
                         .Text = "[ダ･右]　" & vbCrLf & "１着: " & CStr(CInt(MyOleDbDataReader("ChakuKaisuBa40"))).PadLeft(3, " ") & vbCrLf & "２着: " & CStr(CInt(MyOleDbDataReader("ChakuKaisuBa41"))).PadLeft(3, " ") & vbCrLf & "３着: " & CStr(CInt(MyOleDbDataReader("ChakuKaisuBa42"))).PadLeft(3, " ") & vbCrLf & "４着: " & CStr(CInt(MyOleDbDataReader("ChakuKaisuBa43"))).PadLeft(3, " ") & vbCrLf & "５着: " & CStr(CInt(MyOleDbDataReader("ChakuKaisuBa44"))).PadLeft(3, " ") & vbCrLf & "着外: " & CStr(CInt(MyOleDbDataReader("ChakuKaisuBa45"))).PadLeft(3, " ")
@@ -363,8 +363,8 @@ Public Class ThisWeekHorseInfo
                     Call CommonObj(MyLabel, MyTabIndex, MyIdx)
                     With MyLabel
                         .AutoSize = False
-                        .Size = New System.Drawing.Size(80, 85)
-                        .Location = New System.Drawing.Point(sngSeisu * 21 - 6, intKasanariY * 17 - 27)
+                        .Size = New System.Drawing.Size(80, 91)
+                        .Location = New System.Drawing.Point(sngSeisu * 21 - 6, intKasanariY * 17 - 23)
                         .BackColor = Color.SaddleBrown
                         .ForeColor = Color.White
                         .Text = "[ダ･左]　" & vbCrLf & "１着: " & CStr(CInt(MyOleDbDataReader("ChakuKaisuBa50"))).PadLeft(3, " ") & vbCrLf & "２着: " & CStr(CInt(MyOleDbDataReader("ChakuKaisuBa51"))).PadLeft(3, " ") & vbCrLf & "３着: " & CStr(CInt(MyOleDbDataReader("ChakuKaisuBa52"))).PadLeft(3, " ") & vbCrLf & "４着: " & CStr(CInt(MyOleDbDataReader("ChakuKaisuBa53"))).PadLeft(3, " ") & vbCrLf & "５着: " & CStr(CInt(MyOleDbDataReader("ChakuKaisuBa54"))).PadLeft(3, " ") & vbCrLf & "着外: " & CStr(CInt(MyOleDbDataReader("ChakuKaisuBa55"))).PadLeft(3, " ")
@@ -375,8 +375,8 @@ Public Class ThisWeekHorseInfo
                     Call CommonObj(MyLabel, MyTabIndex, MyIdx)
                     With MyLabel
                         .AutoSize = False
-                        .Size = New System.Drawing.Size(80, 85)
-                        .Location = New System.Drawing.Point(sngSeisu * 31 - 6, intKasanariY * 17 - 27)
+                        .Size = New System.Drawing.Size(80, 91)
+                        .Location = New System.Drawing.Point(sngSeisu * 31 - 6, intKasanariY * 17 - 23)
                         .BackColor = Color.LightGray
                         .Text = "[障害]　" & vbCrLf & "１着: " & CStr(CInt(MyOleDbDataReader("ChakuKaisuBa60"))).PadLeft(3, " ") & vbCrLf & "２着: " & CStr(CInt(MyOleDbDataReader("ChakuKaisuBa61"))).PadLeft(3, " ") & vbCrLf & "３着: " & CStr(CInt(MyOleDbDataReader("ChakuKaisuBa62"))).PadLeft(3, " ") & vbCrLf & "４着: " & CStr(CInt(MyOleDbDataReader("ChakuKaisuBa63"))).PadLeft(3, " ") & vbCrLf & "５着: " & CStr(CInt(MyOleDbDataReader("ChakuKaisuBa64"))).PadLeft(3, " ") & vbCrLf & "着外: " & CStr(CInt(MyOleDbDataReader("ChakuKaisuBa65"))).PadLeft(3, " ")
                     End With
@@ -388,8 +388,8 @@ Public Class ThisWeekHorseInfo
                     Call CommonObj(MyLabel, MyTabIndex, MyIdx)
                     With MyLabel
                         .AutoSize = False
-                        .Size = New System.Drawing.Size(80, 85)
-                        .Location = New System.Drawing.Point(sngSeisu * 41 - 6, intKasanariY * 17 - 27)
+                        .Size = New System.Drawing.Size(80, 91)
+                        .Location = New System.Drawing.Point(sngSeisu * 41 - 6, intKasanariY * 17 - 23)
                         .BackColor = Color.LightGreen
                         ' Going boxes use ChakuKaisuJyotai{kk}{j}. kk 00 to 03 are turf 良, 稍重,
                         ' 重 and 不良 in that order, 04 to 07 the same for dirt, and 08 to 11 for
@@ -403,8 +403,8 @@ Public Class ThisWeekHorseInfo
                     Call CommonObj(MyLabel, MyTabIndex, MyIdx)
                     With MyLabel
                         .AutoSize = False
-                        .Size = New System.Drawing.Size(80, 85)
-                        .Location = New System.Drawing.Point(sngSeisu * 51 - 6, intKasanariY * 17 - 27)
+                        .Size = New System.Drawing.Size(80, 91)
+                        .Location = New System.Drawing.Point(sngSeisu * 51 - 6, intKasanariY * 17 - 23)
                         .BackColor = Color.LightGreen
                         .Text = "[芝・稍重]　" & vbCrLf & "１着: " & CStr(CInt(MyOleDbDataReader("ChakuKaisuJyotai010"))).PadLeft(3, " ") & vbCrLf & "２着: " & CStr(CInt(MyOleDbDataReader("ChakuKaisuJyotai011"))).PadLeft(3, " ") & vbCrLf & "３着: " & CStr(CInt(MyOleDbDataReader("ChakuKaisuJyotai012"))).PadLeft(3, " ") & vbCrLf & "４着: " & CStr(CInt(MyOleDbDataReader("ChakuKaisuJyotai013"))).PadLeft(3, " ") & vbCrLf & "５着: " & CStr(CInt(MyOleDbDataReader("ChakuKaisuJyotai014"))).PadLeft(3, " ") & vbCrLf & "着外: " & CStr(CInt(MyOleDbDataReader("ChakuKaisuJyotai015"))).PadLeft(3, " ")
                     End With
@@ -414,8 +414,8 @@ Public Class ThisWeekHorseInfo
                     Call CommonObj(MyLabel, MyTabIndex, MyIdx)
                     With MyLabel
                         .AutoSize = False
-                        .Size = New System.Drawing.Size(80, 85)
-                        .Location = New System.Drawing.Point(sngSeisu * 61 - 6, intKasanariY * 17 - 27)
+                        .Size = New System.Drawing.Size(80, 91)
+                        .Location = New System.Drawing.Point(sngSeisu * 61 - 6, intKasanariY * 17 - 23)
                         .BackColor = Color.LightGreen
                         .Text = "[芝・重]　" & vbCrLf & "１着: " & CStr(CInt(MyOleDbDataReader("ChakuKaisuJyotai020"))).PadLeft(3, " ") & vbCrLf & "２着: " & CStr(CInt(MyOleDbDataReader("ChakuKaisuJyotai021"))).PadLeft(3, " ") & vbCrLf & "３着: " & CStr(CInt(MyOleDbDataReader("ChakuKaisuJyotai022"))).PadLeft(3, " ") & vbCrLf & "４着: " & CStr(CInt(MyOleDbDataReader("ChakuKaisuJyotai023"))).PadLeft(3, " ") & vbCrLf & "５着: " & CStr(CInt(MyOleDbDataReader("ChakuKaisuJyotai024"))).PadLeft(3, " ") & vbCrLf & "着外: " & CStr(CInt(MyOleDbDataReader("ChakuKaisuJyotai025"))).PadLeft(3, " ")
                     End With
@@ -425,8 +425,8 @@ Public Class ThisWeekHorseInfo
                     Call CommonObj(MyLabel, MyTabIndex, MyIdx)
                     With MyLabel
                         .AutoSize = False
-                        .Size = New System.Drawing.Size(80, 85)
-                        .Location = New System.Drawing.Point(sngSeisu * 71 - 6, intKasanariY * 17 - 27)
+                        .Size = New System.Drawing.Size(80, 91)
+                        .Location = New System.Drawing.Point(sngSeisu * 71 - 6, intKasanariY * 17 - 23)
                         .BackColor = Color.LightGreen
                         .Text = "[芝・不良]　" & vbCrLf & "１着: " & CStr(CInt(MyOleDbDataReader("ChakuKaisuJyotai030"))).PadLeft(3, " ") & vbCrLf & "２着: " & CStr(CInt(MyOleDbDataReader("ChakuKaisuJyotai031"))).PadLeft(3, " ") & vbCrLf & "３着: " & CStr(CInt(MyOleDbDataReader("ChakuKaisuJyotai032"))).PadLeft(3, " ") & vbCrLf & "４着: " & CStr(CInt(MyOleDbDataReader("ChakuKaisuJyotai033"))).PadLeft(3, " ") & vbCrLf & "５着: " & CStr(CInt(MyOleDbDataReader("ChakuKaisuJyotai034"))).PadLeft(3, " ") & vbCrLf & "着外: " & CStr(CInt(MyOleDbDataReader("ChakuKaisuJyotai035"))).PadLeft(3, " ")
                     End With
@@ -436,8 +436,8 @@ Public Class ThisWeekHorseInfo
                     Call CommonObj(MyLabel, MyTabIndex, MyIdx)
                     With MyLabel
                         .AutoSize = False
-                        .Size = New System.Drawing.Size(80, 85)
-                        .Location = New System.Drawing.Point(sngSeisu * 1 - 6, intKasanariY * 22 - 19)
+                        .Size = New System.Drawing.Size(80, 91)
+                        .Location = New System.Drawing.Point(sngSeisu * 1 - 6, intKasanariY * 22 - 10)
                         .BackColor = Color.SaddleBrown
                         .ForeColor = Color.White
                         .Text = "[ダ・良]　" & vbCrLf & "１着: " & CStr(CInt(MyOleDbDataReader("ChakuKaisuJyotai040"))).PadLeft(3, " ") & vbCrLf & "２着: " & CStr(CInt(MyOleDbDataReader("ChakuKaisuJyotai041"))).PadLeft(3, " ") & vbCrLf & "３着: " & CStr(CInt(MyOleDbDataReader("ChakuKaisuJyotai042"))).PadLeft(3, " ") & vbCrLf & "４着: " & CStr(CInt(MyOleDbDataReader("ChakuKaisuJyotai043"))).PadLeft(3, " ") & vbCrLf & "５着: " & CStr(CInt(MyOleDbDataReader("ChakuKaisuJyotai044"))).PadLeft(3, " ") & vbCrLf & "着外: " & CStr(CInt(MyOleDbDataReader("ChakuKaisuJyotai045"))).PadLeft(3, " ")
@@ -448,8 +448,8 @@ Public Class ThisWeekHorseInfo
                     Call CommonObj(MyLabel, MyTabIndex, MyIdx)
                     With MyLabel
                         .AutoSize = False
-                        .Size = New System.Drawing.Size(80, 85)
-                        .Location = New System.Drawing.Point(sngSeisu * 11 - 6, intKasanariY * 22 - 19)
+                        .Size = New System.Drawing.Size(80, 91)
+                        .Location = New System.Drawing.Point(sngSeisu * 11 - 6, intKasanariY * 22 - 10)
                         .BackColor = Color.SaddleBrown
                         .ForeColor = Color.White
                         .Text = "[ダ・稍重]　" & vbCrLf & "１着: " & CStr(CInt(MyOleDbDataReader("ChakuKaisuJyotai050"))).PadLeft(3, " ") & vbCrLf & "２着: " & CStr(CInt(MyOleDbDataReader("ChakuKaisuJyotai051"))).PadLeft(3, " ") & vbCrLf & "３着: " & CStr(CInt(MyOleDbDataReader("ChakuKaisuJyotai052"))).PadLeft(3, " ") & vbCrLf & "４着: " & CStr(CInt(MyOleDbDataReader("ChakuKaisuJyotai053"))).PadLeft(3, " ") & vbCrLf & "５着: " & CStr(CInt(MyOleDbDataReader("ChakuKaisuJyotai054"))).PadLeft(3, " ") & vbCrLf & "着外: " & CStr(CInt(MyOleDbDataReader("ChakuKaisuJyotai055"))).PadLeft(3, " ")
@@ -460,8 +460,8 @@ Public Class ThisWeekHorseInfo
                     Call CommonObj(MyLabel, MyTabIndex, MyIdx)
                     With MyLabel
                         .AutoSize = False
-                        .Size = New System.Drawing.Size(80, 85)
-                        .Location = New System.Drawing.Point(sngSeisu * 21 - 6, intKasanariY * 22 - 19)
+                        .Size = New System.Drawing.Size(80, 91)
+                        .Location = New System.Drawing.Point(sngSeisu * 21 - 6, intKasanariY * 22 - 10)
                         .BackColor = Color.SaddleBrown
                         .ForeColor = Color.White
                         .Text = "[ダ・重]　" & vbCrLf & "１着: " & CStr(CInt(MyOleDbDataReader("ChakuKaisuJyotai060"))).PadLeft(3, " ") & vbCrLf & "２着: " & CStr(CInt(MyOleDbDataReader("ChakuKaisuJyotai061"))).PadLeft(3, " ") & vbCrLf & "３着: " & CStr(CInt(MyOleDbDataReader("ChakuKaisuJyotai062"))).PadLeft(3, " ") & vbCrLf & "４着: " & CStr(CInt(MyOleDbDataReader("ChakuKaisuJyotai063"))).PadLeft(3, " ") & vbCrLf & "５着: " & CStr(CInt(MyOleDbDataReader("ChakuKaisuJyotai064"))).PadLeft(3, " ") & vbCrLf & "着外: " & CStr(CInt(MyOleDbDataReader("ChakuKaisuJyotai065"))).PadLeft(3, " ")
@@ -472,8 +472,8 @@ Public Class ThisWeekHorseInfo
                     Call CommonObj(MyLabel, MyTabIndex, MyIdx)
                     With MyLabel
                         .AutoSize = False
-                        .Size = New System.Drawing.Size(80, 85)
-                        .Location = New System.Drawing.Point(sngSeisu * 31 - 6, intKasanariY * 22 - 19)
+                        .Size = New System.Drawing.Size(80, 91)
+                        .Location = New System.Drawing.Point(sngSeisu * 31 - 6, intKasanariY * 22 - 10)
                         .BackColor = Color.SaddleBrown
                         .ForeColor = Color.White
                         .Text = "[ダ・不良]　" & vbCrLf & "１着: " & CStr(CInt(MyOleDbDataReader("ChakuKaisuJyotai070"))).PadLeft(3, " ") & vbCrLf & "２着: " & CStr(CInt(MyOleDbDataReader("ChakuKaisuJyotai071"))).PadLeft(3, " ") & vbCrLf & "３着: " & CStr(CInt(MyOleDbDataReader("ChakuKaisuJyotai072"))).PadLeft(3, " ") & vbCrLf & "４着: " & CStr(CInt(MyOleDbDataReader("ChakuKaisuJyotai073"))).PadLeft(3, " ") & vbCrLf & "５着: " & CStr(CInt(MyOleDbDataReader("ChakuKaisuJyotai074"))).PadLeft(3, " ") & vbCrLf & "着外: " & CStr(CInt(MyOleDbDataReader("ChakuKaisuJyotai075"))).PadLeft(3, " ")
@@ -484,8 +484,8 @@ Public Class ThisWeekHorseInfo
                     Call CommonObj(MyLabel, MyTabIndex, MyIdx)
                     With MyLabel
                         .AutoSize = False
-                        .Size = New System.Drawing.Size(80, 85)
-                        .Location = New System.Drawing.Point(sngSeisu * 41 - 6, intKasanariY * 22 - 19)
+                        .Size = New System.Drawing.Size(80, 91)
+                        .Location = New System.Drawing.Point(sngSeisu * 41 - 6, intKasanariY * 22 - 10)
                         .BackColor = Color.LightGray
                         .Text = "[障害・良]　" & vbCrLf & "１着: " & CStr(CInt(MyOleDbDataReader("ChakuKaisuJyotai080"))).PadLeft(3, " ") & vbCrLf & "２着: " & CStr(CInt(MyOleDbDataReader("ChakuKaisuJyotai081"))).PadLeft(3, " ") & vbCrLf & "３着: " & CStr(CInt(MyOleDbDataReader("ChakuKaisuJyotai082"))).PadLeft(3, " ") & vbCrLf & "４着: " & CStr(CInt(MyOleDbDataReader("ChakuKaisuJyotai083"))).PadLeft(3, " ") & vbCrLf & "５着: " & CStr(CInt(MyOleDbDataReader("ChakuKaisuJyotai084"))).PadLeft(3, " ") & vbCrLf & "着外: " & CStr(CInt(MyOleDbDataReader("ChakuKaisuJyotai085"))).PadLeft(3, " ")
                     End With
@@ -495,8 +495,8 @@ Public Class ThisWeekHorseInfo
                     Call CommonObj(MyLabel, MyTabIndex, MyIdx)
                     With MyLabel
                         .AutoSize = False
-                        .Size = New System.Drawing.Size(80, 85)
-                        .Location = New System.Drawing.Point(sngSeisu * 51 - 6, intKasanariY * 22 - 19)
+                        .Size = New System.Drawing.Size(80, 91)
+                        .Location = New System.Drawing.Point(sngSeisu * 51 - 6, intKasanariY * 22 - 10)
                         .BackColor = Color.LightGray
                         .Text = "[障害・稍重]　" & vbCrLf & "１着: " & CStr(CInt(MyOleDbDataReader("ChakuKaisuJyotai090"))).PadLeft(3, " ") & vbCrLf & "２着: " & CStr(CInt(MyOleDbDataReader("ChakuKaisuJyotai091"))).PadLeft(3, " ") & vbCrLf & "３着: " & CStr(CInt(MyOleDbDataReader("ChakuKaisuJyotai092"))).PadLeft(3, " ") & vbCrLf & "４着: " & CStr(CInt(MyOleDbDataReader("ChakuKaisuJyotai093"))).PadLeft(3, " ") & vbCrLf & "５着: " & CStr(CInt(MyOleDbDataReader("ChakuKaisuJyotai094"))).PadLeft(3, " ") & vbCrLf & "着外: " & CStr(CInt(MyOleDbDataReader("ChakuKaisuJyotai095"))).PadLeft(3, " ")
                     End With
@@ -506,8 +506,8 @@ Public Class ThisWeekHorseInfo
                     Call CommonObj(MyLabel, MyTabIndex, MyIdx)
                     With MyLabel
                         .AutoSize = False
-                        .Size = New System.Drawing.Size(80, 85)
-                        .Location = New System.Drawing.Point(sngSeisu * 61 - 6, intKasanariY * 22 - 19)
+                        .Size = New System.Drawing.Size(80, 91)
+                        .Location = New System.Drawing.Point(sngSeisu * 61 - 6, intKasanariY * 22 - 10)
                         .BackColor = Color.LightGray
                         .Text = "[障害・重]　" & vbCrLf & "１着: " & CStr(CInt(MyOleDbDataReader("ChakuKaisuJyotai100"))).PadLeft(3, " ") & vbCrLf & "２着: " & CStr(CInt(MyOleDbDataReader("ChakuKaisuJyotai101"))).PadLeft(3, " ") & vbCrLf & "３着: " & CStr(CInt(MyOleDbDataReader("ChakuKaisuJyotai102"))).PadLeft(3, " ") & vbCrLf & "４着: " & CStr(CInt(MyOleDbDataReader("ChakuKaisuJyotai103"))).PadLeft(3, " ") & vbCrLf & "５着: " & CStr(CInt(MyOleDbDataReader("ChakuKaisuJyotai104"))).PadLeft(3, " ") & vbCrLf & "着外: " & CStr(CInt(MyOleDbDataReader("ChakuKaisuJyotai105"))).PadLeft(3, " ")
                     End With
@@ -517,8 +517,8 @@ Public Class ThisWeekHorseInfo
                     Call CommonObj(MyLabel, MyTabIndex, MyIdx)
                     With MyLabel
                         .AutoSize = False
-                        .Size = New System.Drawing.Size(80, 85)
-                        .Location = New System.Drawing.Point(sngSeisu * 71 - 6, intKasanariY * 22 - 19)
+                        .Size = New System.Drawing.Size(80, 91)
+                        .Location = New System.Drawing.Point(sngSeisu * 71 - 6, intKasanariY * 22 - 10)
                         .BackColor = Color.LightGray
                         .Text = "[障害・不良]　" & vbCrLf & "１着: " & CStr(CInt(MyOleDbDataReader("ChakuKaisuJyotai110"))).PadLeft(3, " ") & vbCrLf & "２着: " & CStr(CInt(MyOleDbDataReader("ChakuKaisuJyotai111"))).PadLeft(3, " ") & vbCrLf & "３着: " & CStr(CInt(MyOleDbDataReader("ChakuKaisuJyotai112"))).PadLeft(3, " ") & vbCrLf & "４着: " & CStr(CInt(MyOleDbDataReader("ChakuKaisuJyotai113"))).PadLeft(3, " ") & vbCrLf & "５着: " & CStr(CInt(MyOleDbDataReader("ChakuKaisuJyotai114"))).PadLeft(3, " ") & vbCrLf & "着外: " & CStr(CInt(MyOleDbDataReader("ChakuKaisuJyotai115"))).PadLeft(3, " ")
                     End With
@@ -530,8 +530,8 @@ Public Class ThisWeekHorseInfo
                     Call CommonObj(MyLabel, MyTabIndex, MyIdx)
                     With MyLabel
                         .AutoSize = False
-                        .Size = New System.Drawing.Size(80, 85)
-                        .Location = New System.Drawing.Point(sngSeisu * 1 - 6, intKasanariY * 27 - 10)
+                        .Size = New System.Drawing.Size(80, 91)
+                        .Location = New System.Drawing.Point(sngSeisu * 1 - 6, intKasanariY * 27 + 3)
                         .BackColor = Color.LightGreen
                         ' Distance boxes use ChakuKaisuKyori{k}{j}. k 0 to 2 are the turf
                         ' bands titled 1600下, 2200下 and 2200超, and 3 to 5 the same for dirt.
@@ -545,8 +545,8 @@ Public Class ThisWeekHorseInfo
                     Call CommonObj(MyLabel, MyTabIndex, MyIdx)
                     With MyLabel
                         .AutoSize = False
-                        .Size = New System.Drawing.Size(80, 85)
-                        .Location = New System.Drawing.Point(sngSeisu * 11 - 6, intKasanariY * 27 - 10)
+                        .Size = New System.Drawing.Size(80, 91)
+                        .Location = New System.Drawing.Point(sngSeisu * 11 - 6, intKasanariY * 27 + 3)
                         .BackColor = Color.LightGreen
                         .Text = "[芝2200下]　" & vbCrLf & "１着: " & CStr(CInt(MyOleDbDataReader("ChakuKaisuKyori10"))).PadLeft(3, " ") & vbCrLf & "２着: " & CStr(CInt(MyOleDbDataReader("ChakuKaisuKyori11"))).PadLeft(3, " ") & vbCrLf & "３着: " & CStr(CInt(MyOleDbDataReader("ChakuKaisuKyori12"))).PadLeft(3, " ") & vbCrLf & "４着: " & CStr(CInt(MyOleDbDataReader("ChakuKaisuKyori13"))).PadLeft(3, " ") & vbCrLf & "５着: " & CStr(CInt(MyOleDbDataReader("ChakuKaisuKyori14"))).PadLeft(3, " ") & vbCrLf & "着外: " & CStr(CInt(MyOleDbDataReader("ChakuKaisuKyori15"))).PadLeft(3, " ")
                     End With
@@ -556,8 +556,8 @@ Public Class ThisWeekHorseInfo
                     Call CommonObj(MyLabel, MyTabIndex, MyIdx)
                     With MyLabel
                         .AutoSize = False
-                        .Size = New System.Drawing.Size(80, 85)
-                        .Location = New System.Drawing.Point(sngSeisu * 21 - 6, intKasanariY * 27 - 10)
+                        .Size = New System.Drawing.Size(80, 91)
+                        .Location = New System.Drawing.Point(sngSeisu * 21 - 6, intKasanariY * 27 + 3)
                         .BackColor = Color.LightGreen
                         .Text = "[芝2200超]　" & vbCrLf & "１着: " & CStr(CInt(MyOleDbDataReader("ChakuKaisuKyori20"))).PadLeft(3, " ") & vbCrLf & "２着: " & CStr(CInt(MyOleDbDataReader("ChakuKaisuKyori21"))).PadLeft(3, " ") & vbCrLf & "３着: " & CStr(CInt(MyOleDbDataReader("ChakuKaisuKyori22"))).PadLeft(3, " ") & vbCrLf & "４着: " & CStr(CInt(MyOleDbDataReader("ChakuKaisuKyori23"))).PadLeft(3, " ") & vbCrLf & "５着: " & CStr(CInt(MyOleDbDataReader("ChakuKaisuKyori24"))).PadLeft(3, " ") & vbCrLf & "着外: " & CStr(CInt(MyOleDbDataReader("ChakuKaisuKyori25"))).PadLeft(3, " ")
                     End With
@@ -567,8 +567,8 @@ Public Class ThisWeekHorseInfo
                     Call CommonObj(MyLabel, MyTabIndex, MyIdx)
                     With MyLabel
                         .AutoSize = False
-                        .Size = New System.Drawing.Size(80, 85)
-                        .Location = New System.Drawing.Point(sngSeisu * 31 - 6, intKasanariY * 27 - 10)
+                        .Size = New System.Drawing.Size(80, 91)
+                        .Location = New System.Drawing.Point(sngSeisu * 31 - 6, intKasanariY * 27 + 3)
                         .BackColor = Color.SaddleBrown
                         .ForeColor = Color.White
                         .Text = "[ダ1600下]　" & vbCrLf & "１着: " & CStr(CInt(MyOleDbDataReader("ChakuKaisuKyori30"))).PadLeft(3, " ") & vbCrLf & "２着: " & CStr(CInt(MyOleDbDataReader("ChakuKaisuKyori31"))).PadLeft(3, " ") & vbCrLf & "３着: " & CStr(CInt(MyOleDbDataReader("ChakuKaisuKyori32"))).PadLeft(3, " ") & vbCrLf & "４着: " & CStr(CInt(MyOleDbDataReader("ChakuKaisuKyori33"))).PadLeft(3, " ") & vbCrLf & "５着: " & CStr(CInt(MyOleDbDataReader("ChakuKaisuKyori34"))).PadLeft(3, " ") & vbCrLf & "着外: " & CStr(CInt(MyOleDbDataReader("ChakuKaisuKyori35"))).PadLeft(3, " ")
@@ -579,8 +579,8 @@ Public Class ThisWeekHorseInfo
                     Call CommonObj(MyLabel, MyTabIndex, MyIdx)
                     With MyLabel
                         .AutoSize = False
-                        .Size = New System.Drawing.Size(80, 85)
-                        .Location = New System.Drawing.Point(sngSeisu * 41 - 6, intKasanariY * 27 - 10)
+                        .Size = New System.Drawing.Size(80, 91)
+                        .Location = New System.Drawing.Point(sngSeisu * 41 - 6, intKasanariY * 27 + 3)
                         .BackColor = Color.SaddleBrown
                         .ForeColor = Color.White
                         .Text = "[ダ2200下]　" & vbCrLf & "１着: " & CStr(CInt(MyOleDbDataReader("ChakuKaisuKyori40"))).PadLeft(3, " ") & vbCrLf & "２着: " & CStr(CInt(MyOleDbDataReader("ChakuKaisuKyori41"))).PadLeft(3, " ") & vbCrLf & "３着: " & CStr(CInt(MyOleDbDataReader("ChakuKaisuKyori42"))).PadLeft(3, " ") & vbCrLf & "４着: " & CStr(CInt(MyOleDbDataReader("ChakuKaisuKyori43"))).PadLeft(3, " ") & vbCrLf & "５着: " & CStr(CInt(MyOleDbDataReader("ChakuKaisuKyori44"))).PadLeft(3, " ") & vbCrLf & "着外: " & CStr(CInt(MyOleDbDataReader("ChakuKaisuKyori45"))).PadLeft(3, " ")
@@ -591,8 +591,8 @@ Public Class ThisWeekHorseInfo
                     Call CommonObj(MyLabel, MyTabIndex, MyIdx)
                     With MyLabel
                         .AutoSize = False
-                        .Size = New System.Drawing.Size(80, 85)
-                        .Location = New System.Drawing.Point(sngSeisu * 51 - 6, intKasanariY * 27 - 10)
+                        .Size = New System.Drawing.Size(80, 91)
+                        .Location = New System.Drawing.Point(sngSeisu * 51 - 6, intKasanariY * 27 + 3)
                         .BackColor = Color.SaddleBrown
                         .ForeColor = Color.White
                         .Text = "[ダ2200超]　" & vbCrLf & "１着: " & CStr(CInt(MyOleDbDataReader("ChakuKaisuKyori50"))).PadLeft(3, " ") & vbCrLf & "２着: " & CStr(CInt(MyOleDbDataReader("ChakuKaisuKyori51"))).PadLeft(3, " ") & vbCrLf & "３着: " & CStr(CInt(MyOleDbDataReader("ChakuKaisuKyori52"))).PadLeft(3, " ") & vbCrLf & "４着: " & CStr(CInt(MyOleDbDataReader("ChakuKaisuKyori53"))).PadLeft(3, " ") & vbCrLf & "５着: " & CStr(CInt(MyOleDbDataReader("ChakuKaisuKyori54"))).PadLeft(3, " ") & vbCrLf & "着外: " & CStr(CInt(MyOleDbDataReader("ChakuKaisuKyori55"))).PadLeft(3, " ")
@@ -605,7 +605,7 @@ Public Class ThisWeekHorseInfo
                     With MyLabel
                         ' x = 9.8 * 63 - 6 = 611.4, rounded to 611; y = 16 * 31 - 66 = 430.
                         ' This puts the count right of the distance row and above the close
-                        ' button at y 476.
+                        ' button at y 495.
                         .Location = New System.Drawing.Point(sngSeisu * 63 - 6, intKasanariY * 31 - 66)
                         .Text = "JRA=VAN登録レース数: " & CType(MyOleDbDataReader("RaceCount"), Integer).ToString
                     End With
@@ -634,7 +634,7 @@ Public Class ThisWeekHorseInfo
                     With MyLabel
                         .AutoSize = False
                         .BackColor = Color.LightSkyBlue
-                        .Size = New System.Drawing.Size(140, 12)
+                        .Size = New System.Drawing.Size(140, 13)
                         .Location = New System.Drawing.Point(sngSeisu * 30 + 16, intDisY * 4)
                         .Text = Mid(MyOleDbDataReader("Ketto3Name0"), 1, 12)
                     End With
@@ -645,7 +645,7 @@ Public Class ThisWeekHorseInfo
                     With MyLabel
                         .AutoSize = False
                         .BackColor = Color.LightPink
-                        .Size = New System.Drawing.Size(140, 12)
+                        .Size = New System.Drawing.Size(140, 13)
                         .Location = New System.Drawing.Point(sngSeisu * 30 + 16, intDisY * 12)
                         .Text = Mid(MyOleDbDataReader("Ketto3Name1"), 1, 12)
                     End With
@@ -656,7 +656,7 @@ Public Class ThisWeekHorseInfo
                     With MyLabel
                         .AutoSize = False
                         .BackColor = Color.LightSkyBlue
-                        .Size = New System.Drawing.Size(140, 12)
+                        .Size = New System.Drawing.Size(140, 13)
                         .Location = New System.Drawing.Point(sngSeisu * 45 + 16, intDisY * 2)
                         .Text = Mid(MyOleDbDataReader("Ketto3Name2"), 1, 20)
                     End With
@@ -668,7 +668,7 @@ Public Class ThisWeekHorseInfo
                     With MyLabel
                         .AutoSize = False
                         .BackColor = Color.LightPink
-                        .Size = New System.Drawing.Size(140, 12)
+                        .Size = New System.Drawing.Size(140, 13)
                         .Location = New System.Drawing.Point(sngSeisu * 45 + 16, intDisY * 6)
                         .Text = Mid(MyOleDbDataReader("Ketto3Name3"), 1, 20)
                     End With
@@ -680,7 +680,7 @@ Public Class ThisWeekHorseInfo
                     With MyLabel
                         .AutoSize = False
                         .BackColor = Color.LightSkyBlue
-                        .Size = New System.Drawing.Size(140, 12)
+                        .Size = New System.Drawing.Size(140, 13)
                         .Location = New System.Drawing.Point(sngSeisu * 45 + 16, intDisY * 10)
                         .Text = Mid(MyOleDbDataReader("Ketto3Name4"), 1, 20)
                     End With
@@ -691,21 +691,21 @@ Public Class ThisWeekHorseInfo
                     With MyLabel
                         .AutoSize = False
                         .BackColor = Color.LightPink
-                        .Size = New System.Drawing.Size(140, 12)
+                        .Size = New System.Drawing.Size(140, 13)
                         .Location = New System.Drawing.Point(sngSeisu * 45 + 16, intDisY * 14)
                         .Text = Mid(MyOleDbDataReader("Ketto3Name5"), 1, 20)
                     End With
                     Panel1.Controls.Add(MyLabel)
 
-                    ' Third generation: eight labels 12 px high at an 18 px pitch (intDisY *
-                    ' 2), from y 9 to 135. The last one ends at 147, inside the frame whose
+                    ' Third generation: eight labels 13 px high at an 18 px pitch (intDisY *
+                    ' 2), from y 9 to 135. The last one ends at 148, inside the frame whose
                     ' bottom Paint draws at y 150 to 152.
                     Call CommonObj(MyLabel, MyTabIndex, MyIdx)
                     '血統図名前
                     With MyLabel
                         .AutoSize = False
                         .BackColor = Color.LightSkyBlue
-                        .Size = New System.Drawing.Size(140, 12)
+                        .Size = New System.Drawing.Size(140, 13)
                         .Location = New System.Drawing.Point(sngSeisu * 60 + 16, intDisY * 1)
                         .Text = Mid(MyOleDbDataReader("Ketto3Name6"), 1, 20)
                     End With
@@ -717,7 +717,7 @@ Public Class ThisWeekHorseInfo
                     With MyLabel
                         .AutoSize = False
                         .BackColor = Color.LightPink
-                        .Size = New System.Drawing.Size(140, 12)
+                        .Size = New System.Drawing.Size(140, 13)
                         .Location = New System.Drawing.Point(sngSeisu * 60 + 16, intDisY * 3)
                         .Text = Mid(MyOleDbDataReader("Ketto3Name7"), 1, 20)
                     End With
@@ -729,7 +729,7 @@ Public Class ThisWeekHorseInfo
                     With MyLabel
                         .AutoSize = False
                         .BackColor = Color.LightSkyBlue
-                        .Size = New System.Drawing.Size(140, 12)
+                        .Size = New System.Drawing.Size(140, 13)
                         .Location = New System.Drawing.Point(sngSeisu * 60 + 16, intDisY * 5)
                         .Text = Mid(MyOleDbDataReader("Ketto3Name8"), 1, 20)
                     End With
@@ -741,7 +741,7 @@ Public Class ThisWeekHorseInfo
                     With MyLabel
                         .AutoSize = False
                         .BackColor = Color.LightPink
-                        .Size = New System.Drawing.Size(140, 12)
+                        .Size = New System.Drawing.Size(140, 13)
                         .Location = New System.Drawing.Point(sngSeisu * 60 + 16, intDisY * 7)
                         .Text = Mid(MyOleDbDataReader("Ketto3Name9"), 1, 20)
                     End With
@@ -753,7 +753,7 @@ Public Class ThisWeekHorseInfo
                     With MyLabel
                         .AutoSize = False
                         .BackColor = Color.LightSkyBlue
-                        .Size = New System.Drawing.Size(140, 12)
+                        .Size = New System.Drawing.Size(140, 13)
                         .Location = New System.Drawing.Point(sngSeisu * 60 + 16, intDisY * 9)
                         .Text = Mid(MyOleDbDataReader("Ketto3Name10"), 1, 20)
                     End With
@@ -764,7 +764,7 @@ Public Class ThisWeekHorseInfo
                     With MyLabel
                         .AutoSize = False
                         .BackColor = Color.LightPink
-                        .Size = New System.Drawing.Size(140, 12)
+                        .Size = New System.Drawing.Size(140, 13)
                         .Location = New System.Drawing.Point(sngSeisu * 60 + 16, intDisY * 11)
                         .Text = Mid(MyOleDbDataReader("Ketto3Name11"), 1, 20)
                     End With
@@ -775,7 +775,7 @@ Public Class ThisWeekHorseInfo
                     With MyLabel
                         .AutoSize = False
                         .BackColor = Color.LightSkyBlue
-                        .Size = New System.Drawing.Size(140, 12)
+                        .Size = New System.Drawing.Size(140, 13)
                         .Location = New System.Drawing.Point(sngSeisu * 60 + 16, intDisY * 13)
                         .Text = Mid(MyOleDbDataReader("Ketto3Name12"), 1, 20)
                     End With
@@ -787,7 +787,7 @@ Public Class ThisWeekHorseInfo
                     With MyLabel
                         .AutoSize = False
                         .BackColor = Color.LightPink
-                        .Size = New System.Drawing.Size(140, 12)
+                        .Size = New System.Drawing.Size(140, 13)
                         .Location = New System.Drawing.Point(sngSeisu * 60 + 16, intDisY * 15)
                         .Text = Mid(MyOleDbDataReader("Ketto3Name13"), 1, 20)
                     End With
