@@ -170,7 +170,8 @@ Public Class BloodForm2
 
     ''' <summary>
     ''' One row per line from y = 104, 40 px apart: the ancestor, then its runners under it, then
-    ''' ten records (turf bands 1-5, dirt bands 1-5) from x = 264, 50 px apart.
+    ''' ten records (turf bands 1-5, dirt bands 1-5) from x = 264, 50 px apart. The runners' line
+    ''' lies below the records and runs under them to their right edge at 762.
     ''' </summary>
     Private Sub MyValueDrawM()
         Dim NewLb1 As Label
@@ -198,7 +199,7 @@ Public Class BloodForm2
                 With NewLb1
                     .Font = New Font("MS UI Gothic", 9, FontStyle.Regular, GraphicsUnit.Point, 128)
                     .Location = New System.Drawing.Point(24, 122 + 40 * i)
-                    .Size = New System.Drawing.Size(230, 16)
+                    .Size = New System.Drawing.Size(MyFormSizeX - 54, 16)
                     .BackColor = Color.WhiteSmoke
                     .Text = LineHorse(i)
                     .Name = "MyLabel" & i.ToString & "01"
