@@ -296,7 +296,7 @@ NextSetting:                            '最下行まで来たら上に上げる
                                             End With
 
                                             With MyLabel1
-                                                .Size = New System.Drawing.Size(35, 12)
+                                                .Size = New System.Drawing.Size(35, 14)
                                                 .BorderStyle = BorderStyle.FixedSingle
                                                 .Name = "MyLabel3Q1" & ObjNo.ToString
                                                 ' The two labels are 35 + 48 px wide starting at x =
@@ -308,7 +308,7 @@ NextSetting:                            '最下行まで来たら上に上げる
                                             End With
                                             Panel1.Controls.Add(MyLabel1)
                                             With MyLabel2
-                                                .Size = New System.Drawing.Size(48, 12)
+                                                .Size = New System.Drawing.Size(48, 14)
                                                 .BorderStyle = BorderStyle.FixedSingle
                                                 .Name = "MyLabel3QW2" & ObjNo.ToString
                                                 .Location = New System.Drawing.Point(43 + vbNextB, Retu - 9)

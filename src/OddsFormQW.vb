@@ -222,7 +222,7 @@ Public Class OddsFormQW
                         .TabIndex = mTabIndex2 : mTabIndex2 = mTabIndex2 + 1
                     End With
                     With mLabel
-                        .Size = New Size(36, 12)
+                        .Size = New Size(36, 14)
                         .BorderStyle = BorderStyle.FixedSingle
                         ' The label names are built from the row and column offsets.
                         .Name = "MyLabelQW1" & mcnt.ToString & mmcnt.ToString
@@ -236,7 +236,7 @@ Public Class OddsFormQW
                     Panel1.Controls.Add(mLabel)
 
                     With mLabel2
-                        .Size = New Size(42, 12)
+                        .Size = New Size(42, 14)
                         .BorderStyle = BorderStyle.FixedSingle
                         .Name = "MyLabelQu2" & mcnt.ToString & mmcnt.ToString
                         .Location = New Point(43 + mmcnt, mcnt - 9)

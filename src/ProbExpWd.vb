@@ -77,7 +77,7 @@ Public Class ProbExpWd
             Label3.Text = OddsGetTime
 
             Label4.AutoSize = True
-            Label4.Location = New System.Drawing.Point((MyFormSizeX / 2) - 70, MyFormSizeY - 80)
+            Label4.Location = New System.Drawing.Point(CInt(MyFormSizeX / 2 - 85), MyFormSizeY - 24)
             Label4.Name = "Label17"
             Label4.Size = New System.Drawing.Size(100, 11)
             Label4.Text = "オッズ読込み中！"

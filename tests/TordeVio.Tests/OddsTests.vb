@@ -73,6 +73,7 @@ Public Class OddsTests
             f.Button2.PerformClick()
             Using g As OddsFormQW = GridOf(Of OddsFormQW)()
                 Assert.Equal(Color.Green, CellOf(g, "5.5").BackColor)
+                Assert.True(Inked(CellOf(g, "01-02")) And Inked(CellOf(g, "5.5")))
             End Using
         End Using
     End Sub
@@ -110,6 +111,7 @@ Public Class OddsTests
             Using g As OddsForm3QW = GridOf(Of OddsForm3QW)()
                 g.Button2.PerformClick()
                 Assert.Equal(Color.YellowGreen, CellOf(g, "60.0").BackColor)
+                Assert.True(Inked(CellOf(g, " 2- 3")) And Inked(CellOf(g, "60.0")))
             End Using
         End Using
     End Sub
@@ -121,6 +123,13 @@ Public Class OddsTests
             f.Show()
             Assert.Equal("該当するオッズデータがありません", f.Label4.Text)
             Assert.Equal(0, f.ListBox1.Items.Count)
+        End Using
+        ' ProbExpWd shows it beside its buttons, not under its note.
+        OpenRace(3, False)
+        Using f As New ProbExpWd
+            f.Show()
+            Assert.Equal("該当するオッズデータがありません", f.Label4.Text)
+            Assert.False(f.Label4.Bounds.IntersectsWith(f.Label2.Bounds))
         End Using
     End Sub
 
@@ -205,6 +214,24 @@ Public Class OddsTests
     Private Shared Sub Put(ByVal r As Char(), ByVal pos As Integer, ByVal text As String)
         text.CopyTo(0, r, pos - 1, text.Length)
     End Sub
+
+    ''' <summary>
+    ''' Whether the label draws its text (its paint, without the background, leaves a pixel): a line
+    ''' that does not fit inside its border is not drawn at all under Mono, and the cell shows only
+    ''' its colour.
+    ''' </summary>
+    Private Shared Function Inked(ByVal cell As Label) As Boolean
+        Using bmp As New Bitmap(cell.ClientSize.Width, cell.ClientSize.Height), g As Graphics = Graphics.FromImage(bmp)
+            Dim onPaint = GetType(Label).GetMethod("OnPaint", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+            onPaint.Invoke(cell, New Object() {New PaintEventArgs(g, cell.ClientRectangle)})
+            For x As Integer = 0 To bmp.Width - 1
+                For y As Integer = 0 To bmp.Height - 1
+                    If bmp.GetPixel(x, y).A > 0 Then Return True
+                Next
+            Next
+        End Using
+        Return False
+    End Function
 
     Private Shared Function RowOf(ByVal list As ListBox, ByVal start As String) As String
         For Each item As Object In list.Items
