@@ -95,10 +95,11 @@ Partial Public Class MailTransForm
                         MyExplainText.refresh()
                         CalFinishFlg = False
                         '計算stuff
-                        MailTransCal(MyReader("Race"))
-                        MailTransCal2(MyReader("Race"))
+                        If MailTransCal(MyReader("Race")) Then
+                            MailTransCal2(MyReader("Race"))
 
-                        MailTrans()
+                            MailTrans()
+                        End If
 
                         ' MailTrans catches its own errors, so an entry is marked sent even when
                         ' building or sending its mail failed.

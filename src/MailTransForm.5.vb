@@ -19,10 +19,10 @@ Partial Public Class MailTransForm
     ''' <summary>
     ''' Runs the whole pipeline for one race, from the race selection through cancellations, odds,
     ''' probability and expectation to the result table and menu. Long stages are separated by
-    ''' checkpoints on CalCacelFlg. The function never assigns a return value, so callers always get
-    ''' Nothing.
+    ''' checkpoints on CalCacelFlg. Returns True only when the run reached the end, so callers mail
+    ''' nothing for a cancelled or failed run.
     ''' </summary>
-    Private Function MailTransCal(ByVal MyRace As String)
+    Private Function MailTransCal(ByVal MyRace As String) As Boolean
 
         Dim rs01 As OleDbDataReader
         Dim rs02 As OleDbDataReader
@@ -446,6 +446,7 @@ Partial Public Class MailTransForm
                                             .Refresh()
                                         End With
                                         MenuDraw.MenuDataDrawM1()
+                                        MailTransCal = True
 
                                     End If
                                 End If

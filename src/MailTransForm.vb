@@ -451,9 +451,10 @@ Partial Public Class MailTransForm
                     MyExplainText.refresh()
                     CalFinishFlg = False
 
-                    Call MailTransCal(myDataReader.Item("Race"))
-                    Call MailTransCal2(myDataReader.Item("Race"))
-                    Call MailTrans()
+                    If MailTransCal(myDataReader.Item("Race")) Then
+                        Call MailTransCal2(myDataReader.Item("Race"))
+                        Call MailTrans()
+                    End If
 
                     AlreadySend(myDataReader.Item("EntryNo")) = True
                     SendNum = SendNum + 1
