@@ -81,6 +81,7 @@ Module AblCal01
 			DataCommand = DataConnection.CreateCommand()
 			DataCommand.CommandText = Work2
 			DataConnection.Open()
+			Try
 			DataReader = DataCommand.ExecuteReader()
 			
 			' If CoEfTable has a row with ID 1, the exponents a..d are replaced by its weights and
@@ -95,8 +96,10 @@ Module AblCal01
 				End If
 			Loop 
 			
-			DataReader.Close()
+			Finally
+			If Not DataReader Is Nothing Then DataReader.Close()
 			DataConnection.Close()
+			End Try
 			
 			' A zero ratio anywhere gives the neutral 1 instead of a zero product.
 			If Dkyori * Dkisetu * Dbasho * Dkubun <> 0 Then
@@ -110,6 +113,7 @@ Module AblCal01
 				douitu = 1
 			End If
 		Catch exc As Exception
+			douitu = 1
 			MsgBox(Err.Description)
 		End Try
 	End Function
@@ -150,6 +154,7 @@ Module AblCal01
 			DataCommand = DataConnection.CreateCommand()
 			DataCommand.CommandText = Work2
 			DataConnection.Open()
+			Try
 			DataReader = DataCommand.ExecuteReader()
 			
 			Do While DataReader.Read = True
@@ -176,11 +181,14 @@ Module AblCal01
 				End If
 			Loop 
 			
-			DataReader.Close()
+			Finally
+			If Not DataReader Is Nothing Then DataReader.Close()
 			DataConnection.Close()
+			End Try
 			
 			FinalAblM = BaseAbl * (NowadaysAbl1 ^ m) * (NowadaysAbl2 ^ n) * (NowadaysAbl3 ^ o) * (TatakiAbl ^ p) * (IntervalAbl ^ q) * (TenkaiAbl ^ a) * (DistanceExpAbl ^ b) * (TrackDirectAbl ^ c) * (DistanceAbl ^ d) * (JwtAbl ^ e) * (KisiAbl ^ f) * (ChokAbl ^ g) * (TeppouAblEh ^ h) * (IntervalAblEh ^ i) * (TatakiAblEh ^ j) * (GrcdAbl ^ k) * (WeatherAbl ^ l) * (HnoAbl ^ Distance_Renamed)
 		Catch exc As Exception
+			FinalAblM = BaseAbl
 			MsgBox("FinalAblM計算エラー")
 			MsgBox(Err.Description)
 		End Try
