@@ -62,6 +62,7 @@ Module AblCal02
 			DataCommand.CommandText = Work2
 			DataConnection.Open()
 			DataReader = DataCommand.ExecuteReader()
+			Try
 			
 			Do While DataReader.Read = True
 				SelectRace = CStr(DataReader.Item("Race"))
@@ -80,10 +81,13 @@ Module AblCal02
 				DorOleDbCommand.ExecuteNonQuery()
 				DataConnection2.Close()
 			Loop 
+			Finally
 			
 			DataReader.Close()
 			DataConnection.Close()
 			
+			DataConnection2.Close()
+			End Try
 		Catch exc As Exception
 			MsgBox("馬場状態の影響計算エラー")
 		End Try
@@ -141,6 +145,7 @@ Module AblCal02
 			DataCommand.CommandText = Work2
 			DataConnection.Open()
 			DataReader = DataCommand.ExecuteReader()
+			Try
 			
 			Do While DataReader.Read = True
 				SelectRace = CStr(DataReader.Item("Race"))
@@ -156,10 +161,13 @@ Module AblCal02
 				DorOleDbCommand.ExecuteNonQuery()
 				DataConnection2.Close()
 			Loop 
+			Finally
 			
 			DataReader.Close()
 			DataConnection.Close()
 			
+			DataConnection2.Close()
+			End Try
 		Catch exc As Exception
 			MsgBox("天候の影響計算エラー")
 		End Try
@@ -224,6 +232,7 @@ Module AblCal02
 			DataCommand.CommandText = Work2
 			DataConnection.Open()
 			DataReader = DataCommand.ExecuteReader()
+			Try
 			
 			Do While DataReader.Read = True
 				SelectRace = CStr(DataReader.Item("Race"))
@@ -239,10 +248,13 @@ Module AblCal02
 				DorOleDbCommand.ExecuteNonQuery()
 				DataConnection2.Close()
 			Loop 
+			Finally
 			
 			DataReader.Close()
 			DataConnection.Close()
 			
+			DataConnection2.Close()
+			End Try
 		Catch exc As Exception
 			MsgBox("馬番の影響計算エラー")
 		End Try
