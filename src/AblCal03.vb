@@ -14,9 +14,8 @@ Module AblCal03
     ''' </summary>
     Function AptitudeIndexM()
 
+        Dim MyConn As System.Data.OleDb.OleDbConnection = Nothing
         Try
-
-            Dim MyConn As System.Data.OleDb.OleDbConnection
             Dim MyCmd As System.Data.OleDb.OleDbCommand
             Dim MySQL As String
 
@@ -115,6 +114,7 @@ Module AblCal03
 
         Catch
             MsgBox("適性指数計算エラー")
+            If MyConn IsNot Nothing Then MyConn.Close()
         End Try
     End Function
 
@@ -125,9 +125,9 @@ Module AblCal03
     ''' </summary>
     Function AblFinalBM()
 
+        Dim MyConn As System.Data.OleDb.OleDbConnection = Nothing
         Try
 
-            Dim MyConn As System.Data.OleDb.OleDbConnection
             Dim MyCmd As System.Data.OleDb.OleDbCommand
             Dim MySQL As String
 
@@ -167,6 +167,7 @@ Module AblCal03
 
         Catch
             MsgBox("最終能力値の基礎データ計算エラー")
+            If MyConn IsNot Nothing Then MyConn.Close()
         End Try
     End Function
 
@@ -176,12 +177,12 @@ Module AblCal03
     ''' </summary>
     Function AblFinalCalM()
 
+        Dim MyConn0 As System.Data.OleDb.OleDbConnection = Nothing
+        Dim MyConn1 As System.Data.OleDb.OleDbConnection = Nothing
+        Dim MyData0 As System.Data.OleDb.OleDbDataReader = Nothing
         Try
 
-            Dim MyConn0 As System.Data.OleDb.OleDbConnection
-            Dim MyConn1 As System.Data.OleDb.OleDbConnection
             Dim MyCmd0, MyCmd1 As System.Data.OleDb.OleDbCommand
-            Dim MyData0 As System.Data.OleDb.OleDbDataReader
             Dim MySQL, MySQL0 As String
 
             Dim Race As String
@@ -254,6 +255,9 @@ Module AblCal03
 
         Catch
             MsgBox("最終能力値計算エラー")
+            If MyData0 IsNot Nothing Then MyData0.Close()
+            If MyConn0 IsNot Nothing Then MyConn0.Close()
+            If MyConn1 IsNot Nothing Then MyConn1.Close()
         End Try
     End Function
 
@@ -262,12 +266,15 @@ Module AblCal03
     ''' ExpBaseAblLSTM must therefore have filled it, and runners absent there get no mark.
     ''' </summary>
     Function RankMarkM()
+        Dim MyConn0 As System.Data.OleDb.OleDbConnection = Nothing
+        Dim MyConn1 As System.Data.OleDb.OleDbConnection = Nothing
+        Dim MyConn2 As System.Data.OleDb.OleDbConnection = Nothing
+        Dim MyData0 As System.Data.OleDb.OleDbDataReader = Nothing
+        Dim MyData1 As System.Data.OleDb.OleDbDataReader = Nothing
         Try
 
 
-            Dim MyConn0, MyConn1, MyConn2 As System.Data.OleDb.OleDbConnection
             Dim MyCmd0, MyCmd1, MyCmd5 As System.Data.OleDb.OleDbCommand
-            Dim MyData0, MyData1 As System.Data.OleDb.OleDbDataReader
             Dim MySQL1 As String
 
             Dim Race, RankMarkML0, RankMarkML1, str1 As String
@@ -375,6 +382,11 @@ Module AblCal03
         Catch
             MsgBox("馬券ランク記号計算エラー")
             MsgBox(Err.Description)
+            If MyData1 IsNot Nothing Then MyData1.Close()
+            If MyData0 IsNot Nothing Then MyData0.Close()
+            If MyConn0 IsNot Nothing Then MyConn0.Close()
+            If MyConn1 IsNot Nothing Then MyConn1.Close()
+            If MyConn2 IsNot Nothing Then MyConn2.Close()
         End Try
     End Function
     ''' <summary>
@@ -512,10 +524,10 @@ Module AblCal03
     ''' </summary>
     Public Function ExpBaseAblLSTM()
 
+        Dim MyConn As System.Data.OleDb.OleDbConnection = Nothing
         Try
 
 
-            Dim MyConn As System.Data.OleDb.OleDbConnection
             Dim MyCmd As System.Data.OleDb.OleDbCommand
             Dim MySQL As String
 
@@ -619,6 +631,7 @@ Module AblCal03
             MyConn.Close()
         Catch
             MsgBox("基礎能力特性値のテーブルExpBaseAblLSTB計算エラー")
+            If MyConn IsNot Nothing Then MyConn.Close()
         End Try
     End Function
 
