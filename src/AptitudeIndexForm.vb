@@ -220,19 +220,21 @@ Public Class AptitudeIndexForm
     ''' single message box.
     ''' </summary>
     Private Sub MyValueDrawM()
+        Dim ADOConnection1 As OleDbConnection = Nothing
+        Dim ADODataReader1 As OleDbDataReader = Nothing
         Try
             Dim MyForeColor As New System.Drawing.Color
             Dim MyBackColor As New System.Drawing.Color
 
             ' The Jet 4.0 OLE DB provider exists only for 32-bit processes, so the program must
             ' run as x86 to open this file.
-            Dim ADOConnection1 As New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & MyPath & "\HTExpectation.MDB")
+            ADOConnection1 = New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & MyPath & "\HTExpectation.MDB")
             Dim sQuery As String = "SELECT * From ResultIndex;"
             Dim ADOCommand1 As OleDbCommand = ADOConnection1.CreateCommand()
             ADOCommand1.CommandText = sQuery
             ADOConnection1.Open()
 
-            Dim ADODataReader1 As OleDbDataReader = ADOCommand1.ExecuteReader()
+            ADODataReader1 = ADOCommand1.ExecuteReader()
 
             Dim cols As Integer        'MyLabel用列変数
             Dim colsCont As Integer    'コントロール文字列用列変数
@@ -277,6 +279,8 @@ Public Class AptitudeIndexForm
                     距離区分実績 = ADODataReader1("距離区分実績")
                     季節実績 = ADODataReader1("季節実績")
                     開催場所実績 = ADODataReader1("開催場所実績")
+                Else
+                    Continue While
                 End If
 
                 cols = 1
@@ -734,6 +738,8 @@ Public Class AptitudeIndexForm
             Refresh()
 
         Catch ex As Exception
+            If ADODataReader1 IsNot Nothing Then ADODataReader1.Close()
+            If ADOConnection1 IsNot Nothing Then ADOConnection1.Close()
             MsgBox(Err.Description)
         End Try
     End Sub
