@@ -112,19 +112,20 @@ Public Class BloodForm
 
     Private Sub MyValueDrawM()
 
+        Dim MyConnectionE As OleDbConnection = Nothing
+        Dim MyDataReaderE As OleDbDataReader = Nothing
+        Dim MyConnectionE2 As OleDbConnection = Nothing
+        Dim MyDataReaderE2 As OleDbDataReader = Nothing
+        Dim MyConnectionG As OleDbConnection = Nothing
+
         Try
 
-            Dim MyConnectionE As OleDbConnection
             Dim MySelectE As String
             Dim MyCommandE As OleDbCommand
-            Dim MyDataReaderE As OleDbDataReader
 
-            Dim MyConnectionE2 As OleDbConnection
             Dim MySelectE2 As String
             Dim MyCommandE2 As OleDbCommand
-            Dim MyDataReaderE2 As OleDbDataReader
 
-            Dim MyConnectionG As OleDbConnection
             Dim MyStrSQLG As String
             Dim MyCommandG As OleDbCommand
 
@@ -389,6 +390,14 @@ Public Class BloodForm
             MsgBox(Err.Description)
             'エラーが出た場合に、何のエラーを知らせる
             'メッセージボックス
+
+        Finally
+
+            If MyDataReaderE2 IsNot Nothing Then MyDataReaderE2.Close()
+            If MyConnectionE2 IsNot Nothing Then MyConnectionE2.Close()
+            If MyConnectionG IsNot Nothing Then MyConnectionG.Close()
+            If MyDataReaderE IsNot Nothing Then MyDataReaderE.Close()
+            If MyConnectionE IsNot Nothing Then MyConnectionE.Close()
 
         End Try
 
