@@ -187,9 +187,9 @@ Public Class CoefficientF
         ' All weights live in the single row ID = 1. If that row is missing, the field assignment
         ' fails and the error is only shown. A name outside RadioButton1 to RadioButton22 matches
         ' no Case, and Update changes nothing.
+        Dim sqlCn As ADODB.Connection = Nothing
+        Dim sqlCm As ADODB.Recordset = Nothing
         Try
-            Dim sqlCn As ADODB.Connection
-            Dim sqlCm As ADODB.Recordset
             Dim TempSQL As String
 
             sqlCn = New ADODB.Connection
@@ -268,6 +268,12 @@ Public Class CoefficientF
             MessageBox.Show(Err.Description)
 
             Exit Sub
+        Finally
+            If sqlCm IsNot Nothing AndAlso sqlCm.State = ADODB.ObjectStateEnum.adStateOpen Then
+                If Not (sqlCm.BOF Or sqlCm.EOF) AndAlso sqlCm.EditMode <> ADODB.EditModeEnum.adEditNone Then sqlCm.CancelUpdate()
+                sqlCm.Close()
+            End If
+            If sqlCn IsNot Nothing AndAlso sqlCn.State = ADODB.ObjectStateEnum.adStateOpen Then sqlCn.Close()
         End Try
     End Sub
     '#################################################################　　ラジオボタンチェック時の処理
@@ -519,9 +525,9 @@ Public Class CoefficientF
     Private Sub TrackBarMoveM(ByVal ObjText As String, ByVal FieldName As String)
 
        
+        Dim sqlCn As ADODB.Connection = Nothing
+        Dim sqlCm As ADODB.Recordset = Nothing
         Try
-            Dim sqlCn As ADODB.Connection
-            Dim sqlCm As ADODB.Recordset
             Dim TempSQL As String
 
             sqlCn = New ADODB.Connection
@@ -551,6 +557,9 @@ Public Class CoefficientF
 
             MessageBox.Show(Err.Description)
             Exit Sub
+        Finally
+            If sqlCm IsNot Nothing AndAlso sqlCm.State = ADODB.ObjectStateEnum.adStateOpen Then sqlCm.Close()
+            If sqlCn IsNot Nothing AndAlso sqlCn.State = ADODB.ObjectStateEnum.adStateOpen Then sqlCn.Close()
         End Try
     End Sub
     '#################################################################　　ラジオボタンチェック時の処理

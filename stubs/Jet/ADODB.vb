@@ -24,6 +24,16 @@ Namespace Global.ADODB
         adAffectCurrent = 1
     End Enum
 
+    Public Enum ObjectStateEnum
+        adStateClosed = 0
+        adStateOpen = 1
+    End Enum
+
+    Public Enum EditModeEnum
+        adEditNone = 0
+        adEditInProgress = 1
+    End Enum
+
     Public Class Connection
         Public Property ConnectionString As String
         Friend Jet As JetFile
@@ -36,6 +46,12 @@ Namespace Global.ADODB
             If Jet IsNot Nothing Then JetEngine.Close(Jet)
             Jet = Nothing
         End Sub
+
+        Public ReadOnly Property State As ObjectStateEnum
+            Get
+                Return If(Jet Is Nothing, ObjectStateEnum.adStateClosed, ObjectStateEnum.adStateOpen)
+            End Get
+        End Property
     End Class
 
     Public Class ConnectionClass
@@ -56,6 +72,7 @@ Namespace Global.ADODB
                 Return Rs.Current()(Index)
             End Get
             Set(ByVal v As Object)
+                If Rs.Edited.Count = 0 Then Rs.Saved = CType(Rs.Current().Clone(), Object())
                 Rs.Current()(Index) = If(v, DBNull.Value)
                 Rs.Edited.Add(Index)
             End Set
@@ -93,6 +110,7 @@ Namespace Global.ADODB
         Private Position As Integer
         Private Deleted As Boolean
         Friend ReadOnly Edited As New HashSet(Of Integer)
+        Friend Saved As Object()
 
         Public Sub Open(ByVal source As Object, ByVal activeConnection As Object,
                         Optional ByVal cursorType As CursorTypeEnum = CursorTypeEnum.adOpenDynamic,
@@ -144,6 +162,31 @@ Namespace Global.ADODB
                 Return Position >= Rows.Count
             End Get
         End Property
+
+        ' An empty recordset is at BOF and EOF at once; this one never moves before its first row.
+        Public ReadOnly Property BOF As Boolean
+            Get
+                Return Rows.Count = 0
+            End Get
+        End Property
+
+        Public ReadOnly Property State As ObjectStateEnum
+            Get
+                Return If(Db Is Nothing, ObjectStateEnum.adStateClosed, ObjectStateEnum.adStateOpen)
+            End Get
+        End Property
+
+        Public ReadOnly Property EditMode As EditModeEnum
+            Get
+                Return If(Edited.Count = 0, EditModeEnum.adEditNone, EditModeEnum.adEditInProgress)
+            End Get
+        End Property
+
+        ' Puts back the values the current row had before its first unsaved change.
+        Public Sub CancelUpdate()
+            If Edited.Count > 0 Then Rows(Position) = Saved
+            Edited.Clear()
+        End Sub
 
         Friend Function Current() As Object()
             If EOF OrElse Deleted Then
