@@ -66,8 +66,10 @@ Partial Public Class ConditionF
             Try
                 Dim MyDR2 As OleDb.OleDbDataReader = MyCOM2.ExecuteReader
                 Dim MyCount As Integer = 1
+                Dim MyLastName As String = ""
                 While MyDR2.Read
-                    If MyTrnaName(MyCount) <> MyDR2("TRNAJ") Then
+                    If MyLastName <> MyDR2("TRNAJ") Then
+                        MyLastName = MyDR2("TRNAJ")
                         MyCount += 1
                     End If
                 End While
@@ -84,8 +86,9 @@ Partial Public Class ConditionF
                 While MyDR2.Read
                     If MyCount > 10 Then
                         Dim MyData As Integer = MsgBox("開催場所が多すぎます！", MsgBoxStyle.OkCancel)
+                        Exit While
                     End If
-                    If MyTrnaName(MyCount) <> MyDR2("TRNAJ") Then
+                    If MyTrnaName(MyCount - 1) <> MyDR2("TRNAJ") Then
                         MyTrnaName(MyCount) = MyDR2("TRNAJ")
                         Call CheckBoxTextM(MyCount, MyTrnaName(MyCount))
                         MyCount += 1
@@ -822,9 +825,9 @@ Partial Public Class ConditionF
     ''' </summary>
     Private Sub ConditionTableWrite(ByVal MyYear As Integer, ByVal MyTSUKIHI As String, ByVal MyTrna As Integer, ByVal MyRaceNo As Integer, _
                                     ByVal MyDg As Integer, ByVal MyGrcd As Integer, ByVal MyWeather As Integer, ByVal MyCondHno As Integer)
+        Dim MyCon0 As New ConnectionClass
+        Dim MyRen0 As New RecordsetClass
         Try
-            Dim MyCon0 As New ConnectionClass
-            Dim MyRen0 As New RecordsetClass
             Dim MySQL0 As String
             MyCon0.ConnectionString = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & MyPath & "\HTExpectation.MDB"
             MyCon0.Open()
@@ -847,6 +850,8 @@ Partial Public Class ConditionF
             MyCon0.Close()
         Catch ex As Exception
             Dim MyData As Integer = MsgBox(Err.Description)
+        Finally
+            If MyCon0.State = ObjectStateEnum.adStateOpen Then MyCon0.Close()
         End Try
     End Sub
     ''' <summary>
@@ -854,9 +859,9 @@ Partial Public Class ConditionF
     ''' </summary>
     Private Sub ConditionTableWrite2(ByVal MyTrna As Integer, ByVal MyGrcdG As Integer, ByVal MyGrcdD As Integer, ByVal MyWeather As Integer, _
                                      ByVal MyCondHnoG As Integer, ByVal MyCondHnoD As Integer)
+        Dim MyCon0 As New ConnectionClass
+        Dim MyRen0 As New RecordsetClass
         Try
-            Dim MyCon0 As New ConnectionClass
-            Dim MyRen0 As New RecordsetClass
             Dim MySQL0 As String
             MyCon0.ConnectionString = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & MyPath & "\HTExpectation.MDB"
             MyCon0.Open()
@@ -887,15 +892,17 @@ Partial Public Class ConditionF
             MyCon0.Close()
         Catch ex As Exception
             Dim MyData As Integer = MsgBox(Err.Description)
+        Finally
+            If MyCon0.State = ObjectStateEnum.adStateOpen Then MyCon0.Close()
         End Try
     End Sub
     ''' <summary>
     ''' Applies fetched ground and weather to one venue's rows from LastHTime on.
     ''' </summary>
     Private Sub ConditionTableWrite3(ByVal LastHTime As Long, ByVal MyTrna As Integer, ByVal MyGrcdG As Integer, ByVal MyGrcdD As Integer, ByVal MyWeather As Integer)
+        Dim MyCon0 As New ConnectionClass
+        Dim MyRen0 As New RecordsetClass
         Try
-            Dim MyCon0 As New ConnectionClass
-            Dim MyRen0 As New RecordsetClass
             Dim MySQL0 As String
             MyCon0.ConnectionString = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & MyPath & "\HTExpectation.MDB"
             MyCon0.Open()
@@ -927,6 +934,8 @@ Partial Public Class ConditionF
             MyCon0.Close()
         Catch ex As Exception
             Dim MyData As Integer = MsgBox(Err.Description)
+        Finally
+            If MyCon0.State = ObjectStateEnum.adStateOpen Then MyCon0.Close()
         End Try
     End Sub
 
@@ -1009,14 +1018,16 @@ Partial Public Class ConditionF
             Dim MyRet As Long
 
             ' JVInit must succeed before JVRTOpen. If it fails, nothing is read and
-            ' ConditionDataFlg keeps its earlier value.
+            ' ConditionDataFlg is cleared.
             MyRet = AxJVLink1.JVInit("UNKNOWN")
             If MyRet <> 0 Then
+                ConditionDataFlg = False
                 Dim MyData0 As Integer = MsgBox("JVInitエラー")
                 Exit Sub
             End If
             ' This flag lets MkJVDConditionM store records and also tells Button1_Click to go on
-            ' and correct the table. It is cleared only when JVRTOpen reports no data.
+            ' and correct the table. It is cleared when JVRTOpen reports no data or an error,
+            ' or when reading fails.
             ConditionDataFlg = True
 
             ' This slicing assumes Today.ToString starts with yyyy/MM/dd, which becomes yyyyMMdd.
@@ -1032,6 +1043,7 @@ Partial Public Class ConditionF
             MyRet = AxJVLink1.JVRTOpen(MyDataSpec, MykeyB)
             ' A return of -1 means no matching data; anything below -1 is an error.
             If MyRet < -1 Then
+                ConditionDataFlg = False
                 MsgBox("JVRTOpenエラー")
                 MsgBox("Error No = " & MyRet)
                 Exit Sub
@@ -1065,6 +1077,7 @@ Partial Public Class ConditionF
                     Exit Do
                 ElseIf MyRet = -3 Then ' First Target Open Fiileの場合
                 Else
+                    ConditionDataFlg = False
                     MsgBox("JVReadエラー")
                     MsgBox("Error No = " & MyRet)
                     Exit Do
@@ -1073,6 +1086,7 @@ Partial Public Class ConditionF
 
             'JVCloseは必ず行う
         Catch ex As Exception
+            ConditionDataFlg = False
             AxJVLink1.JVClose()
             MsgBox("データ読込みエラー")
             MsgBox(Err.Description)
