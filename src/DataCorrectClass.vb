@@ -268,11 +268,12 @@ L0:
     End Function
     Public Shared Function JockeyM(ByVal JNO As Long) As String
         Dim cmd As System.Data.OleDb.OleDbCommand
+        Dim odbconkey As System.Data.OleDb.OleDbConnection = Nothing
+        Dim odbret As System.Data.OleDb.OleDbDataReader = Nothing '抽出結果を格納する型
         Try
             ' The Jet 4.0 OLE DB provider runs only in a 32-bit process. The database must be
             ' HTSource.MDB directly inside MyPath.
-            Dim odbconkey As New System.Data.OleDb.OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & MyPath & "\HTSource.MDB")
-            Dim odbret As System.Data.OleDb.OleDbDataReader '抽出結果を格納する型
+            odbconkey = New System.Data.OleDb.OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & MyPath & "\HTSource.MDB")
             Dim odbcomkey As String
 
             odbconkey.Open()
@@ -295,13 +296,17 @@ L0:
             odbconkey.Close()
         Catch
             MsgBox("Error of JockeyM!")
+        Finally
+            If odbret IsNot Nothing Then odbret.Close()
+            If odbconkey IsNot Nothing Then odbconkey.Close()
         End Try
     End Function
     Public Shared Function TranerM(ByVal TRNO As Long) As String
+        Dim odbconkey As System.Data.OleDb.OleDbConnection = Nothing
+        Dim odbret As System.Data.OleDb.OleDbDataReader = Nothing '抽出結果を格納する型
         Try
             Dim cmd As System.Data.OleDb.OleDbCommand
-            Dim odbconkey As New System.Data.OleDb.OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & MyPath & "\HTSource.MDB")
-            Dim odbret As System.Data.OleDb.OleDbDataReader '抽出結果を格納する型
+            odbconkey = New System.Data.OleDb.OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & MyPath & "\HTSource.MDB")
             Dim odbcomkey As String
 
             '調教師マスター   ----------------------
@@ -325,6 +330,9 @@ L0:
             odbconkey.Close()
         Catch
             MsgBox("Error of TranerM!")
+        Finally
+            If odbret IsNot Nothing Then odbret.Close()
+            If odbconkey IsNot Nothing Then odbconkey.Close()
         End Try
     End Function
     Public Shared Function koloddsC(ByVal X As String) As Long
@@ -457,18 +465,18 @@ L0:
             BashoS = "その他"
             Dim bno As Integer
 
-            If Mid(bnoS, 1) = "A" Or _
-                Mid(bnoS, 1) = "B" Or _
-                Mid(bnoS, 1) = "C" Or _
-                Mid(bnoS, 1) = "D" Or _
-                Mid(bnoS, 1) = "E" Or _
-                Mid(bnoS, 1) = "F" Or _
-                Mid(bnoS, 1) = "G" Or _
-                Mid(bnoS, 1) = "H" Or _
-                Mid(bnoS, 1) = "J" Or _
-                Mid(bnoS, 1) = "K" Or _
-                Mid(bnoS, 1) = "L" Or _
-                Mid(bnoS, 1) = "M" Then
+            If Mid(bnoS, 1, 1) = "A" Or _
+                Mid(bnoS, 1, 1) = "B" Or _
+                Mid(bnoS, 1, 1) = "C" Or _
+                Mid(bnoS, 1, 1) = "D" Or _
+                Mid(bnoS, 1, 1) = "E" Or _
+                Mid(bnoS, 1, 1) = "F" Or _
+                Mid(bnoS, 1, 1) = "G" Or _
+                Mid(bnoS, 1, 1) = "H" Or _
+                Mid(bnoS, 1, 1) = "J" Or _
+                Mid(bnoS, 1, 1) = "K" Or _
+                Mid(bnoS, 1, 1) = "L" Or _
+                Mid(bnoS, 1, 1) = "M" Then
                 ' A letter code shows this message and returns "その他". Non-numeric text fails the
                 ' conversion below and also returns "その他".
                 MsgBox("開催場所が適応外です")
@@ -677,7 +685,7 @@ L1:
     End Function
     Public Shared Function TrackNullM(ByVal Track As VariantType) As String
         Try
-            If Track <> "" Then
+            If CStr(Track) <> "" Then
                 TrackNullM = Track
             Else
                 TrackNullM = ""
