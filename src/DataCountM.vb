@@ -2,10 +2,10 @@ Imports ADODB
 Module DataCountM
 
     Function DataCount(ByVal MyDbName As String, ByVal KeyTable As String, ByVal KeyField As String) As Integer
+        Dim MyConn As New ADODB.Connection
+        Dim MyRs As New ADODB.Recordset
         Try
 
-            Dim MyConn As New ADODB.Connection
-            Dim MyRs As New ADODB.Recordset
             Dim SQl As String
 
             DataCount = 0
@@ -35,6 +35,8 @@ Module DataCountM
         Catch
             MsgBox("DataCountM Error! ")
             MsgBox(Err.Description)
+            If MyRs.State <> ObjectStateEnum.adStateClosed Then MyRs.Close()
+            If MyConn.State <> ObjectStateEnum.adStateClosed Then MyConn.Close()
 
         End Try
 
