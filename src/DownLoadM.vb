@@ -180,32 +180,30 @@ Module DownLoadM
     End Function
 
     Function DownLoadHTSource3M()
+        Dim Stm As Stream = Nothing
+        Dim fso As BinaryWriter = Nothing
         Try
             Dim wClient As New WebClient
-            Dim Stm As Stream
-            Dim FileReader As StreamReader
-            Dim fso As BinaryWriter
-            Dim read_str() As Char
+            Dim read_str() As Byte
             Dim readCount As Integer
             Dim Ydcount As Long
 
             Stm = wClient.OpenRead("http://www.fennevel.co.jp/HTmdb/HTSource.lzh")
 
             '// 直接ローカルのファイルに書き出す
-            FileReader = New StreamReader(Stm)
-            fso = New BinaryWriter(New FileStream(MyPath & "\HTSource.mdb", FileMode.Create, FileAccess.Write))
+            fso = New BinaryWriter(New FileStream(MyPath & "\HTSource.lzh", FileMode.Create, FileAccess.Write))
             Ydcount = 0
-            Do While FileReader.Peek >= 0
+            Do
                 ReDim read_str(256)
-                readCount = FileReader.Read(read_str, 0, read_str.Length)
+                readCount = Stm.Read(read_str, 0, read_str.Length)
+                If readCount <= 0 Then Exit Do
                 Ydcount = Ydcount + readCount
                 MyExplainText.Text = "DownLoading Data :" & Ydcount.ToString
-                fso.Write(System.Text.Encoding.Default.GetBytes(read_str, 0, readCount))
+                fso.Write(read_str, 0, readCount)
             Loop
             '// データを残さず書き込む
             fso.Flush()
             fso.Close()
-            FileReader.Close()
 
             ' ストリームを閉じる 
             Stm.Close()
@@ -214,6 +212,9 @@ Module DownLoadM
         Catch ex As Exception
             MsgBox(ex.Message, CType(MsgBoxStyle.OkOnly + MsgBoxStyle.Exclamation, Microsoft.VisualBasic.MsgBoxStyle))
             Exit Function
+        Finally
+            If fso IsNot Nothing Then fso.Close()
+            If Stm IsNot Nothing Then Stm.Close()
         End Try
     End Function
 
