@@ -276,6 +276,7 @@ Public Class ExpIndexForm
             Dim sdr0 As OleDbDataReader = Selc0.ExecuteReader()
 
 
+            Try
             Do Until Not sdr0.Read
 
                 Race = CType(sdr0("RACE"), String)
@@ -594,9 +595,10 @@ Public Class ExpIndexForm
                 Me.Controls.Add(mylabel2)
                 myCount0 = myCount0 + 1
             Loop
-
+            Finally
             sdr0.Close()
             myAdo0Connect.Close()
+            End Try
 
             '印表示
             Dim Mark1D(28) As String
@@ -1029,9 +1031,9 @@ Public Class ExpIndexForm
 
 
     Public Function MyIndexValueM(ByVal DgJ, ByVal ExpIndex) As Single
+        Dim myAdo0Connect As New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0" & _
+                                                ";Data Source=" & MyPath & "\HTsource.MDB")
         Try
-            Dim myAdo0Connect As New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0" & _
-                                                    ";Data Source=" & MyPath & "\HTsource.MDB")
             Dim strSelect0 As String = "SELECT * From InspectionByIndex1DG;"
             Dim Selc0 As OleDbCommand
             Selc0 = myAdo0Connect.CreateCommand()
@@ -1052,6 +1054,8 @@ Public Class ExpIndexForm
             myAdo0Connect.Close()
         Catch ex As Exception
             MsgBox(Err.Description)
+        Finally
+            myAdo0Connect.Close()
         End Try
     End Function
 
@@ -1060,9 +1064,9 @@ Public Class ExpIndexForm
     ''' 0 when no row matches.
     ''' </summary>
     Public Function MyIndexValueWinM(ByVal DgJ, ByVal ExpIndexWin) As Single
+        Dim myAdo0Connect As New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0" & _
+                                                ";Data Source=" & MyPath & "\HTsource.MDB")
         Try
-            Dim myAdo0Connect As New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0" & _
-                                                    ";Data Source=" & MyPath & "\HTsource.MDB")
             Dim strSelect0 As String = "SELECT * From InspectionByIndex1DG;"
             Dim Selc0 As OleDbCommand
             Selc0 = myAdo0Connect.CreateCommand()
@@ -1079,6 +1083,8 @@ Public Class ExpIndexForm
             myAdo0Connect.Close()
         Catch ex As Exception
             MsgBox(Err.Description)
+        Finally
+            myAdo0Connect.Close()
         End Try
     End Function
 
@@ -1086,11 +1092,11 @@ Public Class ExpIndexForm
     ''' Past place hit rate for the index's group under DgJ, as a percentage.
     ''' </summary>
     Public Function PastHitRateM(ByVal DgJ, ByVal ExpIndex, ByVal Probability) As Single
+        Dim myAdo0Connect As New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0" & _
+                                                ";Data Source=" & MyPath & "\HTSource.MDB")
         Try
             ' Preset to 0 so that no match, or an error before a match, returns 0.
             PastHitRateM = 0
-            Dim myAdo0Connect As New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0" & _
-                                                    ";Data Source=" & MyPath & "\HTSource.MDB")
             Dim strSelect0 As String = "SELECT * From InspectionByIndex1DG;"
             Dim Selc0 As OleDbCommand
             Selc0 = myAdo0Connect.CreateCommand()
@@ -1111,6 +1117,8 @@ Public Class ExpIndexForm
             myAdo0Connect.Close()
         Catch ex As Exception
             MsgBox(Err.Description)
+        Finally
+            myAdo0Connect.Close()
         End Try
     End Function
 
@@ -1118,10 +1126,10 @@ Public Class ExpIndexForm
     ''' Past place return rate for the index's group under DgJ, as a percentage.
     ''' </summary>
     Public Function PastIncomeRateM(ByVal DgJ, ByVal ExpIndex, ByVal Probability) As Single
+        Dim myAdo0Connect As New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0" & _
+                                                ";Data Source=" & MyPath & "\HTsource.MDB")
         Try
             PastIncomeRateM = 0
-            Dim myAdo0Connect As New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0" & _
-                                                    ";Data Source=" & MyPath & "\HTsource.MDB")
             Dim strSelect0 As String = "SELECT * From InspectionByIndex1DG;"
             Dim Selc0 As OleDbCommand
             Selc0 = myAdo0Connect.CreateCommand()
@@ -1139,6 +1147,8 @@ Public Class ExpIndexForm
             myAdo0Connect.Close()
         Catch ex As Exception
             MsgBox(Err.Description)
+        Finally
+            myAdo0Connect.Close()
         End Try
     End Function
 
