@@ -16,8 +16,8 @@ Module ExpIndexMojule
     ''' <summary>
     ''' Same calculation as ExpIndexM, but it reads the tables ending in "Win" and keeps each factor
     ''' within 0.6–1.4 instead of 0.5–1.5. Returns 20 when MyNoData is nonzero, 0 when Expectation
-    ''' is 0, and otherwise a whole number from 20 to 300. On an error it returns whatever the
-    ''' running value had reached, which may lie outside 20–300.
+    ''' is 0, and otherwise a whole number from 20 to 300. On an error it returns 20, the no-data
+    ''' score.
     ''' </summary>
     Public Function ExpIndexWinM(ByVal Expectation As Single, ByVal Probability As Single, ByVal DGJ As String, ByVal TRNA As Integer, ByVal GRCD As Integer, ByVal Weather As Integer, ByVal KYORI As Long, ByVal DataNum As Single, ByVal TOUSUU As Integer, ByVal VarExp As Single, ByVal OddsA As Integer, ByVal OddsB As Integer, ByVal OddsC As Integer, ByVal OddsD As Integer, ByVal OddsE As Integer, ByVal OddsF As Integer, ByVal OddsG As Integer, ByVal OddsH As Integer, ByVal OddsI As Integer, ByVal MyNoData As Integer, ByVal MyL3FAbl As Single) As Long
 
@@ -902,8 +902,8 @@ ExpIndexM_End:
             ' sees many prompts.
             MsgBox("ExpIndexWinM-Error")
             MsgBox(Err.Description)
-            ' Returns the partial product reached before the failure. It may lie outside 20–300.
-            Return ExpIndex
+            ' A failed entry gets the no-data score, not the partial product.
+            Return 20
         Finally
 
             ' Runs after every Return, including the early exits. RefDr is still Nothing there,
@@ -925,7 +925,7 @@ ExpIndexM_End:
     ''' <summary>
     ''' Same calculation as ExpIndexWinM, but it reads the tables without the "Win" suffix and keeps
     ''' each factor within 0.5–1.5. Returns 20 when MyNoData is nonzero, 0 when Expectation is 0,
-    ''' otherwise 20 to 300, and on an error the partial value reached.
+    ''' otherwise 20 to 300, and on an error 20, the no-data score.
     ''' </summary>
     Public Function ExpIndexM(ByVal Expectation As Single, ByVal Probability As Single, ByVal DGJ As String, ByVal TRNA As Integer, ByVal GRCD As Integer, ByVal Weather As Integer, ByVal KYORI As Long, ByVal DataNum As Single, ByVal TOUSUU As Integer, ByVal VarExp As Single, ByVal OddsA As Integer, ByVal OddsB As Integer, ByVal OddsC As Integer, ByVal OddsD As Integer, ByVal OddsE As Integer, ByVal OddsF As Integer, ByVal OddsG As Integer, ByVal OddsH As Integer, ByVal OddsI As Integer, ByVal MyNoData As Integer, ByVal MyL3FAbl As Single) As Long
 
@@ -1786,8 +1786,8 @@ ExpIndex_End:
         Catch e As Exception
             MsgBox("ExpIndexM-Error")
             MsgBox(Err.Description)
-            ' Returns the partial product reached before the failure. It may lie outside 20–300.
-            Return ExpIndex
+            ' A failed entry gets the no-data score, not the partial product.
+            Return 20
         Finally
 
             ' Runs after every Return. RefDr is still Nothing on the early exits, hence the
@@ -1808,14 +1808,16 @@ ExpIndex_End:
 
     Public Function OddsBalanceM(ByVal MyRace As Object, ByRef OddsBalanceA As Object, ByRef OddsBalanceB As Object, ByRef OddsBalanceC As Object, ByRef OddsBalanceD As Object, ByRef OddsBalanceE As Object, ByRef OddsBalanceF As Object, ByRef OddsBalanceG As Object, ByRef OddsBalanceH As Object, ByRef OddsBalanceI As Object)
 
+        ' This reads HTExpectation.MDB, not the HTSource.mdb used by the scoring functions.
+        Dim Conn As New OleDb.OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & MyPath & "\HTExpectation.MDB")
+        Dim MyRefDr As OleDb.OleDbDataReader
+
         Try
 
-            ' This reads HTExpectation.MDB, not the HTSource.mdb used by the scoring functions.
-            Dim Conn As New OleDb.OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & MyPath & "\HTExpectation.MDB")
             Conn.Open()
 
             Dim MyCmd As New OleDb.OleDbCommand("SELECT * FROM LastTable", Conn)
-            Dim MyRefDr As OleDb.OleDbDataReader = MyCmd.ExecuteReader()
+            MyRefDr = MyCmd.ExecuteReader()
 
             ' All nine counts are reset before reading, so values passed in are discarded.
             OddsBalanceA = 0
@@ -1871,6 +1873,13 @@ ExpIndex_End:
         Catch e As Exception
             ' On an error, the counts keep whatever they reached before the failure.
             MsgBox(Err.Description)
+        Finally
+            If Not IsNothing(MyRefDr) Then
+                If Not MyRefDr.IsClosed Then
+                    MyRefDr.Close()
+                End If
+            End If
+            Conn.Close()
         End Try
 
     End Function
