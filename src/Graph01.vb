@@ -6,6 +6,7 @@ Imports System.Math
 Public Class Graph01
     Dim MyFormSizeX As Integer = 792
     Dim MyFormSizeY As Integer = 566
+    Dim PaintErrorShown As Boolean
     Dim Hnum As Integer 'Number of Head
     Dim Race As String
 
@@ -37,9 +38,9 @@ Public Class Graph01
     Dim MaxProbability As Single
 
     Private Sub Graph01_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Dim cn As OleDbConnection
+        Dim cn As OleDbConnection = Nothing
         Dim cm As OleDbCommand
-        Dim dr As OleDbDataReader
+        Dim dr As OleDbDataReader = Nothing
         Dim sql As String
         Dim DGJ, TrnaJ, TRACKJ, SHUBETUJ, HONDAI As String
         Dim KyoriJ As Integer
@@ -127,6 +128,9 @@ Public Class Graph01
         Catch ex As Exception
             ' Inside this Catch, Err.Description holds the message of the exception just caught.
             MsgBox(Err.Description)
+        Finally
+            If dr IsNot Nothing Then dr.Close()
+            If cn IsNot Nothing Then cn.Close()
         End Try
     End Sub
 
@@ -137,12 +141,13 @@ Public Class Graph01
         Dim BnoNum As Integer
         Dim strProb As String
         Dim strHName As String
+        Dim cn As OleDbConnection = Nothing
+        Dim dr As OleDbDataReader = Nothing
 
         Try
             ' The table is opened and read again on every paint, so the chart always shows the
             ' database as it is at that moment.
-            Dim cn As New System.Data.OleDb.OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & Module2.MyPath & "\" & "HTExpectation.MDB")
-            Dim dr As OleDbDataReader
+            cn = New System.Data.OleDb.OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & Module2.MyPath & "\" & "HTExpectation.MDB")
             Dim sql As String = "SELECT * From ResultMain;"
             Dim cm As OleDbCommand = cn.CreateCommand
             cm.CommandText = sql
@@ -168,7 +173,13 @@ Public Class Graph01
             dr.Close()
             cn.Close()
         Catch ex As Exception
-            MsgBox(Err.Description)
+            If Not PaintErrorShown Then
+                PaintErrorShown = True
+                MsgBox(Err.Description)
+            End If
+        Finally
+            If dr IsNot Nothing Then dr.Close()
+            If cn IsNot Nothing Then cn.Close()
         End Try
 
     End Sub
