@@ -42,6 +42,7 @@ Public Class Graph02
     ''' This is set in Load and read by every Paint to size the axis.
     ''' </summary>
     Dim MaxExpectation As Single
+    Dim PaintErrorShown As Boolean
 
 
     Public Sub New()
@@ -166,6 +167,9 @@ Public Class Graph02
 
         Catch ex As Exception
             MsgBox(Err.Description)
+        Finally
+            If Not dataReader1 Is Nothing Then dataReader1.Close()
+            If Not cn Is Nothing Then cn.Close()
         End Try
 
     End Sub
@@ -174,11 +178,12 @@ Public Class Graph02
         '============2004/4/20================
         'グラフポイント表示を行う
         '=====================================
+        Dim cn As OleDbConnection = Nothing
+        Dim dataReader3 As OleDbDataReader = Nothing
         Try
             Dim cmd1 As OleDbCommand
-            Dim cn As OleDbConnection = New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;" _
+            cn = New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;" _
                         & "Data Source=" & MyPath & "\HTExpectation.MDB")
-            Dim dataReader3 As OleDbDataReader
             Dim sSQLCTY As String = "SELECT * From ResultMain;"
 
             cmd1 = cn.CreateCommand
@@ -210,7 +215,13 @@ Public Class Graph02
             cn.Close()
 
         Catch ex As Exception
-            MsgBox(Err.Description)
+            If Not PaintErrorShown Then
+                PaintErrorShown = True
+                MsgBox(Err.Description)
+            End If
+        Finally
+            If Not dataReader3 Is Nothing Then dataReader3.Close()
+            If Not cn Is Nothing Then cn.Close()
         End Try
 
     End Sub
