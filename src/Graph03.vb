@@ -5,6 +5,7 @@ Partial Public Class Graph03
     Private MyFormSizeX As Integer = 792
     Private MyFormSizeY As Integer = 566
     Private Hnum As Integer
+    Private PaintErrorShown As Boolean
     Dim Race As String
     Dim Hno As Integer
     Dim Bno As Integer
@@ -52,7 +53,7 @@ Partial Public Class Graph03
             Dim Con1 As OleDbConnection
             Dim SQLstr As String
             Dim Cmd1 As OleDbCommand
-            Dim Reader1 As OleDbDataReader
+            Dim Reader1 As OleDbDataReader = Nothing
             Con1 = New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & MyPath & "\HTExpectation.MDB")
             Dim Month As Integer
             Dim Day As Integer
@@ -75,6 +76,7 @@ Partial Public Class Graph03
             Cmd1 = Con1.CreateCommand
             Cmd1.CommandText = SQLstr
             Con1.Open()
+            Try
             Reader1 = Cmd1.ExecuteReader
             ' Every row of ResultMain is read. The heading fields are overwritten on each pass, so
             ' the last row's values are shown, while Odds is folded into the running maximum.
@@ -100,8 +102,10 @@ Partial Public Class Graph03
                 Odds = Reader1("Odds")
                 If MaxOdds < Odds Then MaxOdds = Odds
             Loop
-            Reader1.Close()
-            Con1.Close()
+            Finally
+                If Reader1 IsNot Nothing Then Reader1.Close()
+                Con1.Close()
+            End Try
             Label1.AutoSize = True
             Label1.Size = New System.Drawing.Size(400, 16)
             Label1.Location = New System.Drawing.Point(10, 2)
@@ -138,7 +142,7 @@ Partial Public Class Graph03
             Dim Con1 As OleDbConnection
             Dim SQLstr As String
             Dim Cmd1 As OleDbCommand
-            Dim Reader1 As OleDbDataReader
+            Dim Reader1 As OleDbDataReader = Nothing
             Dim Koro As Single
             Dim OddsY As Single
             Dim Ninki As Integer
@@ -149,6 +153,7 @@ Partial Public Class Graph03
             Cmd1 = Con1.CreateCommand
             Cmd1.CommandText = SQLstr
             Con1.Open()
+            Try
             Reader1 = Cmd1.ExecuteReader
             Do While Reader1.Read = True
                 Hno = Reader1("HNO")
@@ -166,10 +171,15 @@ Partial Public Class Graph03
                 Title = HName
                 GraphPaint.GraphDraw1M(e, Koro, OddsY, NinkiW, Title, Ninki)
             Loop
-            Reader1.Close()
-            Con1.Close()
+            Finally
+                If Reader1 IsNot Nothing Then Reader1.Close()
+                Con1.Close()
+            End Try
         Catch ex As Exception
-            MsgBox(Err.Description)
+            If Not PaintErrorShown Then
+                PaintErrorShown = True
+                MsgBox(Err.Description)
+            End If
         End Try
     End Sub
 
@@ -228,7 +238,10 @@ Partial Public Class Graph03
             ' X_Top and Y_Top are both 0, so raw runner numbers and odds are plotted.
             GraphDraw(e, X_Top, Y_Top)
         Catch ex As Exception
-            MsgBox(Err.Description)
+            If Not PaintErrorShown Then
+                PaintErrorShown = True
+                MsgBox(Err.Description)
+            End If
         End Try
     End Sub
 
