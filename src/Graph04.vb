@@ -27,6 +27,7 @@ Public Class Graph04
     ''' </summary>
     Dim MyFormSizeX As Integer = 792
     Dim MyFormSizeY As Integer = 566
+    Dim PaintErrorShown As Boolean
     Dim Hnum As Integer
     Dim Race As String
     Dim Hno As Integer
@@ -301,6 +302,9 @@ Public Class Graph04
             End If
         Catch ex As Exception
             MsgBox(Err.Description)
+        Finally
+            If Not drDB Is Nothing Then drDB.Close()
+            If Not cnDB Is Nothing Then cnDB.Close()
         End Try
     End Sub
 
@@ -408,7 +412,14 @@ Public Class Graph04
             rsDB.Close()
             cnDB.Close()
         Catch ex As Exception
-            MsgBox(Err.Description)
+            If Not PaintErrorShown Then
+                PaintErrorShown = True
+                MsgBox(Err.Description)
+            End If
+        Finally
+            If Not rsDB Is Nothing AndAlso rsDB.State <> ADODB.ObjectStateEnum.adStateClosed Then rsDB.Close()
+            If Not cnDB Is Nothing AndAlso cnDB.State <> ADODB.ObjectStateEnum.adStateClosed Then cnDB.Close()
+            If Not fnt Is Nothing Then fnt.Dispose()
         End Try
     End Sub
 
@@ -455,12 +466,12 @@ Public Class Graph04
 
             ' The x axis is padded by one whole year on each side of the earliest and latest race.
             xMax = MyEndYear + 1
-            ' CInt rounds to the nearest whole number, and 0.1 is then added or subtracted. With
-            ' MaxAbl 1.03 and MinAbl 0.92, the axis runs from 0.9 to 1.1.
-            yMax = CInt(MaxAbl) + 0.1
+            ' The maximum is cut down and the minimum raised to a tenth, and 0.1 is then added or
+            ' subtracted. With MaxAbl 1.03 and MinAbl 0.92, the axis runs from 0.9 to 1.1.
+            yMax = Int(MaxAbl * 10) / 10 + 0.1
 
             xMin = MyStartYear - 1
-            yMin = CInt(MinAbl) - 0.1
+            yMin = Math.Ceiling(MinAbl * 10) / 10 - 0.1
             xTitle = "年月日"
             yTitle = "能力タイム"
             xInterval = 1
