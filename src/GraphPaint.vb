@@ -71,14 +71,14 @@ Friend Module GraphPaint
             '***************************************************************
             '目盛り表示
             '***************************************************************
-            For LineCursor = xUnitLen To xMax - xUnitLen Step xUnitLen
-                LetterShiftX = CInt(xUnitPoint * LineCursor) + 45
+            For LineCursor = xMin + xUnitLen To xMax - xUnitLen Step xUnitLen
+                LetterShiftX = CInt(xUnitPoint * (LineCursor - xMin)) + 45
                 e.Graphics.DrawLine(Mypen2, LetterShiftX, tmpTopY, LetterShiftX, tmpTopY - 10)
             Next LineCursor
 
-            For LineCursor = yUnitLen To yMax - yUnitLen Step yUnitLen
+            For LineCursor = yMin + yUnitLen To yMax - yUnitLen Step yUnitLen
                 ' Values grow upward, so each value is subtracted from the bottom edge at 460.
-                LetterShiftY = MyFormSizeY - 106 - CInt(yUnitPoint * LineCursor)
+                LetterShiftY = MyFormSizeY - 106 - CInt(yUnitPoint * (LineCursor - yMin))
                 e.Graphics.DrawLine(Mypen2, tmpBottomX, LetterShiftY, tmpBottomX + 10, LetterShiftY)
             Next LineCursor
 
@@ -93,7 +93,8 @@ Friend Module GraphPaint
             End If
 
             '文字表示
-            For LineCursor = xUnitLetter To xMax Step xLetterUnit
+            For LetterCursor As Decimal = CDec(xUnitLetter) To CDec(xMax) Step CDec(xLetterUnit)
+                LineCursor = CSng(LetterCursor)
                 LetterShiftX = xUnitPoint * (LineCursor - xMin) + 45
                 tmpString = LineCursor.ToString
                 StringLen = Len(tmpString)
@@ -101,10 +102,10 @@ Friend Module GraphPaint
                 ' pixels left.
                 LetterShiftX = LetterShiftX - ((StringLen * 12) / 2) - rc
                 e.Graphics.DrawString(tmpString, myFont, System.Drawing.Brushes.Black, LetterShiftX, tmpTopY + 5)
-            Next LineCursor
+            Next LetterCursor
 
-            For LineCursor = yMin To yMax Step yLetterUnit
-
+            For LetterCursor As Decimal = CDec(yMin) To CDec(yMax) Step CDec(yLetterUnit)
+                LineCursor = CSng(LetterCursor)
                 LetterShiftY = MyFormSizeY - 106 - CInt(yUnitPoint * (LineCursor - yMin))
                 tmpString = LineCursor.ToString
                 StringLen = Len(tmpString)
@@ -113,10 +114,11 @@ Friend Module GraphPaint
                 ' example, "100" starts at 45 - 23 = 22.
                 e.Graphics.DrawString(tmpString, myFont, System.Drawing.Brushes.Black, tmpBottomX - ((StringLen * 6) + 5), LetterShiftY)
 
-            Next LineCursor
+            Next LetterCursor
 
             Mypen.Dispose()
             Mypen2.Dispose()
+            myFont.Dispose()
 
         Catch Except As System.Exception
             ' Errors are only shown and never passed on, so the caller cannot tell that drawing
@@ -179,6 +181,8 @@ Friend Module GraphPaint
 
             e.Graphics.DrawString(MyString1, myFont1, System.Drawing.Brushes.Black, AxisX, AxisY - 12)
             e.Graphics.DrawString(MyString2, myFont2, System.Drawing.Brushes.Black, AxisX - 12, AxisY - 24)
+            myFont1.Dispose()
+            myFont2.Dispose()
 
         Catch Except As System.Exception
             MsgBox(Err.Description)
@@ -232,6 +236,9 @@ Friend Module GraphPaint
             End Select
 
             e.Graphics.DrawLine(Mypen, AxisX, AxisY, AxisBeforeX, AxisBeforeY)
+            Mypen.Dispose()
+            myFont1.Dispose()
+            myFont2.Dispose()
 
         Catch Except As System.Exception
             MsgBox(Err.Description)
@@ -259,6 +266,7 @@ Friend Module GraphPaint
             tmpString = Hno.ToString
             e.Graphics.DrawString(tmpString, myFont1, _
             System.Drawing.Brushes.Black, AxisX + 5, AxisY - 5)
+            myFont1.Dispose()
 
         Catch Except As System.Exception
             MsgBox(Err.Description)
