@@ -257,6 +257,8 @@ Public Class HorseWeightForm
                 Label6.Text = "増減(kg)"
 
             Catch ex As Exception
+                If MyDataReader IsNot Nothing Then MyDataReader.Close()
+                If MyConnection IsNot Nothing Then MyConnection.Close()
                 MsgBox(Err.Description)
                 MsgBox("MyValueDrawM Error!")
             End Try
@@ -411,8 +413,8 @@ Public Class HorseWeightForm
                         MyCommand.Parameters.AddWithValue("@HWeight", CStr(MyWeight))
                         MyCommand.Parameters.AddWithValue("@PM", MySex)
                         MyCommand.Parameters.AddWithValue("@WeightDif", MyWeightDiff)
-                        ' The connection is opened and closed around each single insert, so
-                        ' nothing is left open when a slot fails and the loop stops.
+                        ' The connection is opened and closed around each single insert, and
+                        ' the catch closes it when a slot fails and the loop stops.
                         MyConnection.Open()
                         MyCommand.ExecuteNonQuery()
                         MyConnection.Close()
@@ -422,6 +424,7 @@ Public Class HorseWeightForm
             End If
 
         Catch ex As Exception
+            If MyConnection IsNot Nothing Then MyConnection.Close()
             MsgBox("MkJVDHorseWeightM Error!")
             MsgBox(Err.Description)
         End Try
