@@ -5,6 +5,8 @@ Partial Public Class IkkakuSenkin
 
     Private Sub IkkakuSenkinM()
         Dim HitExp, AllOdds As Single
+        Dim cnn As OleDbConnection = Nothing
+        Dim cnn2 As OleDbConnection = Nothing
 
         Try
 
@@ -18,10 +20,10 @@ Partial Public Class IkkakuSenkin
 
             Dim SQLstrMain$, SQLstrMain2$
             ' The Microsoft.Jet.OLEDB.4.0 provider is available only to 32-bit processes.
-            Dim cnn As New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & MyPath & "\HTExpectation.MDB")
+            cnn = New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & MyPath & "\HTExpectation.MDB")
             ' A second connection to the same file serves ExpIndexMain, so its readers are never
             ' opened on the connection that carries DR1.
-            Dim cnn2 As New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & MyPath & "\HTExpectation.MDB")
+            cnn2 = New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & MyPath & "\HTExpectation.MDB")
             Dim com As OleDbCommand
             Dim com2 As OleDbCommand
 
@@ -295,6 +297,7 @@ Partial Public Class IkkakuSenkin
                     ' partner count, and u < 3 means fewer than three partners.
                     i = 0        '相手のカウント
                     u = 0
+                    Dim NoDataNum As Integer = 0
 
                     Do While DR1.Read()
                         SQLstrMain2 = "SELECT * From ExpIndexMain;"
@@ -338,6 +341,7 @@ Partial Public Class IkkakuSenkin
                                        ((DR1("Odds") < (DR1("TOUSUU") / 4)) And (DR1("DataNum") = 0)) Then
 
                                         u += 1
+                                        If DR1("DataNum") = 0 Then NoDataNum += 1
                                         RecNum += 1              '相手のレコード数
 
                                         MyExplainText.text = "Reading Data:" & RecNum.ToString.PadLeft(6, " ")
@@ -386,7 +390,7 @@ Partial Public Class IkkakuSenkin
                     ' Odds3QKind 1 and kinds 2 and 0 take identical steps. MinAiteNum is the upper
                     ' bound on partners and 3 the lower bound. With any other Odds3QKind neither
                     ' branch matches, and the first pass is kept as found.
-                    If Odds3QKind = 1 And i > MinAiteNum Then '相手が多い場合
+                    If Odds3QKind = 1 And i > MinAiteNum And i > NoDataNum Then '相手が多い場合
                         Search2 += 1
                         ' Tightening steps. The first four passes raise PointSebetu by 5 and ExpO3
                         ' by 1 and lower NextProbOrder by 1; later passes step by 2 and 0.5 and
@@ -394,7 +398,8 @@ Partial Public Class IkkakuSenkin
                         ' ExpO3 7 and NextProbOrder -2. After two passes NextProbOrder is 0, so
                         ' the ProbOrder clause admits no horse with ProbOrder 1 or more.
                         ' Tightening has no pass limit: it ends when the count falls to MinAiteNum
-                        ' or below, or under 3, which switches to loosening.
+                        ' or below, or under 3, which switches to loosening, or when every
+                        ' partner found has DataNum 0.
                         If Search2 < 5 Then
                             PointSebetu = PointSebetu + 5
                             ExpO2 = ExpO2 + 0.5
@@ -406,7 +411,7 @@ Partial Public Class IkkakuSenkin
                             ExpO3 = ExpO3 + 0.5
                         End If
 
-                    ElseIf (Odds3QKind = 2 Or Odds3QKind = 0) And i > MinAiteNum Then '相手が多い場合
+                    ElseIf (Odds3QKind = 2 Or Odds3QKind = 0) And i > MinAiteNum And i > NoDataNum Then '相手が多い場合
                         ' Same tightening steps as kind 1.
                         Search2 += 1
                         If Search2 < 5 Then
@@ -467,8 +472,9 @@ Partial Public Class IkkakuSenkin
                                 Exit Do
                             End If
                         Else
-                            ' Reached when the count is between 3 and MinAiteNum, or when
-                            ' Odds3QKind is none of 0, 1 and 2.
+                            ' Reached when the count is between 3 and MinAiteNum, when every
+                            ' partner found has DataNum 0, or when Odds3QKind is none of 0, 1
+                            ' and 2.
                             Exit Do
                         End If
                     End If
@@ -2283,6 +2289,8 @@ Partial Public Class IkkakuSenkin
             ' message of ex.
             MsgBox(Err.Description)
             MsgBox("IkkakuSenkinM Error!")
+            If cnn IsNot Nothing Then cnn.Close()
+            If cnn2 IsNot Nothing Then cnn2.Close()
         End Try
 
     End Sub
