@@ -72,6 +72,9 @@ Partial Public Class IkkakuSenkin
             t_connect.Close()
         Catch oExcept As Exception
             System.Windows.Forms.MessageBox.Show(oExcept.Message, "ProbExpQu - Prob1st2nd3rdM Error")
+        Finally
+            If t_adptr IsNot Nothing Then t_adptr.Close()
+            If t_connect IsNot Nothing Then t_connect.Close()
         End Try
     End Sub
     Private Function HitRecommendM(ByVal Recommend As String, ByVal Recommend2 As Integer, ByVal Recommend3 As Integer) As String
