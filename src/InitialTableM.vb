@@ -16,9 +16,12 @@ Module InitialTableM
 			MyQuery = "DELETE " & TabName & ".*, " & TabName & ".RACE FROM(" & TabName & ") WHERE (((" & TabName & ".RACE) Is Not Null));"
 			ExCmd = New System.Data.OleDb.OleDbCommand(MyQuery, Excon)
 			
-			Excon.Open()
-			ExCmd.ExecuteNonQuery()
-			Excon.Close()
+			Try
+				Excon.Open()
+				ExCmd.ExecuteNonQuery()
+			Finally
+				Excon.Close()
+			End Try
 		Catch ex As Exception
 			MsgBox("テーブル" & TabName & "初期化エラー")
 			MsgBox(Err.Description)
@@ -40,9 +43,12 @@ Module InitialTableM
 			 & TabName & "." & KeyField & ") Is Not Null));"
 			ExCmd = New System.Data.OleDb.OleDbCommand(MyQuery, Excon)
 			
-			Excon.Open()
-			ExCmd.ExecuteNonQuery()
-			Excon.Close()
+			Try
+				Excon.Open()
+				ExCmd.ExecuteNonQuery()
+			Finally
+				Excon.Close()
+			End Try
 		Catch ex As Exception
 			MsgBox("テーブル" & TabName & "初期化エラー")
 			MsgBox(Err.Description)
@@ -62,9 +68,12 @@ Module InitialTableM
 			 & TabName & "." & KeyField & ") Is Not Null));"
 			ExCmd = New System.Data.OleDb.OleDbCommand(MyQuery, Excon)
 			
-			Excon.Open()
-			ExCmd.ExecuteNonQuery()
-			Excon.Close()
+			Try
+				Excon.Open()
+				ExCmd.ExecuteNonQuery()
+			Finally
+				Excon.Close()
+			End Try
 		Catch ex As Exception
 			MsgBox("テーブル" & TabName & "初期化エラー")
 			MsgBox(Err.Description)
