@@ -9,6 +9,7 @@ Partial Public Class InspectionGraphChoice
         Button3.Enabled = False
         MyExplainText.Text = "Handling Statistic Data!"
         MyExplainText.Refresh()
+        Dim cn As OleDb.OleDbConnection = Nothing
         Try
             System.Windows.Forms.Cursor.Current = Cursors.WaitCursor
 
@@ -902,7 +903,7 @@ Partial Public Class InspectionGraphChoice
                         JoukenStr = JoukenStr & "回収指数・単=" & ComboBox17.Text & Space(1)
                     End If
 
-                    Dim cn As New OleDb.OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & MyPath & "\HTStatistic.MDB")
+                    cn = New OleDb.OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & MyPath & "\HTStatistic.MDB")
                     Dim MySqlStr As String
 
                     ReDim MainDNumG(ItemCount)
@@ -1147,6 +1148,7 @@ Partial Public Class InspectionGraphChoice
             System.Windows.Forms.Cursor.Current = Cursors.Default
 
         Catch ex As Exception
+            If cn IsNot Nothing Then cn.Close()
             Button1.Enabled = True
             Button2.Enabled = True
             Button3.Enabled = True
@@ -1154,6 +1156,11 @@ Partial Public Class InspectionGraphChoice
             MyExplainText.Refresh()
             MsgBox(Err.Description)
             MsgBox("InspectionGraphChoice error!")
+        Finally
+            Button1.Enabled = True
+            Button2.Enabled = True
+            Button3.Enabled = True
+            MyExplainText.Text = "Ready!"
         End Try
 
     End Sub
