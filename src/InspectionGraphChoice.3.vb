@@ -10,8 +10,8 @@ Partial Public Class InspectionGraphChoice
     ''' </summary>
     Private Sub ItemDrawM2()
         ' The buttons are disabled while statistics are built so the run cannot be started again.
-        ' They are re-enabled on the normal path, in the Catch block, and on the early exits for a
-        ' missing axis.
+        ' They are re-enabled on the normal path, in the Catch block, on the early exits for a
+        ' missing axis, and in the Finally block on any exit.
         Button1.Enabled = False
         Button2.Enabled = False
         Button3.Enabled = False
@@ -19,6 +19,8 @@ Partial Public Class InspectionGraphChoice
         MyExplainText.Text = "Handling Statistic Data!"
         ' Refresh forces the message to paint before the long work blocks the UI thread.
         MyExplainText.Refresh()
+        Dim DataCon As OleDbConnection = Nothing
+        Dim MyReader As OleDbDataReader = Nothing
         Try
             Cursor.Current = Cursors.WaitCursor
             Dim MyNum As Integer, AccessX As Boolean, SQLItem As String
@@ -852,9 +854,7 @@ Partial Public Class InspectionGraphChoice
                     End If
 
 
-                    Dim DataCon As OleDbConnection
                     Dim DataCmd2 As OleDbCommand
-                    Dim MyReader As OleDbDataReader
                     Dim MySQL As String
 
                     ' The Jet 4.0 OLE DB provider runs only in a 32-bit process. The database file
@@ -1144,6 +1144,14 @@ Partial Public Class InspectionGraphChoice
             ' before the generic error text.
             MsgBox(Err.Description)
             MsgBox("InspectionGraphChoice error!")
+        Finally
+            If MyReader IsNot Nothing Then MyReader.Close()
+            If DataCon IsNot Nothing Then DataCon.Close()
+            Button1.Enabled = True
+            Button2.Enabled = True
+            Button3.Enabled = True
+            If MyExplainText.Text <> "Ready!" Then MyExplainText.Text = "Ready!"
+            Cursor.Current = Cursors.Default
         End Try
 
     End Sub
