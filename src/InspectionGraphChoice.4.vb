@@ -37,6 +37,7 @@ Partial Public Class InspectionGraphChoice
     '1→通常状態でグラフを表示
     '2→検証するX軸アイテム、Y軸的中率などを記入した状態で表示
     Dim JoukenStr As String     'Form表示時の注意文字列
+    Dim LabelFont As Font       '軸タイトルラベル用フォント
 
     Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
     Friend WithEvents GroupBox2 As System.Windows.Forms.GroupBox
@@ -293,6 +294,8 @@ Partial Public Class InspectionGraphChoice
 
                         End If
                     End With
+                    MyFont.Dispose()
+                    yLetterFont.Dispose()
 
                 Catch ex As Exception
                     MsgBox(Err.Description)
@@ -309,6 +312,9 @@ Partial Public Class InspectionGraphChoice
         Catch ex As Exception
             MsgBox("DrawGraph2 Error!")
             MsgBox(Err.Description)
+        Finally
+            If dbDataReader IsNot Nothing Then dbDataReader.Close()
+            If MyConnection IsNot Nothing Then MyConnection.Close()
         End Try
 
     End Sub
@@ -429,6 +435,7 @@ Partial Public Class InspectionGraphChoice
 
                     MyPen.Dispose()
                     MyPen2.Dispose()
+                    MyFont.Dispose()
 
                     'タイトルの表示(Y軸方向にタイトルを表示する場合）
                     Label33.Show()
@@ -437,7 +444,8 @@ Partial Public Class InspectionGraphChoice
                     Label33.AutoSize = False                        '「サイズ自動調整」をオフにし
                     Label33.Size = New Size(16, 120)               'ラベル１の大きさを設定する
                     Label33.Location() = New Point(3, 5)
-                    Label33.Font = New Font("MS UI Gothic", 9, FontStyle.Regular, GraphicsUnit.Point, 128)
+                    If LabelFont Is Nothing Then LabelFont = New Font("MS UI Gothic", 9, FontStyle.Regular, GraphicsUnit.Point, 128)
+                    Label33.Font = LabelFont
                     Label33.Text() = yTitle
 
                     'タイトルの表示(x軸方向にタイトルを表示する場合）
@@ -447,7 +455,7 @@ Partial Public Class InspectionGraphChoice
                     Label34.AutoSize = True                         '「サイズ自動調整」をオンにし
                     Label34.Size = New Size(20, 16)
                     Label34.Location() = New Point(MyWidth - 10 - Len(xTitle) * 16, MyHeight - 15)    'ラベル２の位置(x座標、y座標)
-                    Label34.Font = New Font("MS UI Gothic", 9, FontStyle.Regular, GraphicsUnit.Point, 128)
+                    Label34.Font = LabelFont
                     Label34.Text() = xTitle
 
                     ' The bars are drawn last so they sit on top of the frame and the tick marks.
