@@ -302,7 +302,7 @@ Partial Public Class InspectionGraphChoice
             ComboBox16.Text = "-"
 
             ComboBox26.Items.Clear()
-            ComboBox26.Items.AddRange(New Object() {"-", "0.00-0.24", "0.25-0.49", _
+            ComboBox26.Items.AddRange(New Object() {"-", "0.00-0.24", "0.25-0.49", "0.50-0.99", _
                 "1.00-1.99", "2.00-4.99", "5.00-"})
             ComboBox26.Text = "-"
 
