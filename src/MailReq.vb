@@ -175,6 +175,8 @@ Public Class MailReq
         Catch ex As Exception
             MsgBox(Err.Description)
             Exit Sub
+        Finally
+            If Not OleDbConn Is Nothing Then OleDbConn.Close()
         End Try
 
     End Sub
@@ -396,6 +398,10 @@ Public Class MailReq
         Catch ex As Exception
             MsgBox(Err.Description)
             Exit Sub
+        Finally
+            If Not OleDbConn Is Nothing Then
+                OleDbConn.Close()
+            End If
         End Try
 
     End Sub
