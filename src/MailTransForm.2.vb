@@ -122,6 +122,16 @@ Partial Public Class MailTransForm
                 ListBox2.Items.Clear()
                 MsgBox("Timer1_Elapsed Error!")
                 MsgBox(Err.Description)
+                If Not MyReader Is Nothing Then MyReader.Close()
+                MyConnection.Close()
+                Button1.Enabled = True
+                Button2.Enabled = True
+                Button3.Enabled = False
+                Button4.Enabled = True
+                Button5.Enabled = True
+                Button6.Enabled = True
+                Button7.Enabled = True
+                Button8.Enabled = True
 
             End Try
 
@@ -238,6 +248,8 @@ Partial Public Class MailTransForm
         Catch ex As Exception
             MsgBox("MailTrans Error!")
             MsgBox(Err.Description)
+            If Not MyReader Is Nothing Then MyReader.Close()
+            MyConnection.Close()
         End Try
     End Sub
 End Class
