@@ -441,6 +441,17 @@ Partial Public Class MailTransForm
 					HnoDCnt = Re.Item("TcRcmdDCount")
 					HnoDgrcnt = Re.Item("TcDgrsCount")
 					
+					rcprobHo1 = 0 : rcdexpHo1 = 0 : rehoi1 = 0 : rchorm1 = Nothing
+					rcprobHo2 = 0 : rcdexpHo2 = 0 : rehoi2 = 0 : rchorm2 = Nothing
+					rcprobHo3 = 0 : rcdexpHo3 = 0 : rehoi3 = 0 : rchorm3 = Nothing
+					rcprobHo4 = 0 : rcdexpHo4 = 0 : rehoi4 = 0 : rchorm4 = Nothing
+					rcproB1 = 0 : rcdexpB1 = 0 : rehob1 = 0 : rchormB1 = Nothing
+					rcproB2 = 0 : rcdexpB2 = 0 : rehob2 = 0 : rchormB2 = Nothing
+					rcproB3 = 0 : rcdexpB3 = 0 : rehob3 = 0 : rchormB3 = Nothing
+					rcproB4 = 0 : rcdexpB4 = 0 : rehob4 = 0 : rchormB4 = Nothing
+					rcproB5 = 0 : rcdexpB5 = 0 : rehob5 = 0 : rchormB5 = Nothing
+					rcproB6 = 0 : rcdexpB6 = 0 : rehob6 = 0 : rchormB6 = Nothing
+					
 					
 					SQL2 = "SELECT * From ExpIndexMain;"
 					
@@ -481,8 +492,8 @@ Partial Public Class MailTransForm
 						
 						' Matching compares the HnoStr2 text with the horse number as a string, so
 						' "05" would not match 5. When two rows share an HNO, the last one wins.
-						' These variables are not reset per outer row: a slot with no match keeps
-						' an earlier row's values, or zero and Nothing.
+						' These variables are reset per outer row: a slot with no match keeps
+						' zero and Nothing.
 						If rcHo1 = CStr(n3) Then
 							rcprobHo1 = Pp
 							rcdexpHo1 = Ex
@@ -711,6 +722,10 @@ Partial Public Class MailTransForm
 			' Any failure shows the message and leaves MainText holding whatever was appended
 			' before the error.
 			MsgBox(Err.Description)
+			If Not Re2 Is Nothing Then Re2.Close()
+			If Not db2 Is Nothing Then db2.Close()
+			If Not Re Is Nothing Then Re.Close()
+			If Not db Is Nothing Then db.Close()
 			
 		End Try
 		
