@@ -166,6 +166,8 @@ Partial Public Class MailTransForm
 
             DbConection.Close()
         Catch
+            If Not DbReader Is Nothing Then DbReader.Close()
+            If Not DbConection Is Nothing Then DbConection.Close()
             MsgBox("MailExpIndexW Error!")
             MsgBox(Err.Description)
         End Try
@@ -220,6 +222,8 @@ Partial Public Class MailTransForm
 
             DbConection.Close()
         Catch
+            If Not DbReader Is Nothing Then DbReader.Close()
+            If Not DbConection Is Nothing Then DbConection.Close()
             MsgBox("MailExpIndexP Error!")
             MsgBox(Err.Description)
         End Try
@@ -270,6 +274,8 @@ Partial Public Class MailTransForm
 
             DbConection.Close()
         Catch
+            If Not DbReader Is Nothing Then DbReader.Close()
+            If Not DbConection Is Nothing Then DbConection.Close()
             MsgBox("MailProb Error!")
             MsgBox(Err.Description)
         End Try
@@ -318,6 +324,8 @@ Partial Public Class MailTransForm
 
             DbConection.Close()
         Catch
+            If Not DbReader Is Nothing Then DbReader.Close()
+            If Not DbConection Is Nothing Then DbConection.Close()
             MsgBox("MailExp Error!")
             MsgBox(Err.Description)
         End Try
@@ -374,6 +382,8 @@ Partial Public Class MailTransForm
             DbReader.Close()
             DbConection.Close()
         Catch
+            If Not DbReader Is Nothing Then DbReader.Close()
+            If Not DbConection Is Nothing Then DbConection.Close()
             MsgBox("MailSubText Error!")
             MsgBox(Err.Description)
         End Try
