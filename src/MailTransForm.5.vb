@@ -470,6 +470,11 @@ Partial Public Class MailTransForm
             ' Err.Description carries the message of the caught exception.
             MsgBox("MailTransCal Error!")
             MsgBox(Err.Description)
+            If rs01 IsNot Nothing Then rs01.Close()
+            If Dao01 IsNot Nothing Then Dao01.Close()
+            If rs02 IsNot Nothing Then rs02.Close()
+            If dao03 IsNot Nothing Then dao03.Close()
+            If Dao02 IsNot Nothing Then Dao02.Close()
         Finally
 
             ' Runs on success, cancellation and error alike, so the status always ends at
@@ -634,6 +639,8 @@ Partial Public Class MailTransForm
         Catch ex As System.Exception
             MsgBox("Torikeshi Import Error!")
             MsgBox(Err.Description)
+            If rs01 IsNot Nothing Then rs01.Close()
+            If Dao01 IsNot Nothing Then Dao01.Close()
         End Try
 
     End Function
