@@ -140,6 +140,9 @@ Partial Public Class MailTransForm
 			WorkConnect.Close()
 			
 		Catch
+            If Not WorkConnect Is Nothing AndAlso WorkConnect.State <> ObjectStateEnum.adStateClosed Then
+                WorkConnect.Close()
+            End If
 			MsgBox("Error LastTableStockConfirm!")
 			MsgBox(Err.Description)
 		End Try
@@ -170,9 +173,8 @@ Partial Public Class MailTransForm
                 .Open(SQL, WorkConnect)
             End With
 
-            ' MoveFirst on an empty table raises and jumps to Catch, so ExpIndexStock is not
-            ' cleared either.
-            WorkRecord.MoveFirst()
+            ' MoveFirst is skipped on an empty table, as on ExpIndexStock below.
+            If Not WorkRecord.EOF Then WorkRecord.MoveFirst()
 
             Do Until WorkRecord.EOF
                 With WorkRecord
@@ -201,7 +203,7 @@ Partial Public Class MailTransForm
                 .Open(SQL, WorkConnect)
             End With
 
-            WorkRecord.MoveFirst()
+            If Not WorkRecord.EOF Then WorkRecord.MoveFirst()
 
             Do Until WorkRecord.EOF
                 With WorkRecord
@@ -218,6 +220,9 @@ Partial Public Class MailTransForm
             WorkConnect.Close()
 
         Catch
+            If Not WorkConnect Is Nothing AndAlso WorkConnect.State <> ObjectStateEnum.adStateClosed Then
+                WorkConnect.Close()
+            End If
             MsgBox("DelLastTableStockM Error!")
             MsgBox(Err.Description)
         End Try
