@@ -73,6 +73,13 @@ Partial Public Class MailTransForm
             Catch ex As Exception
                 MsgBox("ExpIndexPrivateM Error0")
                 MsgBox(Err.Description)
+            Finally
+                If Not IsNothing(MyDataReader71) Then
+                    If Not MyDataReader71.IsClosed Then
+                        MyDataReader71.Close()
+                    End If
+                End If
+                MyCnTENB.Close()
             End Try
 
         Catch ex As Exception
@@ -96,9 +103,11 @@ Partial Public Class MailTransForm
             aCommand2 = New OleDbCommand(SQLString, Cn)
 
             Cn.Open()
-            aCommand2.ExecuteNonQuery()
-
-            Cn.Close()
+            Try
+                aCommand2.ExecuteNonQuery()
+            Finally
+                Cn.Close()
+            End Try
 
         Catch ex As Exception
             MsgBox("ErrorLastTableAdd!")
@@ -122,9 +131,11 @@ Partial Public Class MailTransForm
             aCommand2 = New OleDbCommand(SQLString, Cn)
 
             Cn.Open()
-            aCommand2.ExecuteNonQuery()
-
-            Cn.Close()
+            Try
+                aCommand2.ExecuteNonQuery()
+            Finally
+                Cn.Close()
+            End Try
 
         Catch ex As Exception
             MsgBox("ErrorLastTableAdd!")
@@ -249,6 +260,7 @@ Partial Public Class MailTransForm
             MyCommand29.ExecuteNonQuery()
 L0:
             Cn.Close()
+            On Error GoTo -1
             On Error GoTo L3
 
             ' Creates ResultMain fresh, holding only the rows for this race, ordered by horse
@@ -272,6 +284,7 @@ L0:
             MyCommand29.ExecuteNonQuery()
 L1:
             Cn.Close()
+            On Error GoTo -1
             On Error GoTo L3
 
             MySQLCmd = "SELECT ResultMain.RACE, ResultMain.Year, ResultMain.Month, ResultMain.Day, ResultMain.TRNAJ, ResultMain.RaceNo, ResultMain.HONDAI, ResultMain.BNO, ResultMain.HNO,"
@@ -316,6 +329,7 @@ L1:
             MyCommand29.ExecuteNonQuery()
 L2:
             Cn.Close()
+            On Error GoTo -1
             On Error GoTo L3
 
             MySQLCmd = "SELECT ResultMain.YEAR, ResultMain.Month, ResultMain.Day, ResultMain.TRNAJ, ResultMain.RaceNo, ResultMain.HONDAI,"
