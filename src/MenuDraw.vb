@@ -102,6 +102,7 @@ Module MenuDraw
                         myReader.Close()
                     End If
                 End If
+                MyConnHT.Close()
                 MyOleDbComm.Dispose()
             End Try
         Catch MyErr As Exception
@@ -170,6 +171,7 @@ Module MenuDraw
                         myReader.Close()
                     End If
                 End If
+                MyConnHT.Close()
                 MyOleDbComm.Dispose()
             End Try
         Catch MyErr As Exception
