@@ -214,6 +214,8 @@ Public Class MultiInspection
             ' the rows.
             e.Graphics.DrawLine(myPen4, 2, 38, MyFormSizeX - 24, 38)
             myPen4.Dispose()
+            myPen5.Dispose()
+            myPen6.Dispose()
         Catch ex As Exception
             MsgBox("MultiInspectionPanel1_Paint Error!")
             MsgBox(Err.Description)
@@ -770,6 +772,9 @@ Public Class MultiInspection
         MyRecCount = 0
         System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.WaitCursor
         With Panel2
+            For i As Integer = .Controls.Count - 1 To 0 Step -1
+                .Controls(i).Dispose()
+            Next
             .Controls.Clear()
         End With
         Dim ExpObjLabel As New Label
@@ -802,12 +807,12 @@ Public Class MultiInspection
             MyConnection = New System.Data.OleDb.OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & MyPath & "\HTStatistic.MDB")
             ' SELECT ... INTO cannot create a table that already exists, so the previous result
             ' table is dropped first. On a first run the table is missing and the drop fails; the
-            ' handler then jumps just past the drop. The line after the label restores the general
-            ' handler.
+            ' error is then skipped and execution continues just past the drop. The line after the
+            ' label restores the general handler.
             MySQLStr = "Drop table StatisticBase"
             MyCommand = New System.Data.OleDb.OleDbCommand(MySQLStr, MyConnection)
             MyConnection.Open()
-            On Error GoTo TableNotExsit
+            On Error Resume Next
             MyCommand.ExecuteNonQuery()
 TableNotExsit:
             On Error GoTo ExitSub
@@ -841,7 +846,7 @@ TableNotExsit:
             MySQLStr = "Drop table StatisticBaseIns"
             MyCommand = New System.Data.OleDb.OleDbCommand(MySQLStr, MyConnection)
             MyConnection.Open()
-            On Error GoTo TableNotExsit2
+            On Error Resume Next
             MyCommand.ExecuteNonQuery()
 TableNotExsit2:
             On Error GoTo ExitSub
@@ -1224,6 +1229,8 @@ TableNotExsit2:
         System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
         Exit Sub
 ExitSub:
+        If Not dr Is Nothing Then dr.Close()
+        If Not MyConnection Is Nothing Then MyConnection.Close()
         Button1.Enabled = True
         ExpObjLabel.Hide()
         MyExplainText.Text = "Ready!"
