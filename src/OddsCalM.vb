@@ -144,6 +144,10 @@ Module OddsCalM
             MkJVDOddsWinM = True
         Catch
             MsgBox("OddsWin作成エラー")
+        Finally
+            If Dr IsNot Nothing AndAlso Not Dr.IsClosed Then Dr.Close()
+            If cn2 IsNot Nothing Then cn2.Close()
+            If cn IsNot Nothing Then cn.Close()
         End Try
 
     End Function
@@ -924,6 +928,10 @@ Module OddsCalM
 
         Catch
             MsgBox("仮想オッズ０追加エラー")
+        Finally
+            If Dr IsNot Nothing AndAlso Not Dr.IsClosed Then Dr.Close()
+            If cn2 IsNot Nothing Then cn2.Close()
+            If cn IsNot Nothing Then cn.Close()
         End Try
     End Function
 
@@ -990,6 +998,10 @@ Module OddsCalM
 
         Catch
             MsgBox("仮想オッズ０追加エラー")
+        Finally
+            If Dr IsNot Nothing AndAlso Not Dr.IsClosed Then Dr.Close()
+            If cn2 IsNot Nothing Then cn2.Close()
+            If cn IsNot Nothing Then cn.Close()
         End Try
 
     End Function
