@@ -32,6 +32,7 @@ Module OddsCalM2
 			Cmd.CommandText = SQL
 			Con.Open()
 			
+			Try
 			RS = Cmd.ExecuteReader
 			Do While RS.Read()
 				' The last matching row sets the result, and no match returns 0. The stored figure
@@ -41,6 +42,10 @@ Module OddsCalM2
 			Loop 
 			RS.Close()
 			Con.Close()
+			Finally
+				If Not RS Is Nothing Then RS.Close()
+				Con.Close()
+			End Try
 			
 		Catch ex As System.Exception
             ' On failure the error is only shown to the user, and the function returns 0 or
@@ -205,7 +210,7 @@ Module OddsCalM2
                 ' runs on every row, so every TicketPl in the table must be numeric or the whole
                 ' call fails.
                 If RACE = RS("RACE") And HNO = CLng(RS("TicketPl")) Then
-                    WinPrize = CLng(RS("OddsPlMin"))
+                    WinPrize = WinPrize + CLng(RS("OddsPlMin"))
                     WinCnt = WinCnt + 1
                 End If
 
@@ -267,6 +272,7 @@ Module OddsCalM2
             Cmd.CommandText = SQL
             Con.Open()
 
+            Try
             RS = Cmd.ExecuteReader
             Do While RS.Read()
                 ' TicketQu holds two two-digit horse numbers, and a ticket counts when either
@@ -283,6 +289,10 @@ Module OddsCalM2
             Loop
             RS.Close()
             Con.Close()
+            Finally
+                If Not RS Is Nothing Then RS.Close()
+                Con.Close()
+            End Try
 
 
             '馬連率の計算
