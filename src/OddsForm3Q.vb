@@ -221,6 +221,12 @@ Public Class OddsForm3Q
 
                 ' Clearing first makes a second press replace the previous grid instead of adding
                 ' to it.
+                For k As Integer = Panel1.Controls.Count - 1 To 0 Step -1
+                    Dim oldCtl As Control = Panel1.Controls(k)
+                    Dim oldFont As System.Drawing.Font = oldCtl.Font
+                    oldCtl.Dispose()
+                    If oldFont IsNot Panel1.Font Then oldFont.Dispose()
+                Next
                 Panel1.Controls.Clear()
                 Dim ItvalX As Single
                 Dim ItvalY As Single
@@ -422,6 +428,7 @@ Public Class OddsForm3Q
             ' Close is disabled while loading. It is enabled again after drawing, in the Catch,
             ' and inside OddsDrawM2.
             Button1.Enabled = False
+            Button2.Enabled = False
 
 
             '初期化
@@ -438,6 +445,12 @@ Public Class OddsForm3Q
 
 
             OddsImport3QM()
+            If NoOddsFlg Then
+                Label16.Text = "３連複のオッズデータがありません！"
+                Button1.Enabled = True
+                Button2.Enabled = True
+                Exit Sub
+            End If
             'オッズ取得時間
             OddsGetTime = CStr(Now)
             'オッズ表示
@@ -445,8 +458,10 @@ Public Class OddsForm3Q
             Label14.Text = OddsGetTime
             Label16.Text = "軸馬を選んで表示ボタンをクリックしてください！"
             Button1.Enabled = True
+            Button2.Enabled = True
         Catch ex As Exception
             Button1.Enabled = True
+            Button2.Enabled = True
             MsgBox(Err.Description)
             Exit Sub
         End Try
@@ -601,8 +616,8 @@ Public Class OddsForm3Q
             ' JVCloseを明示的に実行
             ReturnCode = AxJVLink2.JVClose()
         Catch ex As Exception
-            MsgBox(Err.Description)
-            Exit Sub
+            ReturnCode = AxJVLink2.JVClose()
+            Throw
 
         End Try
 
