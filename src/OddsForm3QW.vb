@@ -230,6 +230,12 @@ Public Class OddsForm3QW
             Try
 
                 ' Labels from the previous axis horse are removed before the new set is laid out.
+                Do While Panel1.Controls.Count > 0
+                    Dim OldLabel As Control = Panel1.Controls(0)
+                    Dim OldFont As Font = OldLabel.Font
+                    OldLabel.Dispose()
+                    If OldLabel.Name.StartsWith("MyLabel3Q") Then OldFont.Dispose()
+                Loop
                 Panel1.Controls.Clear()  '前回のラベルをクリアする
                 IntNextNo = 0
                 ObjNo = 0
@@ -369,9 +375,10 @@ NextSetting:                            '最下行まで来たら上に上げる
 
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
         Try
-            ' JVRead runs inside DoEvents loops, so Close is disabled until import and drawing
-            ' finish.
+            ' JVRead runs inside DoEvents loops, so Close and display are disabled until import
+            ' and drawing finish.
             Button1.Enabled = False
+            Button2.Enabled = False
             MyExplainText.Text = "Reading Odds Data！"
 
             ' This throws if the combo text is not a number. The catch then shows the error text.
@@ -379,19 +386,28 @@ NextSetting:                            '最下行まで来たら上に上げる
             ' Set before the import, so Label14 shows the click time even when the import exits
             ' early.
             OddsGetTime = Now '保険のため時間をセットする
+            NoOddsFlg = False
 
             OddsImport3QWM()  '3連単オッズをセットする
 
-            Label14.Text = OddsGetTime
-            OddsDrawM2()  '3連単オッズを表示する
-
-            If OddsNumber = 0 Then
+            If NoOddsFlg Then
                 Label16.Text = "３連単のオッズデータがありません！"
+            Else
+                Label14.Text = OddsGetTime
+                OddsNumber = 0
+                OddsDrawM2()  '3連単オッズを表示する
+
+                If OddsNumber = 0 Then
+                    Label16.Text = "３連単のオッズデータがありません！"
+                End If
             End If
 
             Button1.Enabled = True
+            Button2.Enabled = True
 
         Catch ex As Exception
+            Button1.Enabled = True
+            Button2.Enabled = True
             MsgBox(Err.Description)
         End Try
     End Sub
@@ -526,6 +542,7 @@ NextSetting:                            '最下行まで来たら上に上げる
 
         Catch ex As Exception
             MsgBox(Err.Description)
+            ret = AxJVLink2.JVClose()
         End Try
 
     End Sub
