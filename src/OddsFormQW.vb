@@ -151,10 +151,11 @@ Public Class OddsFormQW
     Private Sub OddsDrawM()
         ' This outer Try catches anything thrown while the inner Catch shows its message boxes.
         Try
+            Dim tYosouConnection As OleDb.OleDbConnection = Nothing
+            Dim tYosouReader As OleDb.OleDbDataReader = Nothing
             Try
-                Dim tYosouConnection As New OleDb.OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & MyPath & "\HTExpectation.MDB")
+                tYosouConnection = New OleDb.OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & MyPath & "\HTExpectation.MDB")
                 Dim tYosouCommand As OleDb.OleDbCommand
-                Dim tYosouReader As OleDb.OleDbDataReader
                 Dim tYFind As String
                 Dim usi, mcnt, mmcnt, usiKuyakuQw, mTabIndex, mTabIndex2 As Integer
                 Dim mOddsSng As Single
@@ -281,6 +282,8 @@ Public Class OddsFormQW
 
                 Button1.Enabled = True
             Catch ex As Exception
+                If tYosouReader IsNot Nothing Then tYosouReader.Close()
+                If tYosouConnection IsNot Nothing Then tYosouConnection.Dispose()
                 ' The button is re-enabled on failure too, so the form can still be closed after
                 ' an error.
                 Button1.Enabled = True
