@@ -334,6 +334,8 @@ Public Class OddsFormQu
                 ' The close button is re-enabled on failure too, so the window can still be closed
                 ' after a read error.
                 Button1.Enabled = True
+                If MyReader IsNot Nothing Then MyReader.Close()
+                If MyConnection IsNot Nothing Then MyConnection.Close()
                 MsgBox(Err.Description)
                 MsgBox("MyValueDrawM Error!")
             End Try
@@ -354,6 +356,8 @@ Public Class OddsFormQu
             ' This paints the grid background to match the WhiteSmoke labels, at 772 by 470 pixels
             ' below the title line.
             e.Graphics.FillRectangle(Brushes.WhiteSmoke, 7, 28, MyFormSizeX - 20, MyFormSizeY - 96)
+            KakomiPen.Dispose()
+            AroPen.Dispose()
 
         Catch ex As Exception
             MsgBox("OddsForm_Paint Error!")
