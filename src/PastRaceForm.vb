@@ -397,6 +397,10 @@ Public Class PastRaceForm
             Me.Refresh()
 
         Catch ex As Exception
+            If Not (IsNothing(MyreadRs2)) Then MyreadRs2.Close()
+            If Not (IsNothing(objConnection2)) Then objConnection2.Close()
+            If Not (IsNothing(MyreadRs)) Then MyreadRs.Close()
+            If Not (IsNothing(objConnection)) Then objConnection.Close()
             MsgBox(Err.Description)
             MsgBox("MyValueDrawM Error!")
         End Try
@@ -738,6 +742,8 @@ Public Class PastRaceForm
 
         Try
 
+            If IsNothing(ListBox1.SelectedItem) Then Exit Sub
+
             System.Windows.Forms.Cursor.Current = Cursors.WaitCursor
 
             objConnection = New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & MyPath & "\HTExpectation.MDB")
@@ -802,6 +808,12 @@ Public Class PastRaceForm
             System.Windows.Forms.Cursor.Current = Cursors.Default
 
         Catch ex As Exception
+            If Not (IsNothing(readRs)) Then
+                If Not readRs.IsClosed Then
+                    readRs.Close()
+                End If
+            End If
+            If Not (IsNothing(objConnection)) Then objConnection.Close()
             MsgBox(Err.Description)
             Exit Sub
         End Try
