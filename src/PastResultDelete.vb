@@ -17,11 +17,11 @@ Public Class PastResultDelete
     End Sub
 
     Private Sub Button2_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Button2.Click
+        Dim ExpMaster, InsMaster As ADODB.Connection
+        Dim rse, rsi As ADODB.Recordset
         Try
             Dim SelectedItem As Object
             Dim strSakujyo As String
-            Dim ExpMaster, InsMaster As ADODB.Connection
-            Dim rse, rsi As ADODB.Recordset
             Dim strRACEID As String
             Dim strsql1, strsql2 As String
 
@@ -61,7 +61,7 @@ Public Class PastResultDelete
                     .LockType = LockTypeEnum.adLockOptimistic
                     .Open(strsql1, ExpMaster)
                 End With
-                rse.MoveFirst()
+                If Not rse.EOF Then rse.MoveFirst()
                 Do Until rse.EOF
                     With rse
                         strRACEID = CStr(.Fields("RACE").Value)
@@ -84,7 +84,7 @@ Public Class PastResultDelete
                     .LockType = LockTypeEnum.adLockOptimistic
                     .Open(strsql1, ExpMaster)
                 End With
-                rse.MoveFirst()
+                If Not rse.EOF Then rse.MoveFirst()
                 Do Until rse.EOF
                     With rse
                         strRACEID = CStr(.Fields("RACE").Value)
@@ -102,7 +102,7 @@ Public Class PastResultDelete
                     .LockType = LockTypeEnum.adLockOptimistic
                     .Open(strsql2, InsMaster)
                 End With
-                rsi.MoveFirst()
+                If Not rsi.EOF Then rsi.MoveFirst()
                 Do Until rsi.EOF
                     With rsi
                         strRACEID = CStr(.Fields("RACE").Value)
@@ -120,7 +120,7 @@ Public Class PastResultDelete
                     .LockType = LockTypeEnum.adLockOptimistic
                     .Open(strsql2, InsMaster)
                 End With
-                rsi.MoveFirst()
+                If Not rsi.EOF Then rsi.MoveFirst()
                 Do Until rsi.EOF
                     With rsi
                         strRACEID = CStr(.Fields("Race").Value)
@@ -138,7 +138,7 @@ Public Class PastResultDelete
                     .LockType = LockTypeEnum.adLockOptimistic
                     .Open(strsql2, InsMaster)
                 End With
-                rsi.MoveFirst()
+                If Not rsi.EOF Then rsi.MoveFirst()
                 Do Until rsi.EOF
                     With rsi
                         strRACEID = CStr(.Fields("Race").Value)
@@ -156,7 +156,7 @@ Public Class PastResultDelete
                     .LockType = LockTypeEnum.adLockOptimistic
                     .Open(strsql2, InsMaster)
                 End With
-                rsi.MoveFirst()
+                If Not rsi.EOF Then rsi.MoveFirst()
                 Do Until rsi.EOF
                     With rsi
                         strRACEID = CStr(.Fields("RACE").Value)
@@ -174,7 +174,7 @@ Public Class PastResultDelete
                     .LockType = LockTypeEnum.adLockOptimistic
                     .Open(strsql2, InsMaster)
                 End With
-                rsi.MoveFirst()
+                If Not rsi.EOF Then rsi.MoveFirst()
                 Do Until rsi.EOF
                     With rsi
                         strRACEID = CStr(.Fields("RACE").Value)
@@ -193,6 +193,11 @@ Public Class PastResultDelete
             Button1.Enabled = True
         Catch ex As Exception
             MsgBox(Err.Description)
+            If Not rse Is Nothing AndAlso rse.State <> ObjectStateEnum.adStateClosed Then rse.Close()
+            If Not rsi Is Nothing AndAlso rsi.State <> ObjectStateEnum.adStateClosed Then rsi.Close()
+            If Not ExpMaster Is Nothing AndAlso ExpMaster.State <> ObjectStateEnum.adStateClosed Then ExpMaster.Close()
+            If Not InsMaster Is Nothing AndAlso InsMaster.State <> ObjectStateEnum.adStateClosed Then InsMaster.Close()
+            Button1.Enabled = True
             Exit Sub
         End Try
     End Sub
