@@ -159,6 +159,10 @@ Public Class ProbExpWd
 
     End Sub
     Private Sub DataDraw()
+        Dim Cn As OleDb.OleDbConnection = Nothing
+        Dim Cn2 As OleDb.OleDbConnection = Nothing
+        Dim Dr As OleDb.OleDbDataReader = Nothing
+        Dim Dr2 As OleDb.OleDbDataReader = Nothing
         Try
             Cursor.Current = Cursors.WaitCursor
 
@@ -167,14 +171,12 @@ Public Class ProbExpWd
             Dim StrLWAG As String
             Dim StrYosou As String
 
-            Dim Cn As New OleDb.OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & MyPath & "\HTExpectation.MDB")
+            Cn = New OleDb.OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & MyPath & "\HTExpectation.MDB")
             Dim Cm As OleDb.OleDbCommand
             ' This second connection to the same file runs the per-ticket lookup while Cn is still
             ' held by the open Dr.
-            Dim Cn2 As New OleDb.OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & MyPath & "\HTExpectation.MDB")
+            Cn2 = New OleDb.OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & MyPath & "\HTExpectation.MDB")
             Dim Cm2 As OleDb.OleDbCommand
-            Dim Dr As OleDb.OleDbDataReader
-            Dim Dr2 As OleDb.OleDbDataReader
 
             Dim Sql As String
             Dim Sql2 As String
@@ -234,8 +236,8 @@ Public Class ProbExpWd
                 Sql2 = "SELECT * From ExpIndexMain;"
                 Cm2 = Cn2.CreateCommand()
                 Cm2.CommandText = Sql2
-                Dim Hyoji1 As Single
-                Dim Hyoji2 As Single
+                Dim Hyoji1 As Single = 0
+                Dim Hyoji2 As Single = 0
                 Cn2.Open()
                 Dr2 = Cm2.ExecuteReader
                 ' The whole of ExpIndexMain is scanned for every ticket. Rows are matched by race
@@ -283,6 +285,10 @@ Public Class ProbExpWd
             Cursor.Current = Cursors.Default
         Catch ex As Exception
             MessageBox.Show(ex.Message, "ProbExpWin - DataDraw Error")
+            If Dr2 IsNot Nothing Then Dr2.Close()
+            If Dr IsNot Nothing Then Dr.Close()
+            If Cn2 IsNot Nothing Then Cn2.Close()
+            If Cn IsNot Nothing Then Cn.Close()
         End Try
 
 
