@@ -163,11 +163,11 @@ Exit1:
     ''' its own connection.
     ''' </summary>
     Private Sub DataDraw()
+        Dim OleDbConnection1 As New OleDb.OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & MyPath & "\HTExpectation.MDB")
+        Dim OleDbConnection2 As New OleDb.OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & MyPath & "\HTExpectation.MDB")
+        Dim OleDbConnection3 As New OleDb.OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & MyPath & "\HTExpectation.MDB")
         Try
             Cursor.Current = Cursors.WaitCursor
-            Dim OleDbConnection1 As New OleDb.OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & MyPath & "\HTExpectation.MDB")
-            Dim OleDbConnection2 As New OleDb.OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & MyPath & "\HTExpectation.MDB")
-            Dim OleDbConnection3 As New OleDb.OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & MyPath & "\HTExpectation.MDB")
 
             Dim PlWin As Single
             Dim tansyou As Single
@@ -322,6 +322,7 @@ Exit1:
                     Probability = 0
                     Dim RankSum As Integer = 0
                     Dim count As Integer = 0
+                    HnoOdds = Mid(OleDbDataReader2("TicketBq"), 1, 1) & "-" & Mid(OleDbDataReader2("TicketBq"), 2, 1)
 
                     For i = 1 To NowHnum
                         For j = i + 1 To NowHnum
@@ -365,7 +366,7 @@ Exit1:
                     ' RankSum is an Integer, so the average is rounded to a whole number. The
                     ' bracket thresholds of 130, 100, 90 and 75 are lower than the ones used for
                     ' single horses.
-                    RankSum = RankSum / count
+                    If count > 0 Then RankSum = RankSum / count
 
                     Dim BqStars As String
                     If RankSum >= 130 Then
@@ -395,6 +396,10 @@ Exit1:
             Cursor.Current = Cursors.Default
         Catch ex As Exception
             MessageBox.Show(ex.Message, "ProbExpWin - DataDraw Error")
+        Finally
+            OleDbConnection3.Close()
+            OleDbConnection2.Close()
+            OleDbConnection1.Close()
         End Try
     End Sub
 
