@@ -11,6 +11,9 @@ Imports System.Data.OleDb
 Module ProbExpectCal
     Public Function KAKURITUL(ByVal RACE As String, _
                               ByVal TOUSUU As Integer) As Boolean
+        Dim ConnectionCL1 As OleDbConnection = Nothing
+        Dim ConnectionOU As OleDbConnection = Nothing
+        Dim BaseAblReader As OleDbDataReader = Nothing  'リーダー
         Try
 
             Const SIGMA = 0.01
@@ -33,13 +36,10 @@ Module ProbExpectCal
             Dim ACCUM As Single
 
             Dim CmdSim1 As OleDbCommand
-            Dim ConnectionCL1 As OleDbConnection
-            Dim ConnectionOU As OleDbConnection
             Dim AppdSQL As String
 
             Dim BaseAblCmd As OleDbCommand        'コマンド
             Dim SQL As String                     'SQL文
-            Dim BaseAblReader As OleDbDataReader  'リーダー
 
             ' Stays False unless every step up to the end succeeds.
             KAKURITUL = False
@@ -209,12 +209,18 @@ Module ProbExpectCal
 
             'エラーメッセージ表示
             MsgBox("勝率計算エラー(KAKURITUL)です。")
+            If BaseAblReader IsNot Nothing Then BaseAblReader.Close()
+            If ConnectionCL1 IsNot Nothing Then ConnectionCL1.Close()
+            If ConnectionOU IsNot Nothing Then ConnectionOU.Close()
 
         End Try
     End Function
 
     Public Function OrderM(ByVal RACE As String, _
                            ByVal TOUSUU As Integer) As Boolean
+        Dim ConnectionCL1 As OleDbConnection = Nothing
+        Dim ConnectionOU1 As OleDbConnection = Nothing
+        Dim Selection01Reader As OleDbDataReader = Nothing
         Try
 
             ' Sized 28, so this ranking allows up to 28 runners.
@@ -226,9 +232,6 @@ Module ProbExpectCal
 
             Dim CmdSim1 As OleDbCommand
             Dim CmdSim2 As OleDbCommand
-            Dim ConnectionCL1 As OleDbConnection
-            Dim ConnectionOU1 As OleDbConnection
-            Dim Selection01Reader As OleDbDataReader
 
             Dim SQL As String
             Dim AppdSQL As String
@@ -395,11 +398,17 @@ Next_rec_s002:
 
             'エラーメッセージ表示
             MsgBox("確率･期待値の計算エラー")
+            If Selection01Reader IsNot Nothing Then Selection01Reader.Close()
+            If ConnectionCL1 IsNot Nothing Then ConnectionCL1.Close()
+            If ConnectionOU1 IsNot Nothing Then ConnectionOU1.Close()
 
         End Try
     End Function
 
     Public Function ExpIndexOrderM() As Boolean
+        Dim ConnectionCL1 As OleDbConnection = Nothing
+        Dim ConnectionOU As OleDbConnection = Nothing
+        Dim BackListReader As OleDbDataReader = Nothing
         Try
 
             Dim ORDER(28) As Long
@@ -413,9 +422,6 @@ Next_rec_s002:
             Dim AppdSQL As String
             Dim CmdSim1 As OleDbCommand
             Dim CmdSim2 As OleDbCommand
-            Dim ConnectionCL1 As OleDbConnection
-            Dim ConnectionOU As OleDbConnection
-            Dim BackListReader As OleDbDataReader
             Dim i As Integer
             Dim COUNT As Integer
 
@@ -582,6 +588,9 @@ Next_rec_s004:
             'エラーメッセージ表示
             MsgBox("回収指数順位の計算エラー")
             MsgBox(Err.Description)
+            If BackListReader IsNot Nothing Then BackListReader.Close()
+            If ConnectionCL1 IsNot Nothing Then ConnectionCL1.Close()
+            If ConnectionOU IsNot Nothing Then ConnectionOU.Close()
 
         End Try
     End Function
