@@ -107,6 +107,7 @@ Partial Public Class RaceMenuForm
                 TrnaCount = 1
 
                 Do While myReader.Read()
+                    If TrnaCount > 10 Then Exit Do
                     ' TrnaAry still holds only spaces here, so every row whose TRNAJ is not a
                     ' single space adds one. For example, 3 such rows end with TrnaCount 4 and
                     ' TrnaNum 3.
@@ -128,10 +129,11 @@ Partial Public Class RaceMenuForm
                 TrnaCount = 1
 
                 Do While myReader.Read()
-                    ' The OKCancel result is not read, so the loop goes on whichever button is
+                    ' The OKCancel result is not read, so the loop stops whichever button is
                     ' pressed.
                     If TrnaCount > 10 Then
                         MsgBox("開催場所が多すぎます！", MsgBoxStyle.OKCancel)
+                        Exit Do
                     End If
                     ' The slot at TrnaCount is still a space until it is filled, so each non-blank
                     ' TRNAJ takes the next slot and its checkbox row.
@@ -153,6 +155,7 @@ Partial Public Class RaceMenuForm
                 End If
 
                 myCommand.Dispose()
+                myConnection.Dispose()
             End Try
 
             ' The outer Finally only sees this second connection; the first was closed inside the
