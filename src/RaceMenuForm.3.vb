@@ -5,6 +5,8 @@ Imports System.Data.OleDb
 Partial Public Class RaceMenuForm
     Inherits System.Windows.Forms.Form
 
+    Private CalRunningFlg As Boolean
+
     '計算中止・中断フラグ
 
     ''' <summary>
@@ -16,6 +18,8 @@ Partial Public Class RaceMenuForm
     ''' starts with the flag clear, so a cancel that came after the last check does not stop it.
     ''' </summary>
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
+        If CalRunningFlg Then Exit Sub
+        CalRunningFlg = True
         Try
             ThreadMoveFlg = True
             CalCacelFlg = False
@@ -243,6 +247,7 @@ Partial Public Class RaceMenuForm
                     OddsCommand1 = OddsConnection1.CreateCommand()
                     OddsCommand1.CommandText = OddsstrSQL1
                     OddsConnection1.Open()
+                    Try
 
                     OddsReader1 = OddsCommand1.ExecuteReader()
 
@@ -316,8 +321,11 @@ Partial Public Class RaceMenuForm
                             Next
                         End If
                     Loop
-                    OddsReader1.Close()
-                    OddsConnection1.Close()
+                    Finally
+                        If OddsReader1 IsNot Nothing Then OddsReader1.Close()
+                        OddsConnection1.Close()
+                        MyConnection3.Close()
+                    End Try
 
                     ' MyTestFlg is still True only when no kol_ods2 row matched the race, and only
                     ' then does the race get zero odds.
@@ -483,12 +491,14 @@ L0:
             MyExplainText.Text = "Ready!"
             MyExplainText.Refresh()
             Cursor.Current = Cursors.Default
+            ObjRenew()
+            CalRunningFlg = False
         End Try
     End Sub
 
     ''' <summary>
     ''' This re-enables every control that Button1_Click disabled and hides Button9 again. It is
-    ''' called only on the cancel path.
+    ''' called on the cancel path and whenever Button1_Click ends.
     ''' </summary>
     Private Sub ObjRenew()
         Try
