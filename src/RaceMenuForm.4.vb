@@ -7,6 +7,7 @@ Partial Public Class RaceMenuForm
     Inherits System.Windows.Forms.Form
 
     Private Sub start()
+        Dim myConnection As OleDb.OleDbConnection = Nothing
         Try
             ' The buttons and check boxes are disabled while the tables are rebuilt so that no
             ' other menu action runs against half-written data.
@@ -39,7 +40,6 @@ Partial Public Class RaceMenuForm
             CheckBox16.Enabled = False
             'AveDataNum(Expectation)集計
             'データベースをオープン
-            Dim myConnection As OleDb.OleDbConnection
             myConnection = New OleDb.OleDbConnection _
                 ("Provider=Microsoft.Jet.OLEDB.4.0;" _
                 & "Data Source=" & MyPath & "\HTExpectation.MDB")
@@ -150,6 +150,7 @@ Partial Public Class RaceMenuForm
             MyExplainText.Text = "Ready!"
             MyExplainText.Refresh()
             System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
+            If myConnection IsNot Nothing Then myConnection.Close()
         End Try
     End Sub
 
@@ -236,10 +237,11 @@ RyOdds:
 
     'Import Cancel datas
     Private Function TorikeshiImport()
+        Dim myConnection As OleDb.OleDbConnection = Nothing
+        Dim myReader As OleDb.OleDbDataReader = Nothing
         Try
             '現在データベースに登録されている先頭のレース日付と最終レース日付を取得し、
             'EntryRaceDateテーブルに登録
-            Dim myConnection As OleDb.OleDbConnection
             myConnection = New OleDb.OleDbConnection _
                 ("Provider=Microsoft.Jet.OLEDB.4.0;" _
                  & "Data Source=" & MyPath & "\HTExpectation.MDB")
@@ -277,7 +279,6 @@ RyOdds:
             sqlstring = "SELECT * From EntryRaceDate;"
             myCommand = myConnection.CreateCommand()
             myCommand.CommandText = sqlstring
-            Dim myReader As OleDb.OleDbDataReader
             myConnection.Open()
             myReader = myCommand.ExecuteReader()
             Do While myReader.Read()
@@ -340,6 +341,9 @@ RyOdds:
             Next
         Catch
             MsgBox(Err.Description)
+        Finally
+            If myReader IsNot Nothing Then myReader.Close()
+            If myConnection IsNot Nothing Then myConnection.Close()
         End Try
 RyTorikeshi:
     End Function
