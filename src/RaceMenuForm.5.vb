@@ -663,7 +663,7 @@ Partial Public Class RaceMenuForm
         Try
             ' The Jet 4.0 OLE DB provider only exists for 32-bit processes, so this connection
             ' fails in a 64-bit process. MyPath is the folder holding HTExpectation.MDB.
-            Dim MyCon As OleDbConnection = New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & MyPath & "\HTExpectation.MDB")
+            Using MyCon As OleDbConnection = New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & MyPath & "\HTExpectation.MDB")
             Dim INSERTstrSQL As String
             Dim mcmd As OleDbCommand
 
@@ -675,6 +675,7 @@ Partial Public Class RaceMenuForm
             MyCon.Open()
             mcmd.ExecuteNonQuery()
             MyCon.Close()
+            End Using
 
         Catch ex As Exception
             MsgBox("ErrorLastTableAdd!")
@@ -686,7 +687,7 @@ Partial Public Class RaceMenuForm
 
     Private Sub ExpIndexAddM()
         Try
-            Dim MyCon As OleDbConnection = New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & MyPath & "\HTExpectation.MDB")
+            Using MyCon As OleDbConnection = New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & MyPath & "\HTExpectation.MDB")
             Dim INSERTstrSQL As String
             Dim mcmd As OleDbCommand
 
@@ -697,6 +698,7 @@ Partial Public Class RaceMenuForm
             MyCon.Open()
             mcmd.ExecuteNonQuery()
             MyCon.Close()
+            End Using
 
         Catch ex As Exception
             MsgBox("ErrorLastTableAdd!")
@@ -722,6 +724,7 @@ Partial Public Class RaceMenuForm
 
             con.ConnectionString = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & MyPath & "\HTExpectation.MDB"
             con.Open()
+            Try
 
             ' Single quotes in DelRace are doubled so the value stays one Jet string literal.
             sqlstr = "SELECT Count(LastTableStock.RACE) AS DataNum FROM LastTableStock WHERE (((LastTableStock.RACE)='" & Replace(DelRace, "'", "''") & "'));"
@@ -743,6 +746,10 @@ Partial Public Class RaceMenuForm
             rs.Close()
             'データベースを切断する・
             con.Close()
+            Finally
+                If rs.State <> ADODB.ObjectStateEnum.adStateClosed Then rs.Close()
+                If con.State <> ADODB.ObjectStateEnum.adStateClosed Then con.Close()
+            End Try
 
 
         Catch ex As Exception
