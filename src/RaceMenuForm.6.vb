@@ -39,7 +39,7 @@ Partial Public Class RaceMenuForm
                 .Open(TableDel, Conn)
             End With
 
-            Rs.MoveFirst()
+            If Not Rs.EOF Then Rs.MoveFirst()
             Do Until Rs.EOF
                 With Rs
                     'レースを比較
@@ -66,7 +66,7 @@ Partial Public Class RaceMenuForm
                 .Open(TableDel, Conn)
             End With
 
-            Rs.MoveFirst()
+            If Not Rs.EOF Then Rs.MoveFirst()
             Do Until Rs.EOF
                 With Rs
                     'レースを比較
@@ -83,6 +83,9 @@ Partial Public Class RaceMenuForm
 
         Catch ex As Exception
             MsgBox(Err.Description)
+        Finally
+            If Not Rs Is Nothing AndAlso (Rs.State And ObjectStateEnum.adStateOpen) <> 0 Then Rs.Close()
+            If Not Conn Is Nothing AndAlso (Conn.State And ObjectStateEnum.adStateOpen) <> 0 Then Conn.Close()
         End Try
 
     End Sub
@@ -183,6 +186,15 @@ Partial Public Class RaceMenuForm
 
                 MsgBox("ExpIndexPrivateM Error0")
                 MsgBox(Err.Description)
+
+            Finally
+
+                If IsNothing(System_odbcDataReader_set) = False Then
+                    If System_odbcDataReader_set.IsClosed = False Then
+                        System_odbcDataReader_set.Close()
+                    End If
+                End If
+                System_odbcConnection_get.Close()
 
             End Try
 
