@@ -9,7 +9,7 @@ Module RankM
         'Indexの要素は期待走力３，力量、格（基本シート１行目）
         Try
             Dim myCommand As OleDbCommand
-            Dim myConnection As New OleDb.OleDbConnection( _
+            Using myConnection As New OleDb.OleDbConnection( _
              "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & MyPath & "\HTSource.MDB")
             Dim myReader As OleDbDataReader
 
@@ -35,6 +35,7 @@ Module RankM
             'myReader、myConnectionを閉じる
             myReader.Close()
             myConnection.Close()
+            End Using
         Catch ex As Exception
             MessageBox.Show(ex.Message, "RankM - ExpInexValueWinM Error")
         End Try
@@ -44,7 +45,7 @@ Module RankM
         'IndexWinの要素は期待走力３，力量、格（基本シート１行目）
         Try
             Dim myCommand As OleDbCommand
-            Dim myConnection As New OleDb.OleDbConnection( _
+            Using myConnection As New OleDb.OleDbConnection( _
              "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & MyPath & "\HTSource.MDB")
             Dim myReader As OleDbDataReader
 
@@ -70,6 +71,7 @@ Module RankM
             'myReader、myConnectionを閉じる
             myReader.Close()
             myConnection.Close()
+            End Using
         Catch ex As Exception
             MessageBox.Show(ex.Message, "RankM - ExpInexValueWinM Error")
         End Try
