@@ -92,14 +92,17 @@ Public Class ResultForm
             TmpRecordcommand = TmpConnect.CreateCommand()
             TmpRecordcommand.CommandText = SqlString
             TmpConnect.Open()
-            TmpRecordReader = TmpRecordcommand.ExecuteReader
-            ' Every row is read and only the last TOUSUU is kept. An empty ResultMain leaves the
-            ' count at 0, which gives Paint an empty grid.
-            While TmpRecordReader.Read
-                NowHnum = CInt(TmpRecordReader.Item("TOUSUU"))
-            End While
-            TmpRecordReader.Close()
-            TmpConnect.Close()
+            Try
+                TmpRecordReader = TmpRecordcommand.ExecuteReader
+                ' Every row is read and only the last TOUSUU is kept. An empty ResultMain leaves the
+                ' count at 0, which gives Paint an empty grid.
+                While TmpRecordReader.Read
+                    NowHnum = CInt(TmpRecordReader.Item("TOUSUU"))
+                End While
+            Finally
+                If TmpRecordReader IsNot Nothing Then TmpRecordReader.Close()
+                TmpConnect.Close()
+            End Try
 
             ' The local NowHnum shadows the module member, so the module value has to be named
             ' through Module2 here. Paint reads that module value to size the grid.
@@ -367,6 +370,7 @@ Public Class ResultForm
 
             Dim myPen3 As New System.Drawing.Pen( _
                 System.Drawing.Color.Black, 1) '黒のペン
+            Try
 
             With e.Graphics
 
@@ -422,6 +426,11 @@ Public Class ResultForm
             Label7.Font = New System.Drawing.Font("MS UI Gothic", 8, FontStyle.Regular, GraphicsUnit.Point, CType(128, Byte))
             Label7.Text = "Odds and Expectation"
 
+            Finally
+                myPen1.Dispose()
+                myPen2.Dispose()
+                myPen3.Dispose()
+            End Try
 
         Catch ex As Exception
             MsgBox("ResultForm_Paint Error!")
@@ -451,6 +460,7 @@ Public Class ResultForm
             TmpRecordcommand = TmpConnect.CreateCommand()
             TmpRecordcommand.CommandText = SqlString
             TmpConnect.Open()
+            Try
             TmpRecordReader = TmpRecordcommand.ExecuteReader
             While TmpRecordReader.Read
 
@@ -819,8 +829,10 @@ Public Class ResultForm
                 TmpLabelNo = TmpLabelNo + 1
 
             End While
-            TmpRecordReader.Close()
-            TmpConnect.Close()
+            Finally
+                If TmpRecordReader IsNot Nothing Then TmpRecordReader.Close()
+                TmpConnect.Close()
+            End Try
             '========================================================================
             'レース名
             Label1.AutoSize = True
@@ -1354,17 +1366,20 @@ Public Class ResultForm
             TmpConnect = New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & MyPath & "\HTSource.MDB")
 
             TmpConnect.Open()
-            TmpRecordcommand = New OleDbCommand("SELECT * FROM IpatId", TmpConnect)
-            TmpRecordReader = TmpRecordcommand.ExecuteReader
+            Try
+                TmpRecordcommand = New OleDbCommand("SELECT * FROM IpatId", TmpConnect)
+                TmpRecordReader = TmpRecordcommand.ExecuteReader
 
-            ' When IpatId holds several rows, only the last JraURL read is used.
-            While TmpRecordReader.Read()
+                ' When IpatId holds several rows, only the last JraURL read is used.
+                While TmpRecordReader.Read()
 
-                TmpJraUrl = CStr(TmpRecordReader.Item("JraURL"))
+                    TmpJraUrl = CStr(TmpRecordReader.Item("JraURL"))
 
-            End While
-            TmpRecordReader.Close()
-            TmpConnect.Close()
+                End While
+            Finally
+                If TmpRecordReader IsNot Nothing Then TmpRecordReader.Close()
+                TmpConnect.Close()
+            End Try
 
             '========================================================================================
             'I.E.起動
