@@ -102,6 +102,8 @@ MyFormStyleM_Err:
 
     Private Sub ListBox1_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ListBox1.SelectedIndexChanged
         Dim MyRaceID, Sql As String
+        Dim cn1 As System.Data.OleDb.OleDbConnection = Nothing
+        Dim dr As System.Data.OleDb.OleDbDataReader = Nothing
 
         On Error GoTo ListBox1_SelectedIndexChanged_Err
         MyExplainText.Text = "Analizing Expected Data！"
@@ -122,7 +124,7 @@ MyFormStyleM_Err:
             ' -- 最新のレースのリストをクリック 
             Dim SelectedItem As String = CType(ListBox1.SelectedItem, String)
 
-            Dim cn1 As New System.Data.OleDb.OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;" & _
+            cn1 = New System.Data.OleDb.OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;" & _
                                                              "Data Source=" & MyPath & "\HTExpectation.MDB")
 
             ' -- データベースの接続
@@ -144,7 +146,7 @@ MyFormStyleM_Err:
                     Sql = Sql & " LastTableStock.TOUSUU;"
             End Select
             Dim cm1 As New System.Data.OleDb.OleDbCommand(Sql, cn1)
-            Dim dr As System.Data.OleDb.OleDbDataReader = cm1.ExecuteReader()
+            dr = cm1.ExecuteReader()
             Do While dr.Read()
                 ' The selected item is read by fixed position: characters 1-4 year, 6-7 month,
                 ' 9-10 day, 12-13 the first two characters of TRNAJ, 15-16 RaceNo. The loop never
@@ -185,6 +187,7 @@ MyFormStyleM_Err:
             cm2.ExecuteNonQuery()
 Label1:     ' -- データベースとの接続切断(close)でデータベース中にロックされるのを解除
             cn1.Close()
+            On Error GoTo -1
             On Error GoTo ListBox1_SelectedIndexChanged_Err
             ' ResultMain comes from LastTable in mode 1 and from LastTableStock in modes 2 and 3,
             ' with the same race filter and HNO order.
@@ -228,6 +231,7 @@ Label1:     ' -- データベースとの接続切断(close)でデータベー�
 Label2:     ' -- データベースとの接続切断(close)でデータベース中にロックされるのを解除
             cn1.Close()
 
+            On Error GoTo -1
             On Error GoTo ListBox1_SelectedIndexChanged_Err
             '--  -- データベース接続部分
             If MyExpMethod = 1 Then
@@ -290,6 +294,7 @@ Label2:     ' -- データベースとの接続切断(close)でデータベー�
 Label0:         ' -- データベースとの接続切断(close)でデータベース中にロックされるのを解除
                 cn1.Close()
 
+                On Error GoTo -1
                 On Error GoTo ListBox1_SelectedIndexChanged_Err
                 Sql = "SELECT ResultMain.YEAR, ResultMain.Month, ResultMain.Day, ResultMain.TRNAJ, ResultMain.RaceNo, ResultMain.HONDAI,"
                 Sql = Sql & " ResultMain.GRADEJ, ResultMain.DGJ, ResultMain.KYORI, ResultMain.TRACKJ, ResultMain.SHUBETUJ,"
@@ -322,10 +327,15 @@ Label0:         ' -- データベースとの接続切断(close)でデータベ�
             MyForm = New ResultForm
             ' ShowDialog blocks this handler until the result form closes.
             MyForm.ShowDialog()
+            MyForm.Dispose()
 
         End If
         Exit Sub
 ListBox1_SelectedIndexChanged_Err:
+        If Not IsNothing(dr) Then
+            If Not dr.IsClosed Then dr.Close()
+        End If
+        If Not IsNothing(cn1) Then cn1.Close()
         ' The handler shows two message boxes: a fixed one naming the handler, then the error
         ' text.
         MsgBox("ResultMenu ListBox1_SelectedIndexChanged Error")
