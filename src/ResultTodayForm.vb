@@ -153,7 +153,6 @@ Public Class ResultTodayForm
                 .Size = New System.Drawing.Size(400, 16)
                 .Location = New System.Drawing.Point(10, 2)
                 .Font = New System.Drawing.Font("MS UI Gothic", 14, FontStyle.Bold, GraphicsUnit.Point, 128)
-                .Text = "レース結果 " & NowYear & "-" & NowMonth & "-" & NowDay & " " & NowTrnaJ & " " & NowRaceNo & "R " & ResultHonDai
             End With
 
             With Label2
@@ -180,6 +179,7 @@ Public Class ResultTodayForm
             Linenum = NowHnum
 
             MyValueDrawM()
+            Label1.Text = "レース結果 " & NowYear & "-" & NowMonth & "-" & NowDay & " " & NowTrnaJ & " " & NowRaceNo & "R " & ResultHonDai
 
         Catch ex As Exception
             MsgBox("ResutForm_Load Error!")
@@ -190,10 +190,10 @@ Public Class ResultTodayForm
     End Sub
 
     Private Sub MyValueDrawM()
-        Dim conRs As System.Data.OleDb.OleDbConnection
+        Dim conRs As System.Data.OleDb.OleDbConnection = Nothing
         Dim conSCom As System.Data.OleDb.OleDbCommand
         Dim conSql As String
-        Dim dataRs As System.Data.OleDb.OleDbDataReader
+        Dim dataRs As System.Data.OleDb.OleDbDataReader = Nothing
         ' This local hides the class field of the same name. Rows here are numbered from 0 upward,
         ' while the field keeps the runner count that Load set and that the Paint handler uses to
         ' size the background.
@@ -878,6 +878,9 @@ Public Class ResultTodayForm
 
             MsgBox("MyValueDrawM Error!")
 
+        Finally
+            If dataRs IsNot Nothing Then dataRs.Close()
+            If conRs IsNot Nothing Then conRs.Close()
         End Try
 
     End Sub
@@ -1069,7 +1072,7 @@ Public Class ResultTodayForm
     ''' </summary>
     Private Sub ResultPastForm_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Me.Paint
         Dim i As Integer
-        Dim Pen, Pen2 As System.Drawing.Pen
+        Dim Pen As System.Drawing.Pen = Nothing, Pen2 As System.Drawing.Pen = Nothing
 
         Try
             i = 0
@@ -1094,6 +1097,9 @@ Public Class ResultTodayForm
             MsgBox("ResultForm_Paint Error!")
             MsgBox(Err.Description)
 
+        Finally
+            If Pen IsNot Nothing Then Pen.Dispose()
+            If Pen2 IsNot Nothing Then Pen2.Dispose()
         End Try
 
     End Sub
