@@ -54,6 +54,9 @@ Module StaisticDate
         Catch ex As Exception
             ' Errors are shown to the user, not rethrown, so values from an earlier call remain.
             MsgBox(Err.Description)
+        Finally
+            If DataReader IsNot Nothing Then DataReader.Close()
+            If ConnectionS IsNot Nothing Then ConnectionS.Close()
         End Try
     End Function
 
