@@ -204,6 +204,8 @@ Public Class StatisticForm
             ' height of 50.
             e.Graphics.DrawLine(MyPen4, 2, 48, MyFormSizeX - 24, 48)
             MyPen4.Dispose()
+            MyPen2.Dispose()
+            MyPen1.Dispose()
 
         Catch ex As Exception
             MsgBox("StatisticForm_Paint Error!")
@@ -494,7 +496,7 @@ Public Class StatisticForm
         Cn2.Open()
         ' Only the drop is covered by this handler. A failure, such as the table not existing yet
         ' on a first run, continues at L0, and the general handler to L1 is restored.
-        On Error GoTo L0
+        On Error Resume Next
         CMD2.ExecuteNonQuery()
 L0:
         On Error GoTo L1
@@ -894,6 +896,11 @@ L2:
 ' Reached after a normal finish, after a refused selection, and after any runtime error in this
 ' method. It restores the close button, the status text and the cursor.
 L1:
+        If Err.Number <> 0 Then MsgBox(Err.Description)
+        If Not DR2 Is Nothing Then DR2.Close()
+        If Not DR3 Is Nothing Then DR3.Close()
+        If Not Cn2 Is Nothing Then Cn2.Close()
+        If Not Cn3 Is Nothing Then Cn3.Close()
         ExpObjLabel.Hide()
         Button1.Enabled = True
         MyExplainText.Text = "Ready!"
