@@ -105,11 +105,11 @@ Public Class ThisWeekHorseInfo
     ''' closed at the end of the normal path.
     ''' </summary>
     Private Sub HorseDataDraw()
+        ' 検索のみ
+        Dim MyConnection As OleDb.OleDbConnection = Nothing
+        Dim MyOleDbCommand As OleDb.OleDbCommand = Nothing
+        Dim MyOleDbDataReader As OleDb.OleDbDataReader = Nothing
         Try
-            ' 検索のみ
-            Dim MyConnection As OleDb.OleDbConnection
-            Dim MyOleDbCommand As OleDb.OleDbCommand
-            Dim MyOleDbDataReader As OleDb.OleDbDataReader
             Dim MySQL As String
 
             ' コネクション設定
@@ -815,6 +815,8 @@ Public Class ThisWeekHorseInfo
         Catch ex As Exception
             ' エラー
             MsgBox(Err.Description)
+            If IsNothing(MyOleDbDataReader) = False Then MyOleDbDataReader.Close()
+            If IsNothing(MyConnection) = False Then MyConnection.Close()
         End Try
 
 
