@@ -7,15 +7,17 @@ Partial Module TicketChice
     ''' </summary>
     Function TicketChoiceM(ByVal ListRace) '印データの読み込み
 
+        Dim cn As OleDbConnection = Nothing
+        Dim dr7 As OleDbDataReader = Nothing
+        Dim cn3 As OleDbConnection = Nothing
         Try
 
-            Dim cn As OleDbConnection
-            Dim cm7 As OleDbCommand, dr7 As OleDbDataReader
+            Dim cm7 As OleDbCommand
             Dim HNO%, BNO%, Year%, Month%, Day%, Trna%, TrnaJ$
             Dim RaceNo%, Odds!, TouMax%, HONDAI$, strsql77$
             Dim strRace As String
+            Dim MatchRace As String = Nothing
 
-            Dim cn3 As OleDbConnection
             Dim cm3 As OleDbCommand
 
             cn = New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0" _
@@ -81,6 +83,7 @@ Partial Module TicketChice
             Do Until dr7.Read = False
                 strRace = dr7!RACE
                 If ListRace = strRace Then
+                    MatchRace = strRace
 
                     ' Every matching row overwrites these values. After the loop they hold the
                     ' values of the last matching row read, and HONDAI from that row is the one
@@ -403,7 +406,7 @@ Partial Module TicketChice
             ' OsaeA1A-OsaeA3A, WinTip1L2 takes ALL1L22, WinHit1-3 take TanA_T-TanC_T, and
             ' WinHot1P2/WinHot2P2 take TAN1TENN/TAN2TENN. The values with " " appended are saved
             ' with that trailing space, so anything comparing these columns must allow for it.
-            Dim Vals() As String = {strRace, ROS1, ROS2, ROS3, Special1 & " ", _
+            Dim Vals() As String = {MatchRace, ROS1, ROS2, ROS3, Special1 & " ", _
                 Special2, WaidoTan1PLS, WaidoTan2PLS, WaidoTan3PLS, WaidoTan4PLS & " ", _
                 TanA1L1, TanA2L1, TanA3L1, TanA4L1, OsaeA1A & " ", _
                 OsaeA2A, OsaeA3A, ALL1L22 & " ", _
@@ -429,6 +432,10 @@ Partial Module TicketChice
         Catch ex As Exception
             MsgBox("TicketChoiceM Error!") '表示するエラーメッセージ
             MessageBox.Show(ex.Message, "Error")
+        Finally
+            If dr7 IsNot Nothing Then dr7.Close()
+            If cn IsNot Nothing Then cn.Close()
+            If cn3 IsNot Nothing Then cn3.Close()
         End Try
 
     End Function
