@@ -781,6 +781,11 @@ Partial Module TicketChice
             MAXON1 = ON_OFF1
             If ON_OFF1 = 2 Then KEPPON1 = CX
         End If
+        If CXX <> "**" Then
+            ON_OFF1 = MAXON1 + 1
+            MAXON1 = ON_OFF1
+            If ON_OFF1 = 2 Then KEPPON1 = CXX
+        End If
         If C <> "**" Then
             ON_OFF1 = MAXON1 + 1
             MAXON1 = ON_OFF1
