@@ -108,6 +108,11 @@ Partial Module TicketChice
             OrenCount = AnaCount
             If AnaCount = 3 Then TANTEKI3 = CX
         End If
+        If CXX <> "**" Then
+            AnaCount = OrenCount + 1
+            OrenCount = AnaCount
+            If AnaCount = 3 Then TANTEKI3 = CXX
+        End If
         If C <> "**" Then
             AnaCount = OrenCount + 1
             OrenCount = AnaCount
@@ -244,6 +249,11 @@ Partial Module TicketChice
             OrenCount = AnaCount
             If AnaCount = 4 Then TANTEKI4 = CX
         End If
+        If CXX <> "**" Then
+            AnaCount = OrenCount + 1
+            OrenCount = AnaCount
+            If AnaCount = 4 Then TANTEKI4 = CXX
+        End If
         If C <> "**" Then
             AnaCount = OrenCount + 1
             OrenCount = AnaCount
@@ -379,6 +389,11 @@ Partial Module TicketChice
             OrenCount = AnaCount
             If AnaCount = 5 Then TANTEKI5 = CX
         End If
+        If CXX <> "**" Then
+            AnaCount = OrenCount + 1
+            OrenCount = AnaCount
+            If AnaCount = 5 Then TANTEKI5 = CXX
+        End If
         If C <> "**" Then
             AnaCount = OrenCount + 1
             OrenCount = AnaCount
@@ -512,6 +527,11 @@ Partial Module TicketChice
             AnaCount = OrenCount + 1
             OrenCount = AnaCount
             If AnaCount = 6 Then TANTEKI6 = CX
+        End If
+        If CXX <> "**" Then
+            AnaCount = OrenCount + 1
+            OrenCount = AnaCount
+            If AnaCount = 6 Then TANTEKI6 = CXX
         End If
         If C <> "**" Then
             AnaCount = OrenCount + 1
