@@ -149,9 +149,8 @@ Partial Module TicketChice
             ProbOrderF = "-"
 
             Do While ChcMainDr.Read()
-                MyRace = ChcMainDr("RACE")
-
-                If ListRace = MyRace Then
+                If ListRace = ChcMainDr("RACE") Then
+                    MyRace = ChcMainDr("RACE")
 
 
                     MyHno = ChcMainDr("HNO")
@@ -550,6 +549,10 @@ Partial Module TicketChice
             ' way, so a caller cannot tell whether the record was saved.
             MsgBox("TicketChoicePelveBexM Error!")
             MessageBox.Show(ex.Message, "Error -TicketChice")
+            If ExpecMainDr IsNot Nothing Then ExpecMainDr.Close()
+            If ChcMainDr IsNot Nothing Then ChcMainDr.Close()
+            If ExpecMainCn IsNot Nothing Then ExpecMainCn.Close()
+            If ChcMainCn IsNot Nothing Then ChcMainCn.Close()
         End Try
 
     End Function
