@@ -45,8 +45,9 @@ Public Class VersionInfo
                 .SizeMode = System.Windows.Forms.PictureBoxSizeMode.StretchImage
                 .Size = New System.Drawing.Size(341, 123)
                 'イメージファイルをフォーム(ソースバイナリの直下にあること)からロード
-                ' Read through a file stream, which maps the path's \ as the program's other file reads do.
-                .Image = Image.FromStream(IO.File.OpenRead(MyPath & "\LogoDorvirenForSoft2.jpg"))
+                ' Read whole into memory through File, which maps the path's \ as the program's other file
+                ' reads do, and leaves the file closed.
+                .Image = Image.FromStream(New IO.MemoryStream(IO.File.ReadAllBytes(MyPath & "\LogoDorvirenForSoft2.jpg")))
             End With
 
             '********  ラベル1（プログラム名）
@@ -98,6 +99,14 @@ Public Class VersionInfo
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         Me.Close()
+    End Sub
+
+    Private Sub VersionInfo_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
+        'ロードしたイメージを解放
+        If Not PictureBox1.Image Is Nothing Then
+            PictureBox1.Image.Dispose()
+            PictureBox1.Image = Nothing
+        End If
     End Sub
 
 End Class
