@@ -177,8 +177,8 @@ Public Class ProbExpQu
                 Sql2 = "SELECT * From ExpIndexMain;"
                 Cm2 = Cn2.CreateCommand()
                 Cm2.CommandText = Sql2
-                Dim Hyoji1 As Single
-                Dim Hyoji2 As Single
+                Dim Hyoji1 As Single = 0
+                Dim Hyoji2 As Single = 0
                 Cn2.Open()
                 Dr2 = Cm2.ExecuteReader
                 While Dr2.Read
