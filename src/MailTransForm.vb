@@ -486,6 +486,9 @@ Partial Public Class MailTransForm
         Catch ex As Exception
             MsgBox("Timer1_Elapsed Error!")
             MsgBox(Err.Description)
+        Finally
+            If myDataReader IsNot Nothing Then myDataReader.Close()
+            If myconnection IsNot Nothing Then myconnection.Close()
         End Try
 
     End Sub
