@@ -93,6 +93,10 @@ Public Class OddsTests
             Using g As OddsForm3Q = GridOf(Of OddsForm3Q)()
                 g.Button2.PerformClick()
                 Assert.Equal(Color.Green, CellOf(g, "4.5").BackColor)
+                ' Pressed again when the race's odds are gone, it says so and does not draw them anew.
+                Records("0B30")
+                g.Button2.PerformClick()
+                Assert.Equal("３連複のオッズデータがありません！", g.Label16.Text)
             End Using
         End Using
     End Sub
@@ -112,6 +116,9 @@ Public Class OddsTests
                 g.Button2.PerformClick()
                 Assert.Equal(Color.YellowGreen, CellOf(g, "60.0").BackColor)
                 Assert.True(Inked(CellOf(g, " 2- 3")) And Inked(CellOf(g, "60.0")))
+                Records("0B30")
+                g.Button2.PerformClick()
+                Assert.Equal("３連単のオッズデータがありません！", g.Label16.Text)
             End Using
         End Using
     End Sub
