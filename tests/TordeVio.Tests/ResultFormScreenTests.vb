@@ -46,6 +46,8 @@ Public Class ResultFormScreenTests
             Assert.Equal("サンバン", Trim(f.Controls("MyLabel05").Text))
             Assert.Equal("1分34秒5", f.Controls("MyLabel010").Text)
             Assert.Equal("2.1", f.Controls("MyLabel019").Text)
+            ' The title names the race from its RA record.
+            Assert.Contains("11R テスト特別", f.Controls("Label1").Text)
         Finally
             f.Close()
         End Try
