@@ -112,16 +112,15 @@ Public Class ForecastTests
         Assert.Equal("0", Rows("HTExpectation", "SELECT count(*) FROM LastTable"))
     End Sub
 
-    ' 予想開始 with no race chosen says so and leaves Button9 shown; pressed then, it does not stop
-    ' the next run, which starts with the flag clear and builds LastTable.
+    ' 予想開始 with no race chosen says so and hides Button9 again; the next run builds LastTable.
     <Fact>
-    Public Sub Button9BeforeARunLeavesTheRunWhole()
+    Public Sub NoRaceChosenHidesButton9AndTheNextRunIsWhole()
         NewWeek()
         Using f As New RaceMenuForm
             f.Show()
             Assert.Equal({"レースが選択されていません。1レース以上選択してから予想を開始してください。"},
                          MessagesOf(Sub() f.Button1.PerformClick()))
-            f.Button9.PerformClick()
+            Assert.False(f.Button9.Visible)
             Run(f)
         End Using
         Assert.Equal("6", Rows("HTExpectation", "SELECT count(*) FROM LastTable"))
