@@ -111,6 +111,20 @@ Public Class ResultScreenTests
             "SELECT TcRcmdACount, TcRcmdBCount, TcRcmdCCount, TcRcmdA1, TcRcmdB1, TcRcmdC1, TcRcmdC2 FROM TicketChoicePelveBex"))
     End Sub
 
+    ' TANTEKI2 to TANTEKI6 give the n-th marked horse of the win picks; one marked CXX (YOSOU's
+    ' mark for rank 3 with an expectation under 0.2) counts where it stands, after CX.
+    <Fact>
+    Public Sub WinPicksCountAHorseMarkedCXX()
+        For n As Integer = 2 To 6
+            Dim marks As Object() = Enumerable.Repeat(CObj("**"), 24).ToArray()
+            For k As Integer = 0 To n - 2
+                marks(k) = "0" & (k + 1)
+            Next
+            marks(16) = "09"
+            Assert.Equal("09", GetType(TicketChice).GetMethod("TANTEKI" & n).Invoke(Nothing, marks))
+        Next
+    End Sub
+
     ' BloodForm shows each runner's parents from JVDUmaThisWeek; a runner without a row there shows none.
     <Fact>
     Public Sub BloodFormShowsEachRunnersOwnPedigree()
