@@ -9,6 +9,7 @@ Imports System.Data.OleDb
 Public Class Graph05
     Dim MyFormSizeX As Integer = 792
     Dim MyFormSizeY As Integer = 566
+    Dim PaintErrorShown As Boolean
     Dim Hnum As Integer 'Number of Head
     Dim Race As String
 
@@ -117,9 +118,9 @@ Public Class Graph05
     End Sub
 
     Private Sub GraphDraw(ByVal e As System.Windows.Forms.PaintEventArgs, ByVal xMin As Single, ByVal yMin As Single)
+        Dim cn As New System.Data.OleDb.OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & Module2.MyPath & "\" & "HTExpectation.MDB")
+        Dim dr As OleDbDataReader = Nothing
         Try
-            Dim cn As New System.Data.OleDb.OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & Module2.MyPath & "\" & "HTExpectation.MDB")
-            Dim dr As OleDbDataReader
             Dim sql As String = "SELECT * From ResultMain;"
             Dim cm As OleDbCommand = cn.CreateCommand
             cm.CommandText = sql
@@ -136,7 +137,13 @@ Public Class Graph05
             dr.Close()
             cn.Close()
         Catch ex As Exception
-            MsgBox(Err.Description)
+            If Not PaintErrorShown Then
+                PaintErrorShown = True
+                MsgBox(Err.Description)
+            End If
+        Finally
+            If dr IsNot Nothing Then dr.Close()
+            cn.Close()
         End Try
 
     End Sub
