@@ -148,10 +148,11 @@ Public Class OddsForm
     ''' </summary>
     Private Sub OddsDrawM()
         Try
+            Dim tYosouConnection As OleDb.OleDbConnection = Nothing
+            Dim tYosouReader As OleDb.OleDbDataReader = Nothing
             Try
-                Dim tYosouConnection As New OleDb.OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & MyPath & "\HTExpectation.MDB")
+                tYosouConnection = New OleDb.OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & MyPath & "\HTExpectation.MDB")
                 Dim tYosouCommand As OleDb.OleDbCommand
-                Dim tYosouReader As OleDb.OleDbDataReader
                 Dim Hno, Bno1, Bno2 As Integer
                 Dim pitch, pitch2 As Integer
                 Dim myTicket As String
@@ -209,6 +210,8 @@ Public Class OddsForm
 
                 Button1.Enabled = True
             Catch ex As Exception
+                If tYosouReader IsNot Nothing Then tYosouReader.Close()
+                If tYosouConnection IsNot Nothing Then tYosouConnection.Dispose()
                 Button1.Enabled = True
                 MsgBox(Err.Description)
                 MsgBox("MyValueDrawM Error!")

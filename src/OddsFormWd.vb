@@ -144,10 +144,11 @@ Public Class OddsFormWd
     '--------------------------------オッズ表示関連--------------------------------------
     Private Sub OddsDrawM()
         Try
+            Dim tYosouConnection As OleDb.OleDbConnection = Nothing
+            Dim tYosouReader As OleDb.OleDbDataReader = Nothing
             Try
-                Dim tYosouConnection As New OleDb.OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & MyPath & "\HTExpectation.MDB")
+                tYosouConnection = New OleDb.OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & MyPath & "\HTExpectation.MDB")
                 Dim tYosouCommand As OleDb.OleDbCommand
-                Dim tYosouReader As OleDb.OleDbDataReader
                 Dim tYFind As String
                 Dim usi, mcnt, mmcnt, usiKuyakuWd, mTabIndex, mTabIndex2 As Integer
                 Dim mOddsSng As Single
@@ -266,6 +267,8 @@ Public Class OddsFormWd
 
                 Button1.Enabled = True
             Catch ex As Exception
+                If tYosouReader IsNot Nothing Then tYosouReader.Close()
+                If tYosouConnection IsNot Nothing Then tYosouConnection.Dispose()
                 Button1.Enabled = True
                 MsgBox(Err.Description)
                 MsgBox("MyValueDrawM Error!")
