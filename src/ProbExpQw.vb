@@ -119,6 +119,10 @@ Public Class ProbExpQw
 
     End Sub
     Private Sub DataDraw()
+        Dim Cn As OleDb.OleDbConnection = Nothing
+        Dim Cn2 As OleDb.OleDbConnection = Nothing
+        Dim Dr As OleDb.OleDbDataReader = Nothing
+        Dim Dr2 As OleDb.OleDbDataReader = Nothing
         Try
             Cursor.Current = Cursors.WaitCursor
 
@@ -126,12 +130,10 @@ Public Class ProbExpQw
             Dim StrLWAG As String
             Dim StrYosou As String
 
-            Dim Cn As New OleDb.OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & MyPath & "\HTExpectation.MDB")
+            Cn = New OleDb.OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & MyPath & "\HTExpectation.MDB")
             Dim Cm As OleDb.OleDbCommand
-            Dim Cn2 As New OleDb.OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & MyPath & "\HTExpectation.MDB")
+            Cn2 = New OleDb.OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & MyPath & "\HTExpectation.MDB")
             Dim Cm2 As OleDb.OleDbCommand
-            Dim Dr As OleDb.OleDbDataReader
-            Dim Dr2 As OleDb.OleDbDataReader
 
             Dim Sql As String
             Dim Sql2 As String
@@ -220,6 +222,10 @@ Public Class ProbExpQw
             Cursor.Current = Cursors.Default
         Catch ex As Exception
             MessageBox.Show(ex.Message, "ProbExpQw - DataDraw Error")
+            If Dr2 IsNot Nothing Then Dr2.Close()
+            If Dr IsNot Nothing Then Dr.Close()
+            If Cn2 IsNot Nothing Then Cn2.Close()
+            If Cn IsNot Nothing Then Cn.Close()
         End Try
 
     End Sub
