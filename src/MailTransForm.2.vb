@@ -109,19 +109,13 @@ Partial Public Class MailTransForm
                 MyReader.Close()
                 MyConnection.Close()
 
-                Button1.Enabled = True
-                Button2.Enabled = True
-                Button3.Enabled = False
-                Button4.Enabled = True
-                Button5.Enabled = True
-                Button6.Enabled = True
-                Button7.Enabled = True
-                Button8.Enabled = True
             Catch ex As Exception
                 EntryNo = 0
                 ListBox2.Items.Clear()
                 MsgBox("Timer1_Elapsed Error!")
                 MsgBox(Err.Description)
+            Finally
+                ' Closed and restored whether the sends ran through or failed.
                 If Not MyReader Is Nothing Then MyReader.Close()
                 MyConnection.Close()
                 Button1.Enabled = True
