@@ -20,8 +20,8 @@ Partial Public Class MailTransForm
         ' LastTable first.
         Dim SqlStr As String
         Try
-            ' Set for the duration of the averaging and index steps. It is cleared only after
-            ' ExpIndexAddM returns.
+            ' Set for the duration of the averaging and index steps. Finally clears it, also after
+            ' an error, or ResultMenu would wait for it forever.
             ThreadMoveFlg = True
             MyExplainText.Text = "Calculating Average Data!"
             MyExplainText.Refresh()
@@ -68,8 +68,6 @@ Partial Public Class MailTransForm
             MyExplainText.Text = "Writing Expectation Index!"
             MyExplainText.Refresh()
             Call ExpIndexAddM()
-
-            ThreadMoveFlg = False
         Catch ex As Exception
             MsgBox("ExpIndexCal Error!")
             MsgBox(Err.Description)
@@ -78,6 +76,7 @@ Partial Public Class MailTransForm
             MyExplainText.Refresh()
             ' Restores the default cursor whether or not the steps failed.
             System.Windows.Forms.Cursor.Current = Cursors.Default
+            ThreadMoveFlg = False
         End Try
     End Sub
 #End Region

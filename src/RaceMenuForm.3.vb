@@ -493,6 +493,8 @@ L0:
             Cursor.Current = Cursors.Default
             ObjRenew()
             CalRunningFlg = False
+            ' start clears it too, but an empty choice, a cancel or an error may end the run first.
+            ThreadMoveFlg = False
         End Try
     End Sub
 

@@ -111,9 +111,6 @@ Partial Public Class RaceMenuForm
             CheckBox14.Enabled = True
             CheckBox15.Enabled = True
             CheckBox16.Enabled = True
-            ' ThreadMoveFlg is cleared only on this success path. The Finally block does not reset
-            ' it, so after an exception it stays True.
-            ThreadMoveFlg = False
         Catch ex As Exception
             MsgBox("Thread Start Error!")
             MsgBox(Err.Description)
@@ -151,6 +148,8 @@ Partial Public Class RaceMenuForm
             MyExplainText.Refresh()
             System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
             If myConnection IsNot Nothing Then myConnection.Close()
+            ' Cleared after an error too, or ResultMenu would wait for it forever.
+            ThreadMoveFlg = False
         End Try
     End Sub
 

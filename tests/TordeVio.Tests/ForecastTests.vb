@@ -90,7 +90,8 @@ Public Class ForecastTests
     End Sub
 
     ' Button9, clicked once the run has shown it, stops the run at its next check: the races are
-    ' chosen (SelectRace) but no LastTable is built, and the controls come back.
+    ' chosen (SelectRace) but no LastTable is built, and the controls come back and ThreadMoveFlg,
+    ' which ResultMenu waits on, is cleared.
     <Fact>
     Public Sub Button9StopsTheRunAtTheNextCheck()
         NewWeek()
@@ -107,12 +108,14 @@ Public Class ForecastTests
             f.Button1.PerformClick()
             Assert.False(f.Button9.Visible)
             Assert.True(f.Button2.Enabled)
+            Assert.False(ThreadMoveFlg)
         End Using
         Assert.Equal("3", Rows("HTExpectation", "SELECT count(*) FROM SelectRace"))
         Assert.Equal("0", Rows("HTExpectation", "SELECT count(*) FROM LastTable"))
     End Sub
 
-    ' 予想開始 with no race chosen says so and hides Button9 again; the next run builds LastTable.
+    ' 予想開始 with no race chosen says so, hides Button9 again and leaves no run for ResultMenu to
+    ' wait on; the next run builds LastTable.
     <Fact>
     Public Sub NoRaceChosenHidesButton9AndTheNextRunIsWhole()
         NewWeek()
@@ -121,6 +124,7 @@ Public Class ForecastTests
             Assert.Equal({"レースが選択されていません。1レース以上選択してから予想を開始してください。"},
                          MessagesOf(Sub() f.Button1.PerformClick()))
             Assert.False(f.Button9.Visible)
+            Assert.False(ThreadMoveFlg)
             Run(f)
         End Using
         Assert.Equal("6", Rows("HTExpectation", "SELECT count(*) FROM LastTable"))
