@@ -82,8 +82,9 @@ Module JVDAccess
             Buff = New String(CChar(vbNullChar), CInt(buffSize))
 
             ' And binds tighter than Or, so this reads as (DownloadCount > 0 And DataType = 2) Or
-            ' DataType = 1. A JVRTOpen read always enters the loop. A JVOpen read with
-            ' DownloadCount of 0 skips straight to JVClose.
+            ' DataType = 1. DownloadCount stands in JVOpen's fourth place, its read count (the
+            ' files to read, already saved or not). A JVRTOpen read always enters the loop. A
+            ' JVOpen read with no file to read skips straight to JVClose.
             If DownloadCount > 0 And DataType = 2 Or DataType = 1 Then
                 ReadNum = 0
                 ' The loop has no exit of its own. It ends only when DataServeM sets ExitDoFlg,
